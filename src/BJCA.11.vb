@@ -61,7 +61,7 @@ Partial Public Class BJCA
         xlws.Range("B5").Formula = DAS
         xlws.Range("B6").Formula = SurrType
         xlws.Range("B19").Formula = SAN
-        xlws.Range("B7").Formula = "SPL" & VB.CStr(SPL)
+        xlws.Range("B7").Formula = "SPL" & CStr(SPL)
         xlws.Range("B8").Formula = BJPays
         xlws.Range("B10").Formula = SMA
         xlws.Range("B11").Formula = HSA

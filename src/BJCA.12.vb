@@ -137,7 +137,7 @@ Partial Public Class BJCA
                     sdSS = sdSS + sumProb
                     ES = ES + sumProb * PlayerHands(h).HandEVs.StandEV(upcard)
                     ED = ED + sumProb * PlayerHands(h).HandEVs.DEV(upcard)
-                    EH = EH + sumProb * Me.Opt.HandEVs(h).EVs.HitEV(upcard)
+                    EH = EH + sumProb * cStrat.HandEVs(h).EVs.HitEV(upcard)
                     ER = ER + sumProb * PlayerHands(h).HandEVs.SurrEV(upcard)
 
                 End If

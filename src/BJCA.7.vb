@@ -30,7 +30,7 @@ Partial Public Class BJCA
         ' leave their entries untouched.
         For CardCount = 1 To 10
 
-            If CardProb(CardCount) > 0 Then
+            If CardProb(CardCount, 0) > 0 Then
 
                 ' Dealt here and taken back at 436; everything in between sees this card out of
                 ' the shoe.
@@ -91,9 +91,9 @@ Partial Public Class BJCA
                                     CurrentStrat = GetPostSplitStrat(cStrat.HandEVs(PHand).EVs.Strat(upcard), paircard, upcard, cStrat, PlayerHands(PHand))
                                 Else
                                     ' StratTD is indexed by total and a soft flag, where
-                                    ' CInt(True) is -1 in VB. So a soft hand reads column 2 and a
+                                    ' CInt(True) is -1 in VB. So a soft hand reads column 0 and a
                                     ' hard hand reads column 1.
-                                    CurrentStrat = GetPostSplitStrat(cStrat.StratTD(PlayerHands(PHand).Hand.Total, -CInt(PlayerHands(PHand).Hand.Soft) + 1).Strat(upcard), paircard, upcard, cStrat, PlayerHands(PHand))
+                                    CurrentStrat = GetPostSplitStrat(cStrat.StratTD(PlayerHands(PHand).Hand.Total, CInt(PlayerHands(PHand).Hand.Soft) + 1).Strat(upcard), paircard, upcard, cStrat, PlayerHands(PHand))
                                 End If
                             End If
 
@@ -219,7 +219,7 @@ Partial Public Class BJCA
                                         ' A card with zero probability adds nothing, and both
                                         ' terms are zeroed so that the sums at 351 and 352 pick up
                                         ' nothing from it.
-                                        If CardProb(CalcNP) = 0 Then
+                                        If CardProb(CalcNP, 0) = 0 Then
                                             CompStateNoHitEV = 0
                                             ResAdjEV = 0
                                         Else

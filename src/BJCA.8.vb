@@ -83,7 +83,7 @@ Partial Public Class BJCA
                                                 TRO = 1
                                         End Select
                                     End If
-                                    If Not TD.HandEVs(pr).RPreallowed(u) Then
+                                    If TD.HandEVs(pr).RPreallowed(u) = 0 Then
                                         Select Case TRO
                                             Case 5      ' RTS -> R
                                                 TRO = 4
@@ -174,7 +174,7 @@ Partial Public Class BJCA
                                                     TRO = 1
                                             End Select
                                         End If
-                                        If Not Forced.HandEVs(pr).RPreallowed(u) Then
+                                        If Forced.HandEVs(pr).RPreallowed(u) = 0 Then
                                             Select Case TRO
                                                 Case 5      ' RTS -> R
                                                     TRO = 4
@@ -302,7 +302,7 @@ Partial Public Class BJCA
                                                                         TRO = 1
                                                                 End Select
                                                             End If
-                                                            If Not TD.HandEVs(ph).RPostallowed(u) Then
+                                                            If TD.HandEVs(ph).RPostallowed(u) = 0 Then
                                                                 Select Case TRO
                                                                     Case 5  'RTS -> R
                                                                         TRO = 4
@@ -413,7 +413,7 @@ Partial Public Class BJCA
                                                                             TRO = 1
                                                                     End Select
                                                                 End If
-                                                                If Not Forced.HandEVs(ph).RPostallowed(u) Then
+                                                                If Forced.HandEVs(ph).RPostallowed(u) = 0 Then
                                                                     Select Case TRO
                                                                         Case 5  'RTS -> R
                                                                             TRO = 4

@@ -83,7 +83,7 @@ Partial Public Class BJCA
                       End Select
                     End If
 
-                    If Not (TD.HandEVs(i).RPreallowed(DC)) Then
+                    If TD.HandEVs(i).RPreallowed(DC) = 0 Then
                       Select Case TDStrat
                         Case 5
                           TDStrat = 4
@@ -235,7 +235,7 @@ Partial Public Class BJCA
 
                                 ' Codes 5 and 6 fall back to 4 and 1 when RPostallowed is false,
                                 ' in the same way as the pre-split check.
-                                If Not (TD.HandEVs(i).RPostallowed(DC)) Then
+                                If TD.HandEVs(i).RPostallowed(DC) = 0 Then
                                   Select Case TDStrat
                                     Case 5
                                       TDStrat = 4

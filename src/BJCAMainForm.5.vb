@@ -575,7 +575,7 @@ Partial Public Class BJCAMainForm
                 NCardsBoxFSTab.Text = CType(.Hand.NumCards, String) ' <--****** NOT in optional hand comp
 
                 ' wipe out total, soft, and ncard in total/size area
-                HandTotalComboBoxFSTab.Text = CType(0, String)
+                HandTotalComboBoxFSTab.SelectedIndex = 0
                 HandSoftCheckFSTab.Checked = False
                 HandNCardsComboBoxFSTab.SelectedIndex = 0
 

@@ -150,7 +150,7 @@ Partial Public Class BJCAMainForm
 
         ' -1 means no row is selected.
         If RuleNo = -1 Then
-            MsgBox("Please select a bonus rule you would like to delete.")
+            MsgBox("Please select a forced rule you would like to delete.")
         Else
             Result = MsgBox("Are you sure you would like to delete the Forced Rule: " & FormRules.ForcedStrat.ForcedRulesList.L(RuleNo).Name & "?", MsgBoxStyle.YesNo)
             If Result = MsgBoxResult.Yes Then

@@ -348,7 +348,7 @@ Partial Public Class BJCAMainForm
         'Load form forced tables
         If getName = False Then
             Try
-                FormRules.ForcedStrat.ForcedTableRulesList = LoadObjectFile(FormRules.FileNames.ForcedTablesFileName)
+                FormRules.ForcedStrat.ForcedTableRulesList = CType(LoadObjectFile(FormRules.FileNames.ForcedTablesFileName), BJCAForcedRulesTableClass).ForcedTableRulesList
                 LoadFormForcedTables()
             Catch
                 MsgBox("The file: " + GetFileName(FormRules.FileNames.ForcedTablesFileName) + " is not a valid Forced Tables file.")

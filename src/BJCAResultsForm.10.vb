@@ -138,7 +138,7 @@ Partial Public Class BJCAResultsForm
         ' read or cast empties the forced tables through RestoreDefaultForcedTables.
         If Not GetName Then
             Try
-                FormRules.ForcedStrat.ForcedTableRulesList = CType(LoadObjectFile(Filenames.ForcedTablesFileName), BJCAForcedRulesListClass)
+                FormRules.ForcedStrat.ForcedTableRulesList = CType(LoadObjectFile(Filenames.ForcedTablesFileName), BJCAForcedRulesTableClass).ForcedTableRulesList
                 LoadFormForcedTables()
                 Exit Sub
             Catch

@@ -150,7 +150,7 @@ Partial Public Class BJCAResultsForm
         X = ForcedRulesCheckListBoxFSTab.SelectedIndex
 
         If X = -1 Then
-            MsgBox("Please select a bonus rule you would like to delete.")
+            MsgBox("Please select a forced rule you would like to delete.")
             Exit Sub
         End If
 

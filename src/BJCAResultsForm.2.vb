@@ -632,7 +632,11 @@ Partial Public Class BJCAResultsForm
         If TCButtonTDHardSoftTab.Checked = True Then
             TCButtonCDHardTab.Checked = True
             TCButtonCDSoftPairsTab.Checked = True
-            LoadFormStrategyTables()
+            If Results.TC.ComputeStrat = True Then
+                LoadFormStrategyTables()
+            Else
+                ClearFormStrategyTables()
+            End If
         End If
     End Sub
     Private Sub TCButtonCDHardTab_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TCButtonCDHardTab.CheckedChanged

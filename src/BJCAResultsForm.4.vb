@@ -45,6 +45,17 @@ Partial Public Class BJCAResultsForm
                 ' the "N/A" text.
                 NetEVBoxSTab.Text = "N/A"
                 FillNumberTextBox(ProbDetailsBoxSTab, Results.PlayerHands(i).HandEVs.Prob(SelectedUC), 13, False, True, True)
+                ' The other boxes are cleared so that no figure of the previous hand stays on screen.
+                FillStratTextBox(CDStratBoxSTab, 0, False, FormRules.ColorTable)
+                For Each ClearBox As TextBox In New TextBox() {NonSuitedProbDetailsBoxSTab, StandBoxSTab, CDHitBoxSTab, DoubleBoxSTab, SurrenderBoxSTab, CDSplitBoxSTab, BJStandBoxSTab, BonusBoxSTab}
+                    FillNumberTextBox(ClearBox, 0.0#, 13, False, True, False)
+                Next
+                For j = 0 To 3
+                    FillStratTextBox(SuitedHandEVsArray(0, j), 0, False, FormRules.ColorTable)
+                    For Each ClearBox As TextBox In New TextBox() {SuitedHandEVsArray(1, j), SuitedHandEVsArray(2, j), SuitedHandEVsArray(3, j), SuitedHandEVsArray(4, j), SuitedHandEVsArray(5, j)}
+                        FillNumberTextBox(ClearBox, 0.0#, 13, False, True, False)
+                    Next
+                Next j
             Else 'normal case
                 FillNumberTextBox(ProbDetailsBoxSTab, Results.PlayerHands(i).HandEVs.Prob(SelectedUC), 13, False, True, True)
                 FillNumberTextBox(NetEVBoxSTab, Results.PlayerHands(i).SuitedBonusEVs.SuitedNetEV(SelectedUC), 13, False, True, False)

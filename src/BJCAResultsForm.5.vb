@@ -336,8 +336,8 @@ Partial Public Class BJCAResultsForm
             ' own cards. Without the reset, cards removed on earlier loads would still be missing
             ' when CardProb runs.
             If Results.PlayerHands(PlayerHandRef).DPreallowed(UC) Then
-               ' This changes Results.CurrentShoe, which is shared, so later readers see this
-               ' hand's shoe.
+               ' This changes Results.CurrentShoe, which is shared, so it is put back to the
+               ' full shoe after the loop.
                Results.CurrentShoe.Reset(Results.OriginalShoe)
                Results.CurrentShoe.Deal(UC, 1)
                Results.CurrentShoe.Deal(Results.PlayerHands(PlayerHandRef).Hand)
@@ -365,6 +365,7 @@ Partial Public Class BJCAResultsForm
                      FillNumberTextBox(DoubleAnalysisArray(2, I - 1), -1, 13, False, True, False)
                   End If
                Next
+               Results.CurrentShoe.Reset(Results.OriginalShoe)
             Else
                For I = 1 To 10
                   FillNumberTextBox(DoubleAnalysisArray(0, I - 1), 0, 13, False, True, False)

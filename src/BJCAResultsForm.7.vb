@@ -730,7 +730,7 @@ Partial Public Class BJCAResultsForm
 		'Check the box so that the font is always calculated from now on.
 		ForcedButtonTDHardSoftTab.Checked = True
 		
-		SummaryTab.Show()
+		ResultsFormTabControl.SelectedTab = SummaryTab
 		
 	End Sub
 	
@@ -768,7 +768,7 @@ Partial Public Class BJCAResultsForm
 		ForcedButtonCDHardTab.Checked = True
 		
 		'Finally show the green table part.
-		SummaryTab.Show()
+		ResultsFormTabControl.SelectedTab = SummaryTab
 		
 	End Sub
 	

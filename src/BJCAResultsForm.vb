@@ -15,7 +15,7 @@ Partial Public Class BJCAResultsForm
     ''' Builds every runtime grid and label set on the results tabs. Each grid must be created here
     ''' before any Load routine writes into its boxes.
     ''' </summary>
-    Private Sub InitializeForm()
+    Public Sub InitializeForm()
 
         ' Set some backgrounds to gray
 

@@ -500,6 +500,11 @@ Partial Public Class BJCAResultsForm
 
             End If
         Else 'hand doesn't exist
+            ' No blackjack-stand or split row for a total: hide those left by a card-hand cell.
+            BJStandLabelBoxSTab.Visible = False
+            BJStandEVBoxSTab.Visible = False
+            SplitLabelBoxSTab.Visible = False
+            SplitEVBoxSTab.Visible = False
             ProbLabelBoxSTab.Text = "Probability:"
             ' CInt(True) is -1 in Visual Basic, so a soft hand maps to StratTD column 0 and a
             ' hard hand to column 1. This matches the soft (0) and hard (1) tables drawn in

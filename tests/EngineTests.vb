@@ -1,0 +1,70 @@
+' Tests of the engine's whole analysis (ComputeAll) and of the rules its game EV rests on, infinite deck.
+
+Public Class EngineTests
+
+    ' Reference figures are percentages rounded to 4 decimals; the tolerance is 0.0005 points.
+    Private Const Tolerance As Double = 0.000005
+
+    ''' <summary>
+    ''' The reference rules: infinite deck, dealer checks under ace and ten, blackjack pays 3:2,
+    ''' double any two cards, one split (split aces one card), S17 with DAS.
+    ''' </summary>
+    Private Shared Function InfiniteRules() As BJCARulesClass
+        Dim rules As New BJCARulesClass
+        rules.DeckType = "Infinite"
+        rules.InfiniteDeck = True
+        Return rules
+    End Function
+
+    Private Shared Function OptGameEV(ByVal rules As BJCARulesClass) As Double
+        Dim results As New BJCA
+        results.ComputeAll(rules)
+        Return results.Opt.GameEVs.NetGameEV
+    End Function
+
+    ' For an infinite deck the best total-dependent play is the best play of each hand, so TD's
+    ' game EV equals the optimal one.
+    <Fact>
+    Public Sub WholeAnalysisGivesReferenceGameEV()
+        Dim results As New BJCA
+        results.TD.ComputeStrat = True
+        results.ComputeAll(InfiniteRules())
+        Assert.InRange(results.Opt.GameEVs.NetGameEV, -0.005704 - Tolerance, -0.005704 + Tolerance)
+        Assert.InRange(results.TD.GameEVs.NetGameEV, -0.005704 - Tolerance, -0.005704 + Tolerance)
+        ' Net EV is the upcard EVs weighted by the upcard probabilities.
+        Dim net As Double = 0
+        For u As Integer = 1 To 10
+            net += results.Opt.GameEVs.CardProbs(u) * results.Opt.GameEVs.UpcardEVs(u)
+        Next
+        Assert.Equal(results.Opt.GameEVs.NetGameEV, net, 12)
+    End Sub
+
+    <Fact>
+    Public Sub DealerHittingSoft17CostsThePlayer()
+        Dim rules As BJCARulesClass = InfiniteRules()
+        rules.StandOnSoft = 18
+        Assert.InRange(OptGameEV(rules), -0.007892 - Tolerance, -0.007892 + Tolerance)
+    End Sub
+
+    <Fact>
+    Public Sub NoDoubleAfterSplit()
+        Dim rules As BJCARulesClass = InfiniteRules()
+        rules.DAS = False
+        Assert.InRange(OptGameEV(rules), -0.006902 - Tolerance, -0.006902 + Tolerance)
+    End Sub
+
+    <Fact>
+    Public Sub LateSurrender()
+        Dim rules As BJCARulesClass = InfiniteRules()
+        rules.SurrType = "Late"
+        Assert.InRange(OptGameEV(rules), -0.004849 - Tolerance, -0.004849 + Tolerance)
+    End Sub
+
+    <Fact>
+    Public Sub BlackjackPaysSixToFive()
+        Dim rules As BJCARulesClass = InfiniteRules()
+        rules.BJPays = 1.2
+        Assert.InRange(OptGameEV(rules), -0.019233 - Tolerance, -0.019233 + Tolerance)
+    End Sub
+
+End Class

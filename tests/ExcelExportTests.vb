@@ -1,0 +1,109 @@
+' Tests of the export to Excel: the summary tab's button, through the Excel stand-in's text files.
+Imports System.Globalization
+Imports System.IO
+Imports System.Reflection
+
+Public Class ExcelExportTests
+
+    Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+
+    Private Shared ReadOnly SheetNames() As String = {"Strategy Table", "Strategy EVs", "Split EVs", "Summary", "Exceptions", "Rules", "Special Rules"}
+
+    Private Shared Function GetMember(ByVal target As Object, ByVal name As String) As Object
+        Dim field As FieldInfo = target.GetType().GetField(name, Flags)
+        If field IsNot Nothing Then Return field.GetValue(target)
+        ' WithEvents fields are properties.
+        Return target.GetType().GetProperty(name, Flags).GetValue(target, Nothing)
+    End Function
+
+    ''' <summary>
+    ''' Sets the main window to an infinite deck and clicks Calculate Now. Returns the results
+    ''' window it opened, its workbook moved from beside the program to a fresh folder.
+    ''' </summary>
+    Private Shared Function ComputeFromMainWindow() As BJCAResultsForm
+        Dim main As New BJCAMainForm
+        CType(GetMember(main, "InfiniteDecksButtonMTab"), RadioButton).Checked = True
+        CType(GetMember(main, "CalcNowMenuItem"), MenuItem).PerformClick()
+        Dim form As BJCAResultsForm = CType(Application.OpenForms(Application.OpenForms.Count - 1), BJCAResultsForm)
+        Assert.Equal(Path.Combine(Application.StartupPath, "BJCA.xls"), form.Results.ExcelFilePath)
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "ExcelExportTests-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        form.Results.ExcelFilePath = Path.Combine(folder, "BJCA.xls")
+        Return form
+    End Function
+
+    ''' <summary>
+    ''' Clicks the summary tab's Excel button and answers its question as a user would, by closing
+    ''' the message box with answer.
+    ''' </summary>
+    Private Shared Sub ClickExcelButton(ByVal form As BJCAResultsForm, ByVal answer As DialogResult)
+        Dim answerer As New Timer With {.Interval = 50}
+        AddHandler answerer.Tick, Sub()
+                                      For Each shown As Form In Application.OpenForms
+                                          If shown.Modal Then
+                                              answerer.Stop()
+                                              shown.DialogResult = answer
+                                              Exit For
+                                          End If
+                                      Next
+                                  End Sub
+        answerer.Start()
+        Try
+            form.GetType().GetMethod("PrintToExelButtonSummTab_Click", Flags).Invoke(form, New Object() {Nothing, EventArgs.Empty})
+        Finally
+            answerer.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The cells the stand-in wrote for one sheet: address to value text.
+    ''' </summary>
+    Private Shared Function ReadSheet(ByVal results As BJCA, ByVal sheet As String) As Dictionary(Of String, String)
+        Dim cells As New Dictionary(Of String, String)
+        For Each line In File.ReadAllLines(results.ExcelFilePath & "." & sheet & ".txt")
+            Dim fields = line.Split(ControlChars.Tab)
+            cells(fields(0)) = fields(1)
+        Next
+        Return cells
+    End Function
+
+    <Fact>
+    Public Sub ExcelButtonExportsTheShownResult()
+        Using form As BJCAResultsForm = ComputeFromMainWindow()
+            ClickExcelButton(form, DialogResult.Yes)
+
+            For Each sheet In SheetNames
+                Assert.True(File.Exists(form.Results.ExcelFilePath & "." & sheet & ".txt"), sheet)
+            Next
+            ' The CD game EV: the very number, and the one the summary tab shows.
+            Dim ev As Double = Double.Parse(ReadSheet(form.Results, "Summary")("C4"), CultureInfo.InvariantCulture)
+            Assert.Equal(form.Results.Opt.GameEVs.NetGameEV, ev)
+            Assert.Equal(CType(GetMember(form, "CDEVBoxSummTab"), TextBox).Text, CStr(Math.Round(ev * 100, 15)) & "%")
+
+            ' The CD pair plays of the strategy tables tab (pair rows aces first, upcard columns ace
+            ' first) are the sheet's block C200:L209 (upcard columns 2 to ten, then ace).
+            CType(GetMember(form, "CDButtonCDSoftPairsTab"), RadioButton).Checked = True
+            Dim table = ReadSheet(form.Results, "Strategy Table")
+            Dim shown = CType(GetMember(form, "PairCDStratTableArray"), Array)
+            For pair As Integer = 1 To 10
+                For col As Integer = 0 To 9
+                    Dim code As Integer = Array.IndexOf(BJCAGlobalsClass.StratShortText, CType(shown.GetValue(pair - 1, col), TextBox).Text)
+                    Dim column As Char = ChrW(AscW("C"c) + If(col = 0, 9, col - 1))
+                    Assert.Equal(BJCAGlobalsClass.StratLongText(code), table(column & (199 + pair)))
+                Next
+            Next
+            Directory.Delete(Path.GetDirectoryName(form.Results.ExcelFilePath), True)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnsweringNoExportsNothing()
+        Using form As BJCAResultsForm = ComputeFromMainWindow()
+            ClickExcelButton(form, DialogResult.No)
+            Dim folder As String = Path.GetDirectoryName(form.Results.ExcelFilePath)
+            Assert.Empty(Directory.GetFiles(folder))
+            Directory.Delete(folder)
+        End Using
+    End Sub
+
+End Class
