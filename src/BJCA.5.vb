@@ -153,6 +153,7 @@ Partial Public Class BJCA
 
                                         ' Add the Stand EVs Total to the PlayerHandClass
                                         PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), SplitCalcHands(n)).StandEV(UC) = PostSplitStand.HandEVs.StandEV(UC)
+                                        PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), SplitCalcHands(n)).BJStandEV(UC) = PostSplitStand.HandEVs.BJStandEV(UC)
                                         ' BonusEV is set above only when BonusRuleOn is true.
                                         ' Otherwise the value stored here comes from
                                         ' PostSplitStand as it was reset at the start of this n.

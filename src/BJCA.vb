@@ -226,7 +226,7 @@ Partial Public Class BJCA
 
                     If SplitIndex(handValue, upcard) > 0 Then
 
-                        Select Case cStrat.HandEVs(index).EVs.Strat(upcard)
+                        Select Case cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard)
                             Case JBJCAStratEVs.JHS2
                                 cStrat.HandEVs(index).PostForced(upcard) = False
                                 cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JStand

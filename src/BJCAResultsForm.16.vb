@@ -301,21 +301,21 @@ Partial Public Class BJCAResultsForm
             If col Mod 3 = 0 Then
                 NewLabel = New Label
                 NewLabel.TextAlign = ContentAlignment.TopCenter
-                NewLabel.Location = New Point(EORHandColumnX(col), 240)
+                NewLabel.Location = New Point(EORHandColumnX(col), 320)
                 NewLabel.Size = New Size(218, 16)
                 NewLabel.Text = stratText(col \ 3)
                 HandTabEORTab.Controls.Add(NewLabel)
             End If
             NewLabel = New Label
             NewLabel.TextAlign = ContentAlignment.TopCenter
-            NewLabel.Location = New Point(EORHandColumnX(col), 262)
+            NewLabel.Location = New Point(EORHandColumnX(col), 342)
             NewLabel.Size = New Size(70, 16)
             NewLabel.Text = colText(col Mod 3)
             HandTabEORTab.Controls.Add(NewLabel)
         Next
         For row = 0 To 5
             NewLabel = New Label
-            NewLabel.Location = New Point(8, 288 + row * 28)
+            NewLabel.Location = New Point(8, 368 + row * 28)
             NewLabel.Size = New Size(96, 16)
             NewLabel.Text = rowText(row)
             HandTabEORTab.Controls.Add(NewLabel)
@@ -326,7 +326,7 @@ Partial Public Class BJCAResultsForm
                 NewBox.ReadOnly = True
                 NewBox.TabStop = False
                 NewBox.Index = 0
-                NewBox.Location = New Point(EORHandColumnX(col), 284 + row * 28)
+                NewBox.Location = New Point(EORHandColumnX(col), 364 + row * 28)
                 HandTabEORTab.Controls.Add(NewBox)
                 EORHandArray(row, col) = NewBox
             Next

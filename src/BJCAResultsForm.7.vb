@@ -658,6 +658,7 @@ Partial Public Class BJCAResultsForm
 		'it simplifies the code.
 		
 		'First set the N-card table rules to both pre and post splits.
+		Results.ForcednCD = CInt(ForcednCDBoxFSTab.Text)
 		Results.ForcedTablePreSplit = True
 		Results.ForcedTablePostSplit = True
 		

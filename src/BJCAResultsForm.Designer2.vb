@@ -504,7 +504,7 @@ Partial Public Class BJCAResultsForm
         Me.ChangedOnlyCheckBoxEORTab = New CheckBox : PlaceResults2(pg, Me.ChangedOnlyCheckBoxEORTab, 8, 176, 200, 20, "Changed plays only")
         ' The hand list and the hand's details sit beside the filters, the EOR table below them
         ' (PopulateHandEORTable).
-        Me.HandListBoxEORTab = New ListBox : PlaceResults2(pg, Me.HandListBoxEORTab, 296, 8, 192, 212)
+        Me.HandListBoxEORTab = New ListBox : PlaceResults2(pg, Me.HandListBoxEORTab, 296, 8, 192, 292)
         LabelResults2(pg, "Hand", 504, 12, 60)
         Me.HandNameBoxEORTab = NewReadOnlyBoxResults2() : PlaceResults2(pg, Me.HandNameBoxEORTab, 568, 8, 140, 20)
         LabelResults2(pg, "Total", 504, 40, 60)

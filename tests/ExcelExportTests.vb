@@ -98,12 +98,14 @@ Public Class ExcelExportTests
 
     <Fact>
     Public Sub AnsweringNoExportsNothing()
-        Using form As BJCAResultsForm = ComputeFromMainWindow()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "ExcelExportTests-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        Using form As New BJCAResultsForm
+            form.Results = New BJCA With {.ExcelFilePath = Path.Combine(folder, "BJCA.xls")}
             ClickExcelButton(form, DialogResult.No)
-            Dim folder As String = Path.GetDirectoryName(form.Results.ExcelFilePath)
-            Assert.Empty(Directory.GetFiles(folder))
-            Directory.Delete(folder)
         End Using
+        Assert.Empty(Directory.GetFiles(folder))
+        Directory.Delete(folder)
     End Sub
 
 End Class

@@ -350,7 +350,7 @@ Public Class MainWindowTests
             Dim results As New BJCA
             results.ComputeAll(Rules(form))
             Dim hand As Integer = results.FindPlayerHand(GetStringHand("T6"))
-            Dim evs As BJCAStratHandEVsClass = results.Opt.HandEVs(hand).EVs
+            Dim evs = results.Opt.HandEVs(hand).EVs
             Assert.Contains("Play: " & BJCAGlobalsClass.StratLongText(evs.Strat(10)), text)
             Assert.Contains("EV " & Format(evs.StratEV(10), "0.000000"), text)
             Assert.Equal(text, CStr(Run(form, "ComputeRT", "T6", "T")))

@@ -31,10 +31,13 @@ Public Class ResultsWindowTests
 
     ''' <summary>
     ''' Sets the main window to an infinite deck, computes TD besides CD, and clicks Calculate Now.
-    ''' Returns the results window it opened. disallowedUpcard, when given, is unchecked first.
+    ''' Returns the results window it opened. disallowedUpcard, when given, is unchecked first, and
+    ''' bonusRules loaded.
     ''' </summary>
-    Private Shared Function ComputeFromMainWindow(Optional ByVal disallowedUpcard As Integer = 0) As BJCAResultsForm
+    Private Shared Function ComputeFromMainWindow(Optional ByVal disallowedUpcard As Integer = 0, Optional ByVal bonusRules As BJCABonusRulesListClass = Nothing) As BJCAResultsForm
         Dim main As New BJCAMainForm
+        ' As a loaded bonus rules file gives them.
+        If bonusRules IsNot Nothing Then Run(main, "LoadFormBonusRulesList", bonusRules, False)
         CType(GetMember(main, "InfiniteDecksButtonMTab"), RadioButton).Checked = True
         CType(GetMember(main, "ComputeTDMenuItem"), MenuItem).Checked = True
         CType(GetMember(main, "ComputeTCMenuItem"), MenuItem).Checked = False
@@ -47,6 +50,17 @@ Public Class ResultsWindowTests
         Assert.Equal(before + 1, Application.OpenForms.Count)
         Return CType(Application.OpenForms(Application.OpenForms.Count - 1), BJCAResultsForm)
     End Function
+
+    ''' <summary>
+    ''' Brings a page of the results window to the front, as a click on its tab does.
+    ''' </summary>
+    Private Shared Sub ShowPage(ByVal form As Object, ByVal page As String, Optional ByVal strategyPage As String = Nothing)
+        form.Show()
+        CType(GetMember(form, "ResultsFormTabControl"), TabControl).SelectedTab = CType(GetMember(form, page), TabPage)
+        If strategyPage IsNot Nothing Then
+            CType(GetMember(form, "StratTabControlSTab"), TabControl).SelectedTab = CType(GetMember(form, strategyPage), TabPage)
+        End If
+    End Sub
 
     ''' <summary>
     ''' Clicks a button and returns the text window it opened.
@@ -141,6 +155,7 @@ Public Class ResultsWindowTests
     Public Sub StrategyCellClickShowsItsEVs()
         Using form As BJCAResultsForm = ComputeFromMainWindow()
             Dim evs As GroupBox = CType(GetMember(form, "EVsBoxSTab"), GroupBox)
+            ShowPage(form, "StrategyTab", "SoftPairsCDTabSTab")
             ' 8,8 against a 6 under TD.
             Run(form, "PairCDStratTableArrayHandler_Click", Cell(form, "PairCDStratTableArray", 8 - 1, 5), EventArgs.Empty)
             Dim hand As Integer = PlayerHand(form.Results, "88")
@@ -149,7 +164,9 @@ Public Class ResultsWindowTests
             Assert.Equal(CStr(Math.Round(form.Results.TD.HandEVs(hand).SplitEV(6), 15)), Box(form, "SplitEVBoxSTab").Text)
             Assert.True(Box(form, "SplitEVBoxSTab").Visible)
             ' Then hard 16 by total against a ten: its figures by total, and no split row left over.
+            ShowPage(form, "StrategyTab", "HardSoftTDTabSTab")
             Run(form, "HardTDStratTableArrayHandler_Click", Cell(form, "HardTDStratTableArray", 16 - 4, 9), EventArgs.Empty)
+            Assert.True(evs.Visible)
             Assert.Equal(CStr(Math.Round(form.Results.TD.StratTD(16, 1).StratStandEV(10), 15)), Box(form, "StandEVBoxSTab").Text)
             Assert.False(Box(form, "SplitEVBoxSTab").Visible)
             Assert.False(Box(form, "BJStandEVBoxSTab").Visible)
@@ -159,6 +176,7 @@ Public Class ResultsWindowTests
     <Fact>
     Public Sub StrategyTextButtonShowsTablesAsText()
         Using form As BJCAResultsForm = ComputeFromMainWindow()
+            ShowPage(form, "StrategyTab", "HardCDTabSTab")
             Dim text As String = TextOfButton(form, "TextButton2SummTab")
             Assert.Contains("Total Dependent Strategy", text)
             Assert.Contains("Total Dependent Hard Hands", text)
@@ -169,7 +187,20 @@ Public Class ResultsWindowTests
 
     <Fact>
     Public Sub SuitedTabShowsSuitedEVsAndClearsForAnUpcardNotAnalysed()
-        Using form As BJCAResultsForm = ComputeFromMainWindow(disallowedUpcard:=9)
+        ' A suited 6-7-8 bonus rule makes 6-7-8 and the hands drawing to it suited hands.
+        Dim rule As New BJCABonusRulesClass
+        rule.Name = "Suited 678"
+        rule.RuleOn = True
+        rule.PreSplit = True
+        rule.UseSpecificHand = True
+        rule.ExactMatch = True
+        rule.Hand = GetStringHand("678")
+        rule.Suited = True
+        rule.PayoffSuited = 2
+        Dim rules As New BJCABonusRulesListClass
+        rules.L = New BJCABonusRulesClass() {rule}
+        rules.NumRules = 1
+        Using form As BJCAResultsForm = ComputeFromMainWindow(disallowedUpcard:=9, bonusRules:=rules)
             Dim list As ListBox = CType(GetMember(form, "HandListBoxSTab"), ListBox)
             Assert.Equal(form.Results.NSuitedHands, list.Items.Count)
             Dim hand As Integer = form.Results.SuitedHandsList(1)
