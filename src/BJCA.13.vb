@@ -23,6 +23,7 @@ Partial Public Class BJCA
         TD.Name = "TD"
         TC = New BJCAStrategyClass
         TC.Name = "TC"
+        TC.NCardsCD = 2             'two-card hands by their cards, the rest by their total
         Forced = New BJCAStrategyClass
         Forced.Name = "Forced"
         C = New BJCAGlobalsClass

@@ -734,6 +734,24 @@ Partial Public Class BJCA
                 End If
             Next soft
         Next total
+
+        ' The pairs the strategy splits keep their split, over the rule of their total.
+        rule.UseSpecificHand = True
+        rule.ExactMatch = True
+        For n = 1 To 10
+            For u = 1 To 10
+                If SplitIndex(n, u) > 0 Then
+                    strat = cStrat.HandEVs(SplitIndex(n, u)).EVs.Strat(u)
+                    If strat >= JBJCAStratEVs.JHS2 And strat <= JBJCAStratEVs.JHS6 Then
+                        rule.Hand.Copy(PlayerHands(SplitIndex(n, u)).Hand)
+                        rule.Upcard = u
+                        rule.Strat = strat
+                        rule.Name = GetHandString(rule.Hand) & " vs " & CStr(u) & " " & C.StratShortText(strat)
+                        ForcedTableRulesList.AddForcedRule(rule)
+                    End If
+                End If
+            Next u
+        Next n
         Forced.NCardOn = True
     End Sub
 
