@@ -42,8 +42,9 @@ Partial Public Class BJCA
 
     ''' <summary>
     ''' Split preparation: the split hand states and rounds for SPL, the card probabilities of the
-    ''' states (SplitProbs) and of the rounds (SplitRoundProbs), and fresh split accumulators for
-    ''' the strategies to compute. CurrentShoe must be the full shoe and CurrentPHand empty.
+    ''' states (SplitProbs) and of the rounds (SplitRoundProbs), the split blackjacks, and fresh
+    ''' split accumulators for the strategies to compute. CurrentShoe must be the full shoe and
+    ''' CurrentPHand empty.
     ''' </summary>
     Private Sub InitializeSplits()
         Dim n, P, H, r, k As Integer
@@ -54,8 +55,9 @@ Partial Public Class BJCA
         Dim statesNP() As Integer = {0, 1, 2, 0, 1, 3, 4, 2, 3, 1, 2}
         Dim statesNN() As Integer = {0, 0, 0, 1, 1, 0, 0, 1, 1, 2, 2}
         Dim firstRound() As Integer = {1, 2, 3, 2, 2, 0, 0, 3, 0, 3, 3}
-        ' Hands of each round shape (as the rounds of ComputeSplitEVs): state, 0 = unconditioned
-        ' (EVx) or 1 = first card not the pair card (EVN), number of hands.
+        ' The hands of each round shape, as ComputeSplitEVs weighs them: round, shape, then for
+        ' each kind of hand its state, 0 = unconditioned (EVx) or 1 = first card not the pair card
+        ' (EVN), and the number of such hands.
         Dim shapes()() As Integer = { _
             New Integer() {1, 1, 0, 0, 2}, _
             New Integer() {2, 1, 0, 1, 1, 3, 1, 1}, New Integer() {2, 2, 1, 0, 3}, New Integer() {2, 3, 0, 1, 1, 4, 0, 2}, _
@@ -112,6 +114,9 @@ Partial Public Class BJCA
         Next
         ComputeSplitHandProbs()
         ComputeSplitRoundProbs()
+        ' An ace and a ten after a split paid as a blackjack (BJSplitAces, BJSplitTens): their
+        ' stand EVs are kept, as done, by the split passes.
+        ComputeSplitBlackjack()
 
         For Each cStrat As BJCAStrategyClass In New BJCAStrategyClass() {Opt, TD, TC, Forced}
             If cStrat.ComputeStrat Then InitializeStrategySplitStates(cStrat)
@@ -172,7 +177,7 @@ Partial Public Class BJCA
     Private Function ComputeSplitHitHandEV(ByRef cStrat As BJCAStrategyClass, ByVal paircard As Integer, ByVal upcard As Integer, ByVal splitHand As Integer, ByVal handIndex As Integer, ByVal card As Integer, ByVal depth As Integer) As BJCASplitHandEVsClass
         Dim Result As New BJCASplitHandEVsClass
         Dim newCard, hitIndex, dCard, dIndex As Integer
-        Dim p, pd, ev, hitEV, pBJ, bjEV As Double
+        Dim p, pd, ev, hitEV, pBJ As Double
 
         hitEV = 0
         For newCard = 1 To 10
@@ -199,7 +204,7 @@ Partial Public Class BJCA
                                             ev = ev + pd * ComputeSplitDoubleCardEV(dIndex, upcard, 1).DStratEV(upcard)
                                         Else
                                             MakeSplitData(cStrat, dIndex, paircard, splitHand)
-                                            ev = ev + pd * GetSplitStandEV(paircard, upcard, splitHand, dIndex, bjEV)
+                                            ev = ev + pd * GetSplitStandEV(paircard, upcard, splitHand, dIndex)
                                         End If
                                         UndealPCard(dCard)
                                     End If
@@ -212,7 +217,7 @@ Partial Public Class BJCA
                         Case 5
                             ev = ComputeSurrenderHand(CurrentShoe.Hand, cStrat.HandEVs(hitIndex).RPostallowed(upcard), upcard).SurrEV(upcard)
                         Case Else
-                            ev = GetSplitStandEV(paircard, upcard, splitHand, hitIndex, bjEV)
+                            ev = GetSplitStandEV(paircard, upcard, splitHand, hitIndex)
                     End Select
                     UndealPCard(newCard)
                     hitEV = hitEV + p * ev
@@ -309,8 +314,9 @@ Partial Public Class BJCA
     End Function
 
     ' Stand EV (bonus included) of split hand index, in CurrentPHand, in split state splitHand of
-    ' paircard against upcard (out of the shoe), kept in its SplitEVs; bjEV gets its BJStandEV.
-    Private Function GetSplitStandEV(ByVal paircard As Integer, ByVal upcard As Integer, ByVal splitHand As Integer, ByVal index As Integer, ByRef bjEV As Double) As Double
+    ' paircard against upcard (out of the shoe), kept in its SplitEVs as ComputeSplitHandsEV keeps
+    ' it (recomputed under P21AutoWin or bonus rules).
+    Private Function GetSplitStandEV(ByVal paircard As Integer, ByVal upcard As Integer, ByVal splitHand As Integer, ByVal index As Integer) As Double
         Dim sEVs As BJCAHandEVsClass = PlayerHands(index).SplitEVs(PlayerHands(index).PairIndex(paircard), splitHand)
         Dim CHEVs As BJCAHandEVsClass
         Dim NPHand As BJCAPlayerHandClass
@@ -342,7 +348,6 @@ Partial Public Class BJCA
             CurrentShoe.Deal(upcard, 1)
             sEVs.StandDone(upcard) = True
         End If
-        bjEV = sEVs.BJStandEV(upcard)
         Return sEVs.StandEV(upcard) + sEVs.BonusEV(upcard)
     End Function
 
@@ -556,8 +561,9 @@ Partial Public Class BJCA
     ''' Makes the Forced strategy ready to compute: NCardsCD from ForcednCD, the forced flags and
     ''' options reset, then, for each hand and allowed upcard, the codes of the matching rules of
     ''' ForcedTableRulesList (before and after a split as ForcedTablePreSplit and
-    ''' ForcedTablePostSplit say) and of ForcedRulesList, a later rule overriding an earlier one,
-    ''' applied through ApplyForcedRuleHandUpcard. Split codes are taken only by pairs that split.
+    ''' ForcedTablePostSplit say; its rules of totals only for hands of more than ForcednCD cards)
+    ''' and of ForcedRulesList, a later rule overriding an earlier one, applied through
+    ''' ApplyForcedRuleHandUpcard. Split codes are taken only by pairs that split.
     ''' </summary>
     Public Sub ApplyForcedRules()
         Dim i, u, r, pair As Integer
@@ -573,7 +579,10 @@ Partial Public Class BJCA
                 For u = 1 To 10
                     If UCAllowed(u) Then
                         For r = 0 To ForcedTableRulesList.NumRules - 1
-                            MarkForcedRule(ForcedTableRulesList.L(r), i, u, pair, ForcedTablePreSplit, ForcedTablePostSplit)
+                            ' A table of totals holds for hands of more than ForcednCD cards.
+                            If ForcedTableRulesList.L(r).UseSpecificHand Or PlayerHands(i).Hand.NumCards > ForcednCD Then
+                                MarkForcedRule(ForcedTableRulesList.L(r), i, u, pair, ForcedTablePreSplit, ForcedTablePostSplit)
+                            End If
                         Next r
                         For r = 0 To ForcedRulesList.NumRules - 1
                             MarkForcedRule(ForcedRulesList.L(r), i, u, pair, ForcedRulesList.L(r).PreSplit, ForcedRulesList.L(r).PostSplit)

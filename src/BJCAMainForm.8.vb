@@ -449,10 +449,17 @@ Partial Public Class BJCAMainForm
     End Sub
 
     ''' <summary>
+    ''' The folder of the program's own file, where its help text and defaults are.
+    ''' </summary>
+    Private Function ProgramFolder() As String
+        Return AppDomain.CurrentDomain.BaseDirectory
+    End Function
+
+    ''' <summary>
     ''' The rule set that Set Defaults keeps, beside the program.
     ''' </summary>
     Private Function DefaultsFileName() As String
-        Return Path.Combine(Application.StartupPath, "BJCADefaults" & FormRules.FileNames.RuleSetFileExt)
+        Return Path.Combine(ProgramFolder(), "BJCADefaults" & FormRules.FileNames.RuleSetFileExt)
     End Function
 
     ''' <summary>
@@ -665,9 +672,9 @@ Partial Public Class BJCAMainForm
             Exit Sub
         End If
 
-        handText = InputBox("Player hand, one character per card (A, 2 to 9, T), for example T6 or 88:", "Realtime")
+        handText = InputBox("Player hand (A, 2-9, T), e.g. T6:", "Realtime")
         If handText = "" Then Exit Sub
-        upcardText = InputBox("Dealer upcard (A, 2 to 9, T):", "Realtime")
+        upcardText = InputBox("Dealer upcard (A, 2-9, T):", "Realtime")
         If upcardText = "" Then Exit Sub
 
         Cursor = Cursors.WaitCursor
@@ -682,7 +689,7 @@ Partial Public Class BJCAMainForm
     End Sub
 
     Private Sub HelpFileMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles HelpFileMenuItem.Click
-        Dim helpFile As String = Path.Combine(Application.StartupPath, "BJCAHelp.txt")
+        Dim helpFile As String = Path.Combine(ProgramFolder(), "BJCAHelp.txt")
         Dim TextForm As BJCATextForm
         If Not File.Exists(helpFile) Then
             MsgBox("The help file " + helpFile + " was not found.")

@@ -1696,7 +1696,7 @@ Partial Public Class BJCAResultsForm
         Me.SANLabelRTab.Location = New System.Drawing.Point(632, 37)
         Me.SANLabelRTab.Name = "SANLabelRTab"
         Me.SANLabelRTab.Size = New System.Drawing.Size(124, 16)
-        Me.SANLabelRTab.Text = "Surrender any number:"
+        Me.SANLabelRTab.Text = "Surrender any no.:"
         '
         'SANBoxRTab
         '
@@ -2266,7 +2266,7 @@ Partial Public Class BJCAResultsForm
         Me.TDButtonCDHardTab.Name = "TDButtonCDHardTab"
         Me.TDButtonCDHardTab.Size = New System.Drawing.Size(104, 24)
         Me.TDButtonCDHardTab.UseVisualStyleBackColor = True
-        Me.TDButtonCDHardTab.Text = "Total dependent"
+        Me.TDButtonCDHardTab.Text = "Total dep."
         '
         'TCButtonCDHardTab
         '
@@ -2653,7 +2653,7 @@ Partial Public Class BJCAResultsForm
         Me.SuitedHeader0STab.Name = "SuitedHeader0STab"
         Me.SuitedHeader0STab.Size = New System.Drawing.Size(96, 16)
         Me.SuitedHeader0STab.TextAlign = System.Drawing.ContentAlignment.TopCenter
-        Me.SuitedHeader0STab.Text = "Suited 1"
+        Me.SuitedHeader0STab.Text = "Spades"
         '
         'SuitedHeader1STab
         '
@@ -2661,7 +2661,7 @@ Partial Public Class BJCAResultsForm
         Me.SuitedHeader1STab.Name = "SuitedHeader1STab"
         Me.SuitedHeader1STab.Size = New System.Drawing.Size(96, 16)
         Me.SuitedHeader1STab.TextAlign = System.Drawing.ContentAlignment.TopCenter
-        Me.SuitedHeader1STab.Text = "Suited 2"
+        Me.SuitedHeader1STab.Text = "Hearts"
         '
         'SuitedHeader2STab
         '
@@ -2669,7 +2669,7 @@ Partial Public Class BJCAResultsForm
         Me.SuitedHeader2STab.Name = "SuitedHeader2STab"
         Me.SuitedHeader2STab.Size = New System.Drawing.Size(96, 16)
         Me.SuitedHeader2STab.TextAlign = System.Drawing.ContentAlignment.TopCenter
-        Me.SuitedHeader2STab.Text = "Suited 3"
+        Me.SuitedHeader2STab.Text = "Diamonds"
         '
         'SuitedHeader3STab
         '
@@ -2677,7 +2677,7 @@ Partial Public Class BJCAResultsForm
         Me.SuitedHeader3STab.Name = "SuitedHeader3STab"
         Me.SuitedHeader3STab.Size = New System.Drawing.Size(96, 16)
         Me.SuitedHeader3STab.TextAlign = System.Drawing.ContentAlignment.TopCenter
-        Me.SuitedHeader3STab.Text = "Suited 4"
+        Me.SuitedHeader3STab.Text = "Clubs"
         '
         'SuitedRowLabel0STab
         '
@@ -2773,14 +2773,14 @@ Partial Public Class BJCAResultsForm
         '
         Me.NonSuitedProbDetailsLabelSTab.Location = New System.Drawing.Point(8, 303)
         Me.NonSuitedProbDetailsLabelSTab.Name = "NonSuitedProbDetailsLabelSTab"
-        Me.NonSuitedProbDetailsLabelSTab.Size = New System.Drawing.Size(96, 16)
+        Me.NonSuitedProbDetailsLabelSTab.Size = New System.Drawing.Size(100, 16)
         Me.NonSuitedProbDetailsLabelSTab.Text = "Non-suited prob:"
         '
         'NonSuitedProbDetailsBoxSTab
         '
-        Me.NonSuitedProbDetailsBoxSTab.Location = New System.Drawing.Point(104, 300)
+        Me.NonSuitedProbDetailsBoxSTab.Location = New System.Drawing.Point(112, 300)
         Me.NonSuitedProbDetailsBoxSTab.Name = "NonSuitedProbDetailsBoxSTab"
-        Me.NonSuitedProbDetailsBoxSTab.Size = New System.Drawing.Size(96, 20)
+        Me.NonSuitedProbDetailsBoxSTab.Size = New System.Drawing.Size(88, 20)
         Me.NonSuitedProbDetailsBoxSTab.ReadOnly = True
         Me.NonSuitedProbDetailsBoxSTab.TabStop = False
         '
@@ -2788,14 +2788,14 @@ Partial Public Class BJCAResultsForm
         '
         Me.DoubleLabelSTab.Location = New System.Drawing.Point(208, 303)
         Me.DoubleLabelSTab.Name = "DoubleLabelSTab"
-        Me.DoubleLabelSTab.Size = New System.Drawing.Size(96, 16)
+        Me.DoubleLabelSTab.Size = New System.Drawing.Size(100, 16)
         Me.DoubleLabelSTab.Text = "Double EV:"
         '
         'DoubleBoxSTab
         '
-        Me.DoubleBoxSTab.Location = New System.Drawing.Point(304, 300)
+        Me.DoubleBoxSTab.Location = New System.Drawing.Point(312, 300)
         Me.DoubleBoxSTab.Name = "DoubleBoxSTab"
-        Me.DoubleBoxSTab.Size = New System.Drawing.Size(96, 20)
+        Me.DoubleBoxSTab.Size = New System.Drawing.Size(88, 20)
         Me.DoubleBoxSTab.ReadOnly = True
         Me.DoubleBoxSTab.TabStop = False
         '
@@ -2803,14 +2803,14 @@ Partial Public Class BJCAResultsForm
         '
         Me.SurrenderLabelSTab.Location = New System.Drawing.Point(408, 303)
         Me.SurrenderLabelSTab.Name = "SurrenderLabelSTab"
-        Me.SurrenderLabelSTab.Size = New System.Drawing.Size(96, 16)
+        Me.SurrenderLabelSTab.Size = New System.Drawing.Size(100, 16)
         Me.SurrenderLabelSTab.Text = "Surrender EV:"
         '
         'SurrenderBoxSTab
         '
-        Me.SurrenderBoxSTab.Location = New System.Drawing.Point(504, 300)
+        Me.SurrenderBoxSTab.Location = New System.Drawing.Point(512, 300)
         Me.SurrenderBoxSTab.Name = "SurrenderBoxSTab"
-        Me.SurrenderBoxSTab.Size = New System.Drawing.Size(96, 20)
+        Me.SurrenderBoxSTab.Size = New System.Drawing.Size(88, 20)
         Me.SurrenderBoxSTab.ReadOnly = True
         Me.SurrenderBoxSTab.TabStop = False
         '
@@ -2818,14 +2818,14 @@ Partial Public Class BJCAResultsForm
         '
         Me.CDSplitLabelSTab.Location = New System.Drawing.Point(608, 303)
         Me.CDSplitLabelSTab.Name = "CDSplitLabelSTab"
-        Me.CDSplitLabelSTab.Size = New System.Drawing.Size(96, 16)
+        Me.CDSplitLabelSTab.Size = New System.Drawing.Size(100, 16)
         Me.CDSplitLabelSTab.Text = "Split EV:"
         '
         'CDSplitBoxSTab
         '
-        Me.CDSplitBoxSTab.Location = New System.Drawing.Point(704, 300)
+        Me.CDSplitBoxSTab.Location = New System.Drawing.Point(712, 300)
         Me.CDSplitBoxSTab.Name = "CDSplitBoxSTab"
-        Me.CDSplitBoxSTab.Size = New System.Drawing.Size(96, 20)
+        Me.CDSplitBoxSTab.Size = New System.Drawing.Size(88, 20)
         Me.CDSplitBoxSTab.ReadOnly = True
         Me.CDSplitBoxSTab.TabStop = False
         '

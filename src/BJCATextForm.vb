@@ -45,4 +45,11 @@ Public Class BJCATextForm
 
 #End Region
 
+    ' The text views end their lines with carriage returns; Mono's RichTextBox breaks lines only on line feeds.
+    Private Sub RichTextBoxTextForm_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RichTextBoxTextForm.TextChanged
+        If RichTextBoxTextForm.Text.Contains(vbCr) Then
+            RichTextBoxTextForm.Text = RichTextBoxTextForm.Text.Replace(vbCrLf, vbLf).Replace(vbCr, vbLf)
+        End If
+    End Sub
+
 End Class

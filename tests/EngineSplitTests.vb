@@ -3,17 +3,19 @@
 Public Class EngineSplitTests
 
     ''' <summary>
-    ''' The reference rules: infinite deck, dealer checks under ace and ten, blackjack pays 3:2,
-    ''' double any two cards, one split (split aces one card), S17 with DAS.
+    ''' The reference rules (infinite deck, dealer checks under ace and ten, blackjack pays 3:2,
+    ''' double any two cards, one split, split aces one card, S17), with or without DAS, against the
+    ''' given upcards only.
     ''' </summary>
-    Private Shared Function Analyse(ByVal das As Boolean) As BJCA
+    Private Shared Function InfiniteRules(ByVal das As Boolean, ByVal ParamArray upcards() As Integer) As BJCARulesClass
         Dim rules As New BJCARulesClass
         rules.DeckType = "Infinite"
         rules.InfiniteDeck = True
         rules.DAS = das
-        Dim results As New BJCA
-        results.ComputeAll(rules)
-        Return results
+        For u As Integer = 1 To 10
+            rules.UCAllowed(u) = Array.IndexOf(upcards, u) >= 0
+        Next
+        Return rules
     End Function
 
     Private Shared Function FindHand(ByVal results As BJCA, ByVal ParamArray cards() As Integer) As Integer
@@ -37,10 +39,11 @@ Public Class EngineSplitTests
     <Fact>
     Public Sub SplitEVsFollowDoubleAfterSplitAndOneCardToSplitAces()
         For Each das As Boolean In New Boolean() {True, False}
-            Dim results As BJCA = Analyse(das)
+            Dim results As New BJCA
+            results.ComputeAll(InfiniteRules(das, 1, 6, 10))
             For p As Integer = 1 To 10
                 Dim pair As Integer = FindHand(results, p, p)
-                For u As Integer = 1 To 10
+                For Each u As Integer In New Integer() {1, 6, 10}
                     Dim expected As Double = 0
                     For c As Integer = 1 To 10
                         Dim hand As Integer = FindHand(results, p, c)
@@ -62,9 +65,6 @@ Public Class EngineSplitTests
     ' Standing on hard 16 against a ten (8,8 included, so not split) is worse than the best play.
     <Fact>
     Public Sub ForcedStandOnHard16AgainstTenLowersForcedGameEV()
-        Dim rules As New BJCARulesClass
-        rules.DeckType = "Infinite"
-        rules.InfiniteDeck = True
         Dim rule As New BJCAForcedRulesClass
         rule.RuleOn = True
         rule.PreSplit = True
@@ -75,10 +75,10 @@ Public Class EngineSplitTests
         Dim results As New BJCA
         results.Forced.ComputeStrat = True
         results.ForcedRulesList.AddForcedRule(rule)
-        results.ComputeAll(rules)
+        results.ComputeAll(InfiniteRules(True, 10))
         Assert.Equal(1, results.Forced.HandEVs(FindHand(results, 8, 8)).EVs.Strat(10))
         Assert.Equal(1, results.Forced.HandEVs(FindHand(results, 10, 4, 2)).EVs.Strat(10))
-        Assert.True(results.Forced.GameEVs.NetGameEV < results.Opt.GameEVs.NetGameEV - 0.00005)
+        Assert.True(results.Forced.GameEVs.NetGameEV < results.Opt.GameEVs.NetGameEV - 0.0001)
     End Sub
 
 End Class

@@ -327,6 +327,8 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub HelpShowsTheHelpText()
+        ' A missing file would be reported in a message box, which waits for a click.
+        Assert.True(IO.File.Exists(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "BJCAHelp.txt")))
         Using form As New BJCAMainForm
             Dim before As Integer = Application.OpenForms.Count
             Ctl(Of MenuItem)(form, "HelpFileMenuItem").PerformClick()
