@@ -108,7 +108,7 @@ Partial Public Class BJCA
     Private Sub ComputeStratHitTotal(ByRef cStrat As BJCAStrategyClass, ByVal total As Integer, ByVal soft As Integer, ByVal upcard As Integer)
         Dim i, j, c, k, pass, code, tdCode As Integer
         Dim p, w, sumW, hitEV, hitPushEV, pushEV As Double
-        Dim codeEVs(6) As Double
+        Dim codeEVs(5) As Double
         ' Candidate codes, in the order that keeps the earlier one on a tie.
         Dim codes() As Integer = {1, 4, 2, 3, 5, 6}
         Dim possible As Boolean

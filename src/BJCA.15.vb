@@ -23,7 +23,7 @@ Partial Public Class BJCA
                 If canD Then play = 2 Else play = 4
             Case JBJCAStratEVs.JRD
                 If canD Then play = 2 Else play = 1
-            Case JBJCAStratEVs.JHit, JBJCAStratEVs.JHS5
+            Case JBJCAStratEVs.JHit, JBJCAStratEVs.JHS3
                 play = 4
             Case JBJCAStratEVs.JRHit, JBJCAStratEVs.JHS6
                 If canR Then play = 5 Else play = 4

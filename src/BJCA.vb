@@ -477,7 +477,7 @@ Partial Public Class BJCA
 
         'Ensure the dealer probabilites don't change on call
         'get a key for the dealer probabilities dictionary of solutions
-        key = Me.DealerProbs.GetHashKey(Me.StandOnSoft, Me.OriginalShoe, hand, "None")
+        key = Me.DealerProbs.GetHashKey(Me.StandOnSoft, Me.OriginalShoe, hand, If(InfiniteDeck, "Infinite", "None"))
 
         'Before computing the dealer probabilities to the dictionary
         'Check to see if the dictionary has the solution
