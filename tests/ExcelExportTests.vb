@@ -37,6 +37,13 @@ Public Class ExcelExportTests
     ''' the message box with answer.
     ''' </summary>
     Private Shared Sub ClickExcelButton(ByVal form As BJCAResultsForm, ByVal answer As DialogResult)
+        Answering(answer, Sub() form.GetType().GetMethod("PrintToExelButtonSummTab_Click", Flags).Invoke(form, New Object() {Nothing, EventArgs.Empty}))
+    End Sub
+
+    ''' <summary>
+    ''' Runs action, closing the message box it shows with answer. The results window tests use it too.
+    ''' </summary>
+    Friend Shared Sub Answering(ByVal answer As DialogResult, ByVal action As Action)
         Dim answerer As New Timer With {.Interval = 50}
         AddHandler answerer.Tick, Sub()
                                       For Each shown As Form In Application.OpenForms
@@ -49,7 +56,7 @@ Public Class ExcelExportTests
                                   End Sub
         answerer.Start()
         Try
-            form.GetType().GetMethod("PrintToExelButtonSummTab_Click", Flags).Invoke(form, New Object() {Nothing, EventArgs.Empty})
+            action()
         Finally
             answerer.Dispose()
         End Try

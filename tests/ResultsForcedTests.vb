@@ -1,5 +1,6 @@
 ' Tests of the results window's forced strategy, exceptions, EOR and splits tabs, opened by the main window's Calculate Now on one deck.
 Imports System.IO
+Imports System.Linq
 Imports System.Reflection
 
 Public Class ResultsForcedTests
@@ -29,33 +30,41 @@ Public Class ResultsForcedTests
     End Function
 
     ''' <summary>
-    ''' The main window's default rules (one deck), with the chosen strategies computed besides CD,
-    ''' and Calculate Now clicked. Returns the results window it opened.
+    ''' The main window's default rules (one deck), with the chosen strategies computed besides CD
+    ''' (TD, and Forced unless withForced is False), and Calculate Now clicked. Returns the results
+    ''' window it opened.
     ''' </summary>
-    Private Shared Function ComputeFromMainWindow(Optional ByVal allStrategies As Boolean = True) As BJCAResultsForm
+    Private Shared Function ComputeFromMainWindow(Optional ByVal allStrategies As Boolean = True, Optional ByVal withForced As Boolean = True) As BJCAResultsForm
         Using main As New BJCAMainForm
             CType(GetMember(main, "FiniteDecksButtonMTab"), RadioButton).Checked = True
             CType(GetMember(main, "ComputeTDMenuItem"), MenuItem).Checked = allStrategies
             CType(GetMember(main, "ComputeTCMenuItem"), MenuItem).Checked = False
-            CType(GetMember(main, "ComputeForcedMenuItem"), MenuItem).Checked = allStrategies
+            CType(GetMember(main, "ComputeForcedMenuItem"), MenuItem).Checked = allStrategies And withForced
             Dim before As Integer = Application.OpenForms.Count
             CType(GetMember(main, "CalcNowMenuItem"), MenuItem).PerformClick()
             Return CType(Application.OpenForms(Application.OpenForms.Count - 1), BJCAResultsForm)
         End Using
     End Function
 
+    ''' <summary>
+    ''' Fills the rule editor with a rule by total against a ten, before splits, playing strat.
+    ''' </summary>
+    Private Shared Sub EditRule(ByVal form As Object, ByVal name As String, ByVal total As Integer, ByVal strat As String)
+        CType(GetMember(form, "ForcedRuleNameBoxFSTab"), TextBox).Text = name
+        CType(GetMember(form, "HandTotalSizeCheckFSTab"), CheckBox).Checked = True
+        CType(GetMember(form, "HandTotalComboBoxFSTab"), ComboBox).SelectedIndex = total - 3
+        CType(GetMember(form, "UpcardComboBoxFSTab"), ComboBox).SelectedIndex = 10
+        CType(GetMember(form, "PreSplitCheckFSTab"), CheckBox).Checked = True
+        Click(form, "ForcedRuleStratBoxFSTab_Click")
+        CType(GetMember(form, "StrategyComboBoxFSTab"), ComboBox).SelectedItem = strat
+    End Sub
+
     <Fact>
     Public Sub ForcedRuleAddedAndRecalculatedLowersForcedEV()
         Using form As BJCAResultsForm = ComputeFromMainWindow()
             Dim before As Double = form.Results.Forced.GameEVs.NetGameEV
             ' The rule editor: hard 16 against a ten by total, stand.
-            CType(GetMember(form, "ForcedRuleNameBoxFSTab"), TextBox).Text = "H16 v T stand"
-            CType(GetMember(form, "HandTotalSizeCheckFSTab"), CheckBox).Checked = True
-            CType(GetMember(form, "HandTotalComboBoxFSTab"), ComboBox).SelectedIndex = 16 - 3
-            CType(GetMember(form, "UpcardComboBoxFSTab"), ComboBox).SelectedIndex = 10
-            CType(GetMember(form, "PreSplitCheckFSTab"), CheckBox).Checked = True
-            Click(form, "ForcedRuleStratBoxFSTab_Click")
-            CType(GetMember(form, "StrategyComboBoxFSTab"), ComboBox).SelectedItem = "S"
+            EditRule(form, "H16 v T stand", 16, "S")
             Click(form, "AddForcedRuleButtonFSTab_Click")
             Dim list As CheckedListBox = CType(GetMember(form, "ForcedRulesCheckListBoxFSTab"), CheckedListBox)
             Assert.Equal(1, list.Items.Count)
@@ -124,6 +133,102 @@ Public Class ResultsForcedTests
     End Sub
 
     <Fact>
+    Public Sub ForcedRulesListAddsUpdatesMovesUnchecksAndDeletes()
+        Using form As BJCAResultsForm = ComputeFromMainWindow(False)
+            Dim list As CheckedListBox = CType(GetMember(form, "ForcedRulesCheckListBoxFSTab"), CheckedListBox)
+            Dim rules As BJCAForcedRulesListClass = form.FormRules.ForcedStrat.ForcedRulesList
+            EditRule(form, "H16 v T", 16, "S")
+            Click(form, "AddForcedRuleButtonFSTab_Click")
+            EditRule(form, "H15 v T", 15, "S")
+            Click(form, "AddForcedRuleButtonFSTab_Click")
+            Assert.Equal(2, rules.NumRules)
+            ' Same name, now hit: the stored rule changes.
+            EditRule(form, "H16 v T", 16, "H")
+            Click(form, "UpdateForcedRuleButtonFSTab_Click")
+            Assert.Equal("H", form.Results.C.StratShortText(rules.L(0).Strat))
+            ' The checked second rule moves up, then down: the stored list and check mark follow.
+            list.SetItemChecked(1, True)
+            list.SelectedIndex = 1
+            Click(form, "MoveForcedRulesUpButtonFSTab_Click")
+            Assert.Equal("H15 v T", list.Items(0))
+            Assert.Equal("H15 v T", rules.L(0).Name)
+            Assert.True(list.GetItemChecked(0))
+            Click(form, "MoveForcedRulesDownButtonFSTab_Click")
+            Assert.Equal("H15 v T", rules.L(1).Name)
+            Assert.True(list.GetItemChecked(1))
+            list.SetItemChecked(0, True)
+            Click(form, "UncheckAllForcedRulesButtonFSTab_Click")
+            Assert.Equal(0, list.CheckedItems.Count)
+            ' Deleting the first, answering yes.
+            list.SelectedIndex = 0
+            ExcelExportTests.Answering(DialogResult.Yes, Sub() Click(form, "DeleteForcedRuleButtonFSTab_Click"))
+            Assert.Equal(1, rules.NumRules)
+            Assert.Equal("H15 v T", rules.L(0).Name)
+            Assert.Equal(New Object() {"H15 v T"}, list.Items.Cast(Of Object)().ToArray())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub HandCompositionAndTotalChoicesStayOppositeAndEnableTheirBoxes()
+        Using form As BJCAResultsForm = ComputeFromMainWindow(False)
+            Dim byComp As CheckBox = CType(GetMember(form, "HandCompCheckFSTab"), CheckBox)
+            Dim byTotal As CheckBox = CType(GetMember(form, "HandTotalSizeCheckFSTab"), CheckBox)
+            Dim totalBox As ComboBox = CType(GetMember(form, "HandTotalComboBoxFSTab"), ComboBox)
+            Dim aceBox As TextBox = CType(CType(GetMember(form, "ForcedRulesHandArray"), Array).GetValue(0), TextBox)
+            byTotal.Checked = True
+            byComp.Checked = True
+            Assert.False(byTotal.Checked)
+            Assert.False(totalBox.Enabled)
+            Assert.True(aceBox.Enabled)
+            byTotal.Checked = True
+            Assert.False(byComp.Checked)
+            Assert.True(totalBox.Enabled)
+            Assert.False(aceBox.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ForcedTableRowLabelSetsTheWholeRow()
+        Using form As BJCAResultsForm = ComputeFromMainWindow(False)
+            Dim label As Object = CType(GetMember(form, "HardTDForcedTableLabelArray"), Array).GetValue(16 - 5)
+            Click(form, "HardTDForcedTableLabelArrayHandler_Click", label)
+            CType(GetMember(form, "HardTDLabelComboboxFSTab"), ComboBox).SelectedItem = "S"
+            For col As Integer = 0 To 9
+                Assert.Equal("S", Cell(form, "HardTDForcedTableArray", 16 - 5, col).Text)
+                Assert.Equal(1, CInt(Cell(form, "HardTDForcedTableArray", 16 - 5, col).Index))
+            Next
+            Assert.Equal("--", Cell(form, "HardTDForcedTableArray", 15 - 5, 9).Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NCardExceptionsAddOneAndAllAsForcedRules()
+        Using form As BJCAResultsForm = ComputeFromMainWindow()
+            Dim list As ListBox = CType(GetMember(form, "HandListBoxNCETab"), ListBox)
+            Dim shown As Array = CType(GetMember(form, "CurrentNCEList"), Array)
+            Dim rules As BJCAForcedRulesListClass = form.FormRules.ForcedStrat.ForcedRulesList
+            Assert.True(list.Items.Count > 1)
+            list.SelectedIndex = 0
+            Click(form, "ExForcedButtonNCETab_Click")
+            Dim ex As Object = form.Results.NCardExceptionsList.L(CInt(shown.GetValue(0)))
+            Assert.Equal(1, rules.NumRules)
+            Assert.Equal(ex.ExceptionName, rules.L(0).Name)
+            Assert.Equal(ex.Strat, rules.L(0).Strat)
+            Assert.Equal(ex.Total, rules.L(0).Hand.Total)
+            Assert.Equal(ex.NCards, rules.L(0).Hand.NumCards)
+            Assert.Equal(ex.Upcard, rules.L(0).Upcard)
+            ' All of them: one rule per listed name, the first not repeated.
+            Click(form, "ExAllForcedButtonNCETab_Click")
+            Dim names As New List(Of String)
+            For i As Integer = 0 To list.Items.Count - 1
+                names.Add(form.Results.NCardExceptionsList.L(CInt(shown.GetValue(i))).ExceptionName)
+            Next
+            Assert.Equal(names.Distinct().Count(), rules.NumRules)
+            Assert.Equal(rules.NumRules, CType(GetMember(form, "ForcedRulesCheckListBoxFSTab"), CheckedListBox).Items.Count)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ExceptionsListFillsAndShowsBothPlays()
         Using form As BJCAResultsForm = ComputeFromMainWindow()
             Dim list As ListBox = CType(GetMember(form, "HandListBoxETab"), ListBox)
@@ -134,12 +239,20 @@ Public Class ResultsForcedTests
             Dim exPlay As String = CType(GetMember(form, "ExStratETab"), TextBox).Text
             Assert.NotEqual("", basePlay)
             Assert.NotEqual(basePlay, exPlay)
+            ' Added as a forced rule: that hand's exception play against that upcard.
+            Click(form, "ExForcedButtonETab_Click")
+            Dim ex As Object = form.Results.ExceptionsList.L(CInt(CType(GetMember(form, "CurrentEList"), Array).GetValue(0)))
+            Dim rule As BJCAForcedRulesClass = form.FormRules.ForcedStrat.ForcedRulesList.L(0)
+            Assert.Equal(1, CType(GetMember(form, "ForcedRulesCheckListBoxFSTab"), CheckedListBox).Items.Count)
+            Assert.Equal(exPlay, form.Results.C.StratShortText(rule.Strat))
+            Assert.Equal(ex.Upcard, rule.Upcard)
+            Assert.True(rule.Hand.SameAs(form.Results.PlayerHands(ex.Index).Hand))
         End Using
     End Sub
 
     <Fact>
     Public Sub EORRemovingAFiveHelpsAndATenHurts()
-        Using form As BJCAResultsForm = ComputeFromMainWindow(False)
+        Using form As BJCAResultsForm = ComputeFromMainWindow(True, False)
             Click(form, "ComputeEORButtonEORTab_Click")
             Dim eors As Array = CType(GetMember(form, "EORs"), Array)
             Dim full As Double = CType(eors.GetValue(0), BJCAEORsClass).CDNetGameEV
@@ -151,6 +264,20 @@ Public Class ResultsForcedTests
             ' The by-hand page lists hands for the removed card.
             CType(GetMember(form, "CardRemovedComboBoxEORTab"), ComboBox).SelectedIndex = 4
             Assert.True(CType(GetMember(form, "HandListBoxEORTab"), ListBox).Items.Count > 0)
+            ' The by-total page: TD, a ten up, a five removed; soft totals, then hard.
+            CType(GetMember(form, "ResultsFormTabControl"), TabControl).SelectedTab = CType(GetMember(form, "EORTab"), TabPage)
+            CType(GetMember(form, "EORTabControlEORTab"), TabControl).SelectedTab = CType(GetMember(form, "TotalTabEORTab"), TabPage)
+            CType(GetMember(form, "TDButtonEORTab"), RadioButton).Checked = True
+            CType(GetMember(form, "UCTotalComboBoxEORTab"), ComboBox).SelectedIndex = 10 - 1
+            CType(GetMember(form, "CardRemovedTotalComboBoxEORTab"), ComboBox).SelectedIndex = 5 - 1
+            CType(GetMember(form, "SoftButtonEORTab"), RadioButton).Checked = True
+            Dim stand16 As BJCAShared.IndexedTextBox = Cell(form, "EORHardTotalArray", 16 - 4, 4)
+            Assert.False(stand16.Visible)
+            Assert.True(Cell(form, "EORSoftTotalArray", 18 - 12, 4).Visible)
+            CType(GetMember(form, "HardButtonEORTab"), RadioButton).Checked = True
+            Assert.True(stand16.Visible)
+            Assert.Equal(CStr(Math.Round(CType(eors.GetValue(5), BJCAEORsClass).TDStratTD(16, 1).StratStandEV(10), 3)), stand16.Text)
+            Assert.Equal(CStr(Math.Round(form.Results.TD.StratTD(16, 1).StratStandEV(10), 3)), Cell(form, "EORHardTotalArray", 16 - 4, 3).Text)
         End Using
     End Sub
 

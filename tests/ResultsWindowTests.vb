@@ -1,4 +1,4 @@
-' Tests of the results window's summary, rules, strategy, suited, hand analyzer, hand-size and double analysis tabs, opened by the main window's Calculate Now.
+' Tests of the results window's summary, rules, strategy, suited, hand analyzer, hand-size and double analysis tabs and the colour table, opened by the main window's Calculate Now.
 Imports System.ComponentModel
 Imports System.Linq
 Imports System.Reflection
@@ -278,6 +278,41 @@ Public Class ResultsWindowTests
             ' Drawing a ten to 2,9 against a 6.
             Assert.Equal(CStr(Math.Round(form.Results.CardProb(10, 6), 13)), Cell(form, "DoubleAnalysisArray", 1, 9).Text)
             Assert.Equal(full, form.Results.CurrentShoe.Cards)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub HandAnalyzerRefusesAnInvalidTypedHand()
+        Using form As BJCAResultsForm = ComputeFromMainWindow()
+            Dim list As ListBox = CType(GetMember(form, "HandListBoxHATab"), ListBox)
+            Dim all As Integer = list.Items.Count
+            Box(form, "HandBoxHATab").Text = "97"
+            Run(form, "HandBoxHATab_Validating", Nothing, New CancelEventArgs())
+            Assert.True(list.Items.Count < all)
+            ' Not a card, then a busted hand: each is refused, emptied, and the list is whole again.
+            For Each typed As String In New String() {"9X", "T95"}
+                Box(form, "HandBoxHATab").Text = typed
+                Dim e As New CancelEventArgs()
+                ExcelExportTests.Answering(DialogResult.OK, Sub() Run(form, "HandBoxHATab_Validating", Nothing, e))
+                Assert.True(e.Cancel)
+                Assert.Equal("", Box(form, "HandBoxHATab").Text)
+                Assert.Equal(all, list.Items.Count)
+            Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub StrategyCellsTakeTheirColoursFromTheColourTable()
+        Using form As BJCAResultsForm = ComputeFromMainWindow()
+            ' 2,3 against a ten hits.
+            Dim hit As Integer = CInt(Cell(form, "HardCDStratTableArray", 0, 9).Index)
+            Dim colours As Array = CType(GetMember(form, "StratColorBoxArray"), Array)
+            Assert.Equal(form.FormRules.ColorTable.C(hit), CType(colours.GetValue(hit), TextBox).BackColor)
+            Assert.Equal(form.FormRules.ColorTable.C(hit), Cell(form, "HardCDStratTableArray", 0, 9).BackColor)
+            ' A new colour for the play, then the tables redrawn by choosing CD.
+            form.FormRules.ColorTable.C(hit) = Color.Purple
+            CType(GetMember(form, "CDButtonCDHardTab"), RadioButton).Checked = True
+            Assert.Equal(Color.Purple, Cell(form, "HardCDStratTableArray", 0, 9).BackColor)
         End Using
     End Sub
 
