@@ -402,6 +402,26 @@ Partial Public Class BJCA
         Next
     End Sub
 
+    ''' <summary>
+    ''' For an infinite deck, makes OriginalShoe and CurrentShoe scale times shoe, the rules' shoe
+    ''' (scale 1 gives it back). The split steps test split hands against these counts, so they run
+    ''' on a shoe that no split hand can empty; an infinite deck's draw chances read only the
+    ''' proportions. Both shoes must be full.
+    ''' </summary>
+    Private Sub ScaleInfiniteShoe(ByVal shoe As BJCAShoeClass, ByVal scale As Integer)
+        Dim c, s As Integer
+        If Not InfiniteDeck Then Return
+        OriginalShoe.Reset(shoe)
+        For c = 1 To 10
+            OriginalShoe.Cards(c) *= scale
+            For s = 0 To 3
+                OriginalShoe.Suits(c, s) *= scale
+            Next
+        Next
+        OriginalShoe.CardsLeft *= scale
+        CurrentShoe.Reset(OriginalShoe)
+    End Sub
+
 #End Region
 
 #Region " Hand utilities "

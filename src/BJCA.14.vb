@@ -22,8 +22,10 @@ Partial Public Class BJCA
         ComputeOptInitialStrat()
         ComputeOptHit()
         If SPL > 0 Then
+            ScaleInfiniteShoe(newRules.Shoe, 1000000)
             InitializeSplits()
             ComputeOptSplit()
+            ScaleInfiniteShoe(newRules.Shoe, 1)
         End If
         EnumSuitedBonusHandList()
         EnumSuitedHandList()

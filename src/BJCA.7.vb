@@ -71,8 +71,10 @@ Partial Public Class BJCA
 
 
                         ' The CD strategy with CDPN or CDP reuses the StratEV already stored for
-                        ' this hand and leaves the shoe alone.
-                        If cStrat.Name = "CD" And (CDPN Or CDP) Then
+                        ' this hand and leaves the shoe alone, except against a peek-less ace or
+                        ' ten under BBO, OBBO or AOBBO: the resolution values there come only
+                        ' from the pass below, which plays the hand's own code after the split.
+                        If cStrat.Name = "CD" And (CDPN Or CDP) And Not ((BBO Or OBBO Or AOBBO) AndAlso (upcard = 1 And Not (CheckAce) Or upcard = 10 And Not (CheckTen))) Then
                             cStrat.SplitStateEVs(paircard, upcard).EVCards(SplitCalcHands(CardCalc), CardCount) = cStrat.HandEVs(PHand).SplitData(PlayerHands(PHand).PairIndex(paircard), SplitCalcHands(CardCalc)).StratEV(upcard)
                         Else
 

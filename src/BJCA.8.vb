@@ -64,8 +64,10 @@ Partial Public Class BJCA
                                                 TRO = 9
                                             Case 4              'RDBS -> RDBS2
                                                 TRO = 10
-                                            Case 5, 6            'RTSS -> RTSS2, RTSS3
-                                                TRO = 11
+                                            Case 5               'RTSS -> RTSS2 (hit without SAS)
+                                                If SAS Then TRO = 11 Else TRO = 10
+                                            Case 6               'RTSS3 (stand without SAS)
+                                                If SAS Then TRO = 11 Else TRO = 8
                                             Case Else
                                                 TRO = TD.StratTD(pch, pindex).Strat(u)
                                         End Select
@@ -158,8 +160,10 @@ Partial Public Class BJCA
                                                     TRO = 9
                                                 Case 4              'RDBS -> RDBS2
                                                     TRO = 10
-                                                Case 5, 6            'RTSS -> RTSS2, RTSS3
-                                                    TRO = 11
+                                                Case 5               'RTSS -> RTSS2 (hit without SAS)
+                                                    If SAS Then TRO = 11 Else TRO = 10
+                                                Case 6               'RTSS3 (stand without SAS)
+                                                    If SAS Then TRO = 11 Else TRO = 8
                                                 Case Else
                                                     TRO = Forced.StratTD(pch, pindex).Strat(u)
                                             End Select

@@ -52,8 +52,9 @@ Partial Public Class BJCA
                   ' Have TD and CD hand, look for exceptions.  Check for 2 card standing hands - these are used in splits
                   TDStrat = 0
                   ' For two-card hands whose total-based hand code is 7 to 11, the table strategy
-                  ' is lifted into the split codes (1 to 8, 2 or 3 to 9, 4 to 10, 5 or 6 to 11) so
-                  ' it can be compared with Opt's code on the same footing.
+                  ' is lifted into the split codes (1 to 8, 2 or 3 to 9, 4 to 10, 5 or 6 to 11, or
+                  ' without SAS 5 to 10 and 6 to 8) so it can be compared with Opt's code on the
+                  ' same footing.
                   If PlayerHands(i).Hand.NumCards = 2 And (TD.HandEVs(i).EVs.Strat(DC) = 7 Or TD.HandEVs(i).EVs.Strat(DC) = 8 Or TD.HandEVs(i).EVs.Strat(DC) = 10 Or TD.HandEVs(i).EVs.Strat(DC) = 9 Or TD.HandEVs(i).EVs.Strat(DC) = 11) Then
                     Select Case TD.StratTD(PT, SC).Strat(DC)
                       Case 1
@@ -62,8 +63,10 @@ Partial Public Class BJCA
                         TDStrat = 9
                       Case 4
                         TDStrat = 10
-                      Case 5, 6
-                        TDStrat = 11
+                      Case 5
+                        If SAS Then TDStrat = 11 Else TDStrat = 10
+                      Case 6
+                        If SAS Then TDStrat = 11 Else TDStrat = 8
                       Case Else
                         TDStrat = TD.StratTD(PT, SC).Strat(DC)
                     End Select

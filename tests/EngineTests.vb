@@ -60,6 +60,42 @@ Public Class EngineTests
         Assert.InRange(OptGameEV(rules), -0.004849 - Tolerance, -0.004849 + Tolerance)
     End Sub
 
+    ' Composition does not matter on an infinite deck, so composition-dependent post-split play
+    ' (CDP) must give the optimal game EV, which TD (played without CDP) also reaches.
+    <Fact>
+    Public Sub PostSplitCompositionPlayChangesNothingOnInfiniteDeck()
+        Dim results As New BJCA
+        Dim rules As BJCARulesClass = InfiniteRules()
+        rules.CDP = True
+        results.TD.ComputeStrat = True
+        results.ComputeAll(rules)
+        Assert.Equal(results.TD.GameEVs.NetGameEV, results.Opt.GameEVs.NetGameEV, 10)
+    End Sub
+
+    ' With no peek and only the original bet lost to a dealer blackjack (OBBO), the game is worth
+    ' what it is with the peek; CDP's split EVs against an ace or ten must carry the bets returned.
+    <Fact>
+    Public Sub NoPeekOriginalBetsOnlyWithPostSplitCompositionPlay()
+        Dim rules As BJCARulesClass = InfiniteRules()
+        rules.CheckAce = False
+        rules.CheckTen = False
+        rules.OBBO = True
+        rules.CDP = True
+        Assert.InRange(OptGameEV(rules), -0.005704 - Tolerance, -0.005704 + Tolerance)
+    End Sub
+
+    ' Without surrender after a split, a pair TD splits where its total surrenders is played
+    ' like Opt's split (hit after the split), so an infinite deck gives no exception.
+    <Fact>
+    Public Sub LateSurrenderWithoutSurrenderAfterSplitGivesNoExceptions()
+        Dim results As New BJCA
+        Dim rules As BJCARulesClass = InfiniteRules()
+        rules.SurrType = "Late"
+        results.TD.ComputeStrat = True
+        results.ComputeAll(rules)
+        Assert.Equal(0, results.ExceptionsList.NumExceptions)
+    End Sub
+
     <Fact>
     Public Sub BlackjackPaysSixToFive()
         Dim rules As BJCARulesClass = InfiniteRules()
