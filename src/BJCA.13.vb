@@ -242,11 +242,7 @@ Partial Public Class BJCA
         ReDim SuitedBonusHands(0)
         ReDim SuitedHandsList(0)
 
-        If Me.C Is Nothing Then Me.C = New BJCAGlobalsClass
         If ColorTable Is Nothing Then ColorTable = New BJCAColorTableClass
-        If DealerProbs Is Nothing Then DealerProbs = New BJCADealerProbsDictionary
-        If ForcedRulesList Is Nothing Then ForcedRulesList = New BJCAForcedRulesListClass
-        If ForcedTableRulesList Is Nothing Then ForcedTableRulesList = New BJCAForcedRulesListClass
         ExceptionsList = New BJCAExceptionListClass
         NCardExceptionsList = New BJCANCardExceptionListClass
     End Sub

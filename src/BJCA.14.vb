@@ -2,34 +2,13 @@
 Partial Public Class BJCA
 
     ''' <summary>
-    ''' Runs the whole analysis of a rule set: the optimal (CD) strategy in the steps of BJCART and
-    ''' its game EVs, then the TD, TC and Forced strategies whose ComputeStrat is set with their
+    ''' Runs the whole analysis of a rule set: the optimal (CD) strategy through BJCART and its
+    ''' game EVs, then the TD, TC and Forced strategies whose ComputeStrat is set with their
     ''' game EVs, and last the exception passes.
     ''' </summary>
     Public Sub ComputeAll(ByVal newRules As BJCARulesClass, Optional ByRef dpDict As BJCADealerProbsDictionary = Nothing)
-        GetRules(newRules)
-        Initialize(newRules)
-        If Not dpDict Is Nothing Then
-            DealerProbs = dpDict
-        End If
-        ApplyRulesStrat(newRules, False)
-        ComputeHandProbsPreSplit()
-        ComputeStand()
-        ComputeBlackjack()
-        ComputeSurrender()
-        ComputeDouble()
-        ApplyBonusRulesPreSuited()
-        ComputeOptInitialStrat()
-        ComputeOptHit()
-        If SPL > 0 Then
-            ScaleInfiniteShoe(newRules.Shoe, 1000000)
-            InitializeSplits()
-            ComputeOptSplit()
-            ScaleInfiniteShoe(newRules.Shoe, 1)
-        End If
-        EnumSuitedBonusHandList()
-        EnumSuitedHandList()
-        ComputeSuitedHandNetEVs(Opt)
+        ' BJCART computes the optimal strategy; its result for one hand is not needed here.
+        BJCART(New BJCAHandClass, 1, False, 0, newRules, dpDict)
         ComputeGameEVsStrat(Opt)
         If TD.ComputeStrat Then
             ComputeStrategy(TD)
@@ -142,9 +121,6 @@ Partial Public Class BJCA
 
         tdCode = 0
         If cStrat.Name <> "CD" Then
-            If cStrat.StratTD(total, soft) Is Nothing Then
-                cStrat.StratTD(total, soft) = New BJCATDStratClass
-            End If
             ' The first pass weighs the hands the strategy reaches (HandUsed, Multiplier), leaving
             ' out blackjacks and split pairs. If none is reached, the second weighs every hand.
             sumW = 0

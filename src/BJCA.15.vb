@@ -674,7 +674,6 @@ Partial Public Class BJCA
         For total = 5 To 21
             For soft = 0 To 1
                 If soft = 1 Or total > 12 Then
-                    If Forced.StratTD(total, soft) Is Nothing Then Forced.StratTD(total, soft) = New BJCATDStratClass
                     For u = 1 To 10
                         Forced.StratTD(total, soft).NCardStrat(u) = 0
                         Forced.StratTD(total, soft).NCardDeviation(u) = ""

@@ -18,7 +18,7 @@ Partial Public Class BJCAMainForm
     ''' </summary>
     Private Sub GetFormRules()
 
-        Dim card, suit, decks, index As Integer
+        Dim card, decks, index As Integer
 
         With FormRules
 
@@ -40,21 +40,7 @@ Partial Public Class BJCAMainForm
                     .DeckType = CStr(.NumDecks)
                     decks = .NumDecks
                 End If
-                ' Each suit holds one card of each rank per deck and four tens, three in a
-                ' Spanish deck.
-                For card = 1 To 10
-                    For suit = 0 To 3
-                        If card < 10 Then
-                            .Shoe.Suits(card, suit) = decks
-                        ElseIf .SpanishDecks Then
-                            .Shoe.Suits(card, suit) = 3 * decks
-                        Else
-                            .Shoe.Suits(card, suit) = 4 * decks
-                        End If
-                        .Shoe.Cards(card) += .Shoe.Suits(card, suit)
-                    Next
-                    .Shoe.CardsLeft += .Shoe.Cards(card)
-                Next
+                .Shoe.AddDecks(decks, .SpanishDecks)
             End If
 
             ' Dealer and blackjack
@@ -386,9 +372,8 @@ Partial Public Class BJCAMainForm
 #Region " Built-in defaults "
 
     Private Sub RestoreDefaultBonusRules()
-        FormRules.BonusRulesList = New BJCABonusRulesListClass
+        DeleteAllBonusRules()
         FormRules.FileNames.BonusRulesFileName = "Default"
-        LoadFormBonusRulesList(FormRules.BonusRulesList, False)
     End Sub
 
     Private Sub RestoreDefaultForcedRules()
@@ -431,21 +416,15 @@ Partial Public Class BJCAMainForm
     End Sub
 
     ''' <summary>
-    ''' The built-in rule set: a new FormRules with the forced tables applying before and after
-    ''' a split, and the default bonus rules, forced rules, colours, double table, forced shoe and
-    ''' forced tables.
+    ''' The built-in rule set: a new FormRules, whose forced shoe starts as its own one-deck shoe,
+    ''' with the forced tables applying before and after a split.
     ''' </summary>
     Private Sub RestoreDefaultRules()
         FormRules = New BJCAFormRulesClass
+        FormRules.ForcedShoe.Reset(FormRules.Shoe)
         FormRules.ForcedStrat.ForcedTablePreSplit = True
         FormRules.ForcedStrat.ForcedTablePostSplit = True
         LoadFormRules()
-        RestoreDefaultBonusRules()
-        RestoreDefaultForcedRules()
-        RestoreDefaultColorTable()
-        RestoreDefaultDoubleTable()
-        RestoreDefaultForcedShoe()
-        RestoreDefaultForcedTables()
     End Sub
 
     ''' <summary>
@@ -552,6 +531,19 @@ Partial Public Class BJCAMainForm
     End Sub
 
     ''' <summary>
+    ''' Reads the tabs into FormRules for a computation. False, after a message, when a box holds an
+    ''' invalid entry or the engine cannot take the shoe.
+    ''' </summary>
+    Private Function GetFormRulesToCompute() As Boolean
+        Dim problem As String
+        If Not Validate() Then Return False
+        GetFormRules()
+        problem = ShoeProblem()
+        If problem <> "" Then MsgBox(problem)
+        Return problem = ""
+    End Function
+
+    ''' <summary>
     ''' The reason the engine cannot take FormRules.Shoe, or "" when it can: a shoe with no cards,
     ''' or suits that do not add up to the cards of their rank.
     ''' </summary>
@@ -574,12 +566,7 @@ Partial Public Class BJCAMainForm
         Dim Results As New BJCA
         Dim ResultsForm As BJCAResultsForm
 
-        If Not Validate() Then Exit Sub
-        GetFormRules()
-        If ShoeProblem() <> "" Then
-            MsgBox(ShoeProblem())
-            Exit Sub
-        End If
+        If Not GetFormRulesToCompute() Then Exit Sub
 
         Cursor = Cursors.WaitCursor
         Results.TD.ComputeStrat = ComputeTDMenuItem.Checked
@@ -609,10 +596,10 @@ Partial Public Class BJCAMainForm
     End Sub
 
     ''' <summary>
-    ''' Real-time analysis of one hand against one upcard on the form's rules, through BJCART as
-    ''' the engine gives it. With SPL1 Estimate checked the splits are estimated with one split.
-    ''' Gives Nothing for a hand (two or more cards, at most 21) or upcard (one card) that is not
-    ''' valid, or that the shoe cannot deal.
+    ''' Real-time analysis of one hand against one upcard on FormRules as last read from the tabs,
+    ''' through BJCART as the engine gives it. With SPL1 Estimate checked the splits are estimated
+    ''' with one split. Gives Nothing for a hand (two or more cards, at most 21) or upcard (one
+    ''' card) that is not valid, or that the shoe cannot deal.
     ''' </summary>
     Private Function ComputeRT(ByVal handText As String, ByVal upcardText As String) As String
 
@@ -629,7 +616,6 @@ Partial Public Class BJCAMainForm
             If upHand.Cards(card) = 1 Then upcard = card
         Next
 
-        GetFormRules()
         If Not FormRules.InfiniteDeck Or FormRules.ForcedShoeOn Then
             For card = 1 To 10
                 If hand.Cards(card) + upHand.Cards(card) > FormRules.Shoe.Cards(card) Then Return Nothing
@@ -665,12 +651,7 @@ Partial Public Class BJCAMainForm
 
         Dim handText, upcardText, text As String
 
-        If Not Validate() Then Exit Sub
-        GetFormRules()
-        If ShoeProblem() <> "" Then
-            MsgBox(ShoeProblem())
-            Exit Sub
-        End If
+        If Not GetFormRulesToCompute() Then Exit Sub
 
         handText = InputBox("Player hand (A, 2-9, T), e.g. T6:", "Realtime")
         If handText = "" Then Exit Sub

@@ -34,13 +34,8 @@ Partial Public Class BJCAResultsForm
             Label.TextAlign = ContentAlignment.TopCenter
             Label.Size = New System.Drawing.Size(28, 20)
             Label.Location = New System.Drawing.Point(X + (Card - 2) * StepX, Y)
-            If Card = 10 Then
-                Label.Text = "T"
-            ElseIf Card = 11 Then
-                Label.Text = "A"
-            Else
-                Label.Text = CStr(Card)
-            End If
+            ' Card 11 is the ace.
+            Label.Text = CardTextResults2(If(Card = 11, 1, Card))
             Label.Index = Card - 2
             Container.Controls.Add(Label)
         Next Card
@@ -83,11 +78,7 @@ Partial Public Class BJCAResultsForm
 
         If AceFirst Then Labels = SetStringSize("A", CellSize, CellSize, StringAlignment.Center)
         For Card = 2 To 10
-            If Card = 10 Then
-                Labels = Labels & SetStringSize("T", CellSize, CellSize, StringAlignment.Center)
-            Else
-                Labels = Labels & SetStringSize(CStr(Card), CellSize, CellSize, StringAlignment.Center)
-            End If
+            Labels = Labels & SetStringSize(CardTextResults2(Card), CellSize, CellSize, StringAlignment.Center)
         Next Card
         If Not AceFirst Then Labels = Labels & SetStringSize("A", CellSize, CellSize, StringAlignment.Center)
 

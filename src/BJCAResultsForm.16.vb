@@ -171,10 +171,6 @@ Partial Public Class BJCAResultsForm
         End Get
     End Property
 
-    Private Function StratShortText(ByVal strat As Integer) As String
-        Return Constants.StratShortText(strat)
-    End Function
-
     ''' <summary>
     ''' The hand of a rule is given either by composition or by total and number of cards; the two
     ''' boxes stay opposite and each mode enables only its own controls, as LoadFormForcedRule does.
@@ -453,12 +449,11 @@ Partial Public Class BJCAResultsForm
         If EORs(0) Is Nothing Then Exit Sub
         For col = 0 To 10
             If Not EORs(col) Is Nothing Then
-                EORs(col).ForcedNetGameEVEOR = EORs(col).ForcedNetGameEV - EORs(0).ForcedNetGameEV
                 FillNumberTextBox(EOREVsArray(0, col), EORs(col).CDNetGameEV, 2, True, True, False)
                 FillNumberTextBox(EOREVsArray(1, col), EORs(col).ForcedNetGameEV, 2, True, Results.Forced.ComputeStrat, False)
                 FillNumberTextBox(EOREVsArray(2, col), EORs(col).TDNetGameEV, 2, True, Results.TD.ComputeStrat, False)
                 FillNumberTextBox(EORNetEVsArray(0, col), EORs(col).CDNetGameEV - EORs(0).CDNetGameEV, 3, True, True, False)
-                FillNumberTextBox(EORNetEVsArray(1, col), EORs(col).ForcedNetGameEVEOR, 3, True, Results.Forced.ComputeStrat, False)
+                FillNumberTextBox(EORNetEVsArray(1, col), EORs(col).ForcedNetGameEV - EORs(0).ForcedNetGameEV, 3, True, Results.Forced.ComputeStrat, False)
                 FillNumberTextBox(EORNetEVsArray(2, col), EORs(col).TDNetGameEV - EORs(0).TDNetGameEV, 3, True, Results.TD.ComputeStrat, False)
             End If
         Next

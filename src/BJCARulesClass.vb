@@ -76,13 +76,7 @@
         DeckType = "1"
         NumDecks = 1
         Shoe = New BJCAShoeClass
-        For card = 1 To 10
-            For suit As Integer = 0 To 3
-                If card = 10 Then Shoe.Suits(card, suit) = 4 Else Shoe.Suits(card, suit) = 1
-                Shoe.Cards(card) += Shoe.Suits(card, suit)
-            Next
-            Shoe.CardsLeft += Shoe.Cards(card)
-        Next
+        Shoe.AddDecks(1, False)
 
         StandOnSoft = 17
         CheckAce = True

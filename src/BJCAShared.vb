@@ -40,12 +40,7 @@ Public Module BJCAShared
 
         Public Index As Integer
         Public Index2 As Integer
-        Public Hand As BJCAHandClass
-
-        Public Sub New()
-            MyBase.New()
-            Hand = New BJCAHandClass
-        End Sub
+        Public Hand As New BJCAHandClass
 
     End Class
 

@@ -52,6 +52,28 @@
     End Sub
 
     ''' <summary>
+    ''' Adds decks full decks: each suit holds one card of each rank per deck and four tens, three
+    ''' in a Spanish deck.
+    ''' </summary>
+    Public Sub AddDecks(ByVal decks As Integer, ByVal spanish As Boolean)
+        Dim perSuit As Integer
+        For card As Integer = 1 To 10
+            If card < 10 Then
+                perSuit = decks
+            ElseIf spanish Then
+                perSuit = 3 * decks
+            Else
+                perSuit = 4 * decks
+            End If
+            For suit As Integer = 0 To 3
+                Suits(card, suit) += perSuit
+            Next
+            Cards(card) += 4 * perSuit
+            CardsLeft += 4 * perSuit
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Makes this shoe a copy of shoe, its dealt hand included.
     ''' </summary>
     Public Sub Reset(ByVal shoe As BJCAShoeClass)

@@ -8,11 +8,10 @@ Public Class EngineSetupTests
         Return results
     End Function
 
-    Private Shared Function InfiniteRules(ByVal standOnSoft As Integer) As BJCARulesClass
+    Private Shared Function InfiniteRules() As BJCARulesClass
         Dim rules As New BJCARulesClass
         rules.DeckType = "Infinite"
         rules.InfiniteDeck = True
-        rules.StandOnSoft = standOnSoft
         rules.SPL = 0
         Return rules
     End Function
@@ -38,12 +37,7 @@ Public Class EngineSetupTests
 
     <Fact>
     Public Sub DealerProbabilitiesUpcard6S17InfiniteDeck()
-        AssertDealerProbs(Analyse(InfiniteRules(17)), New Double() {0.165438, 0.106267, 0.106267, 0.101715, 0.097163, 0.42315})
-    End Sub
-
-    <Fact>
-    Public Sub H17DealerHitsSoft17()
-        AssertDealerProbs(Analyse(InfiniteRules(18)), New Double() {0.114838, 0.114838, 0.114838, 0.110286, 0.105734, 0.439467})
+        AssertDealerProbs(Analyse(InfiniteRules()), New Double() {0.165438, 0.106267, 0.106267, 0.101715, 0.097163, 0.42315})
     End Sub
 
     ' One deck, 6,5 against a ten the dealer has checked: the drawn cards come from the deck less

@@ -1,20 +1,10 @@
 ' Tests of the export to Excel: the summary tab's button, through the Excel stand-in's text files.
 Imports System.Globalization
 Imports System.IO
-Imports System.Reflection
 
 Public Class ExcelExportTests
 
-    Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
-
     Private Shared ReadOnly SheetNames() As String = {"Strategy Table", "Strategy EVs", "Split EVs", "Summary", "Exceptions", "Rules", "Special Rules"}
-
-    Private Shared Function GetMember(ByVal target As Object, ByVal name As String) As Object
-        Dim field As FieldInfo = target.GetType().GetField(name, Flags)
-        If field IsNot Nothing Then Return field.GetValue(target)
-        ' WithEvents fields are properties.
-        Return target.GetType().GetProperty(name, Flags).GetValue(target, Nothing)
-    End Function
 
     ''' <summary>
     ''' Sets the main window to an infinite deck and clicks Calculate Now. Returns the results
@@ -23,8 +13,7 @@ Public Class ExcelExportTests
     Private Shared Function ComputeFromMainWindow() As BJCAResultsForm
         Dim main As New BJCAMainForm
         CType(GetMember(main, "InfiniteDecksButtonMTab"), RadioButton).Checked = True
-        CType(GetMember(main, "CalcNowMenuItem"), MenuItem).PerformClick()
-        Dim form As BJCAResultsForm = CType(Application.OpenForms(Application.OpenForms.Count - 1), BJCAResultsForm)
+        Dim form As BJCAResultsForm = CalculateNow(main)
         Assert.Equal(Path.Combine(Application.StartupPath, "BJCA.xls"), form.Results.ExcelFilePath)
         Dim folder As String = Path.Combine(Path.GetTempPath(), "ExcelExportTests-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(folder)
@@ -37,29 +26,7 @@ Public Class ExcelExportTests
     ''' the message box with answer.
     ''' </summary>
     Private Shared Sub ClickExcelButton(ByVal form As BJCAResultsForm, ByVal answer As DialogResult)
-        Answering(answer, Sub() form.GetType().GetMethod("PrintToExelButtonSummTab_Click", Flags).Invoke(form, New Object() {Nothing, EventArgs.Empty}))
-    End Sub
-
-    ''' <summary>
-    ''' Runs action, closing the message box it shows with answer. The results window tests use it too.
-    ''' </summary>
-    Friend Shared Sub Answering(ByVal answer As DialogResult, ByVal action As Action)
-        Dim answerer As New Timer With {.Interval = 50}
-        AddHandler answerer.Tick, Sub()
-                                      For Each shown As Form In Application.OpenForms
-                                          If shown.Modal Then
-                                              answerer.Stop()
-                                              shown.DialogResult = answer
-                                              Exit For
-                                          End If
-                                      Next
-                                  End Sub
-        answerer.Start()
-        Try
-            action()
-        Finally
-            answerer.Dispose()
-        End Try
+        Answering(answer, Sub() Click(form, "PrintToExelButtonSummTab_Click"))
     End Sub
 
     ''' <summary>

@@ -1,22 +1,8 @@
 ' Tests of the main window: its start, rule entry and files, the forced-strategy tab, the menus and real-time analysis.
 Imports System.ComponentModel
 Imports System.IO
-Imports System.Reflection
 
 Public Class MainWindowTests
-
-    Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
-
-    Private Shared Function GetMember(ByVal target As Object, ByVal name As String) As Object
-        Dim field As FieldInfo = target.GetType().GetField(name, Flags)
-        If field IsNot Nothing Then Return field.GetValue(target)
-        ' WithEvents fields are properties.
-        Return target.GetType().GetProperty(name, Flags).GetValue(target, Nothing)
-    End Function
-
-    Private Shared Function Run(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
-        Return target.GetType().GetMethod(name, Flags).Invoke(target, args)
-    End Function
 
     Private Shared Function Ctl(Of T)(ByVal form As Object, ByVal name As String) As T
         Return CType(GetMember(form, name), T)
@@ -25,14 +11,6 @@ Public Class MainWindowTests
     Private Shared Function Rules(ByVal form As Object) As BJCAFormRulesClass
         Return Ctl(Of BJCAFormRulesClass)(form, "FormRules")
     End Function
-
-    Private Shared Function Cell(ByVal form As Object, ByVal array As String, ByVal row As Integer, ByVal col As Integer) As BJCAShared.IndexedTextBox
-        Return CType(Ctl(Of Array)(form, array).GetValue(row, col), BJCAShared.IndexedTextBox)
-    End Function
-
-    Private Shared Sub Click(ByVal form As Object, ByVal handler As String)
-        Run(form, handler, Nothing, EventArgs.Empty)
-    End Sub
 
     <Fact>
     Public Sub StartObjectOpensWindowWithMenusAndTabs()
@@ -347,6 +325,7 @@ Public Class MainWindowTests
             Ctl(Of RadioButton)(form, "InfiniteDecksButtonMTab").Checked = True
             Ctl(Of MenuItem)(form, "UseDPDictionaryMenuItem").Checked = True
             Ctl(Of MenuItem)(form, "SaveDPDictionaryMenuItem").Checked = True
+            Run(form, "GetFormRules")
             Dim text As String = CStr(Run(form, "ComputeRT", "T6", "T"))
 
             Dim results As New BJCA

@@ -1,33 +1,8 @@
 ' Tests of the results window's forced strategy, exceptions, EOR and splits tabs, opened by the main window's Calculate Now on one deck.
 Imports System.IO
 Imports System.Linq
-Imports System.Reflection
 
 Public Class ResultsForcedTests
-
-    Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
-
-    Private Shared Function GetMember(ByVal target As Object, ByVal name As String) As Object
-        Dim field As FieldInfo = target.GetType().GetField(name, Flags)
-        If field IsNot Nothing Then Return field.GetValue(target)
-        ' WithEvents fields are properties.
-        Return target.GetType().GetProperty(name, Flags).GetValue(target, Nothing)
-    End Function
-
-    Private Shared Function Run(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
-        Return target.GetType().GetMethod(name, Flags).Invoke(target, args)
-    End Function
-
-    ''' <summary>
-    ''' Calls a Click or CheckedChanged handler as the control would.
-    ''' </summary>
-    Private Shared Sub Click(ByVal form As Object, ByVal handler As String, Optional ByVal sender As Object = Nothing)
-        Run(form, handler, sender, EventArgs.Empty)
-    End Sub
-
-    Private Shared Function Cell(ByVal form As Object, ByVal array As String, ByVal row As Integer, ByVal col As Integer) As BJCAShared.IndexedTextBox
-        Return CType(CType(GetMember(form, array), Array).GetValue(row, col), BJCAShared.IndexedTextBox)
-    End Function
 
     ''' <summary>
     ''' The main window's default rules (one deck), with the chosen strategies computed besides CD
@@ -40,9 +15,7 @@ Public Class ResultsForcedTests
             CType(GetMember(main, "ComputeTDMenuItem"), MenuItem).Checked = allStrategies
             CType(GetMember(main, "ComputeTCMenuItem"), MenuItem).Checked = False
             CType(GetMember(main, "ComputeForcedMenuItem"), MenuItem).Checked = allStrategies And withForced
-            Dim before As Integer = Application.OpenForms.Count
-            CType(GetMember(main, "CalcNowMenuItem"), MenuItem).PerformClick()
-            Return CType(Application.OpenForms(Application.OpenForms.Count - 1), BJCAResultsForm)
+            Return CalculateNow(main)
         End Using
     End Function
 
@@ -161,7 +134,7 @@ Public Class ResultsForcedTests
             Assert.Equal(0, list.CheckedItems.Count)
             ' Deleting the first, answering yes.
             list.SelectedIndex = 0
-            ExcelExportTests.Answering(DialogResult.Yes, Sub() Click(form, "DeleteForcedRuleButtonFSTab_Click"))
+            Answering(DialogResult.Yes, Sub() Click(form, "DeleteForcedRuleButtonFSTab_Click"))
             Assert.Equal(1, rules.NumRules)
             Assert.Equal("H15 v T", rules.L(0).Name)
             Assert.Equal(New Object() {"H15 v T"}, list.Items.Cast(Of Object)().ToArray())

@@ -1,32 +1,14 @@
 ' Tests of the results window's summary, rules, strategy, suited, hand analyzer, hand-size and double analysis tabs and the colour table, opened by the main window's Calculate Now.
 Imports System.ComponentModel
 Imports System.Linq
-Imports System.Reflection
 
 Public Class ResultsWindowTests
-
-    Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
 
     ' Infinite deck, S17, DAS, one split: the engine issue's reference game EV, in percent.
     Private Const ReferenceEVPercent As Double = -0.5704
 
-    Private Shared Function GetMember(ByVal target As Object, ByVal name As String) As Object
-        Dim field As FieldInfo = target.GetType().GetField(name, Flags)
-        If field IsNot Nothing Then Return field.GetValue(target)
-        ' WithEvents fields are properties.
-        Return target.GetType().GetProperty(name, Flags).GetValue(target, Nothing)
-    End Function
-
     Private Shared Function Box(ByVal form As Object, ByVal name As String) As TextBox
         Return CType(GetMember(form, name), TextBox)
-    End Function
-
-    Private Shared Function Cell(ByVal form As Object, ByVal array As String, ByVal row As Integer, ByVal col As Integer) As BJCAShared.IndexedTextBox
-        Return CType(CType(GetMember(form, array), Array).GetValue(row, col), BJCAShared.IndexedTextBox)
-    End Function
-
-    Private Shared Function Run(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
-        Return target.GetType().GetMethod(name, Flags).Invoke(target, args)
     End Function
 
     ''' <summary>
@@ -45,10 +27,7 @@ Public Class ResultsWindowTests
         If disallowedUpcard > 0 Then
             CType(GetMember(main, "UpcardsCheckListBoxMTab"), CheckedListBox).SetItemChecked(disallowedUpcard - 1, False)
         End If
-        Dim before As Integer = Application.OpenForms.Count
-        CType(GetMember(main, "CalcNowMenuItem"), MenuItem).PerformClick()
-        Assert.Equal(before + 1, Application.OpenForms.Count)
-        Return CType(Application.OpenForms(Application.OpenForms.Count - 1), BJCAResultsForm)
+        Return CalculateNow(main)
     End Function
 
     ''' <summary>
@@ -293,7 +272,7 @@ Public Class ResultsWindowTests
             For Each typed As String In New String() {"9X", "T95"}
                 Box(form, "HandBoxHATab").Text = typed
                 Dim e As New CancelEventArgs()
-                ExcelExportTests.Answering(DialogResult.OK, Sub() Run(form, "HandBoxHATab_Validating", Nothing, e))
+                Answering(DialogResult.OK, Sub() Run(form, "HandBoxHATab_Validating", Nothing, e))
                 Assert.True(e.Cancel)
                 Assert.Equal("", Box(form, "HandBoxHATab").Text)
                 Assert.Equal(all, list.Items.Count)

@@ -13,14 +13,8 @@ Public Class Application
 
     Public ReadOnly Property Workbooks As New Workbooks
 
-    Private VisibleValue As Boolean
-
-    Public Property Visible As Boolean
-        Get
-            Return VisibleValue
-        End Get
+    Public WriteOnly Property Visible As Boolean
         Set(ByVal value As Boolean)
-            VisibleValue = value
             If value Then
                 For Each book In Workbooks.List
                     For Each sheet In book.Worksheets.List
@@ -241,15 +235,9 @@ Public Class Range
     End Function
 
     ''' <summary>
-    ''' The value of the first cell; setting it fills every cell of the block, and Nothing or ""
-    ''' empties them.
+    ''' Fills every cell of the block with the value; Nothing or "" empties them.
     ''' </summary>
-    Public Property Formula As Object
-        Get
-            Dim value As Object = Nothing
-            Sheet.Cells.TryGetValue(Worksheet.CellName(Row1, Col1), value)
-            Return value
-        End Get
+    Public WriteOnly Property Formula As Object
         Set(ByVal value As Object)
             For Each address In Addresses()
                 If value Is Nothing OrElse (TypeOf value Is String AndAlso CStr(value) = "") Then
@@ -304,17 +292,9 @@ Public Class Interior
     End Sub
 
     ''' <summary>
-    ''' The colour (as made by RGB) of the first cell; setting it colours every cell of the block.
+    ''' Colours every cell of the block with the colour (as made by RGB).
     ''' </summary>
-    Public Property Color As Object
-        Get
-            Dim value As Object = Nothing
-            For Each address In Cells.Addresses()
-                Cells.Sheet.Colors.TryGetValue(address, value)
-                Exit For
-            Next
-            Return value
-        End Get
+    Public WriteOnly Property Color As Object
         Set(ByVal value As Object)
             For Each address In Cells.Addresses()
                 Cells.Sheet.Colors(address) = value
