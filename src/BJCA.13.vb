@@ -80,7 +80,8 @@ Partial Public Class BJCA
         SurrPays = rules.SurrPays
         SurrDBJPays = rules.SurrDBJPays
 
-        P21AutoWin = rules.P21AutoWin
+        ' Player 21 autowin counts only when the dealer takes the bets before a blackjack.
+        P21AutoWin = rules.P21AutoWin And (BBO Or OBBO Or AOBBO)
         MacauType = rules.MacauType
         PDTies = CType(rules.PDTies.Clone(), Double())
         UCAllowed = CType(rules.UCAllowed.Clone(), Boolean())

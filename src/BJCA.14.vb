@@ -159,7 +159,8 @@ Partial Public Class BJCA
                 Next j
                 tdCode = codes(k)
             End If
-            cStrat.StratTD(total, soft).Strat(upcard) = tdCode
+            ' A forced strategy copied for an EOR holds only the totals of its full shoe.
+            If Not cStrat.StratTD(total, soft) Is Nothing Then cStrat.StratTD(total, soft).Strat(upcard) = tdCode
         End If
 
         i = PlayerHandTotal(total, soft)
@@ -459,7 +460,7 @@ Partial Public Class BJCA
     ''' </summary>
     Public Sub ComputeGameEVsStrat(ByRef cStrat As BJCAStrategyClass)
         Dim u, c, i As Integer
-        Dim w, ev, sumW, sumUC As Double
+        Dim w, ev, bjEV, sumW, sumUC As Double
         Dim firstEVs(10), firstProbs(10) As Double
 
         cStrat.GameEVs.NetGameEV = 0
@@ -478,8 +479,10 @@ Partial Public Class BJCA
                         ' The count of a two-card hand is its number of card orders.
                         w = PlayerHands(i).HandEVs.Prob(u) * cStrat.HandEVs(i).Multiplier(u)
                         ev = cStrat.HandEVs(i).EVs.StratEV(u)
+                        bjEV = GetDealerBJEV(i, u)
+                        If Not PlayerHands(i).SuitedBonusEVs Is Nothing Then AddSuitedEVs(i, u, ev, bjEV)
                         If (u = 1 And CheckAce) Or (u = 10 And CheckTen) Then
-                            ev = (1 - PlayerHands(i).HandEVs.BJProb(u)) * ev + PlayerHands(i).HandEVs.BJProb(u) * GetDealerBJEV(i, u)
+                            ev = (1 - PlayerHands(i).HandEVs.BJProb(u)) * ev + PlayerHands(i).HandEVs.BJProb(u) * bjEV
                         End If
                         sumW = sumW + w
                         cStrat.GameEVs.UpcardEVs(u) = cStrat.GameEVs.UpcardEVs(u) + w * ev
@@ -501,6 +504,24 @@ Partial Public Class BJCA
         For c = 1 To 10
             If firstProbs(c) > 0 Then cStrat.GameEVs.FirstCardEVs(c) = firstEVs(c) / firstProbs(c)
         Next c
+    End Sub
+
+    ''' <summary>
+    ''' Puts into the EVs of two-card hand index (ev, and bjEV against a dealer blackjack) the
+    ''' share of the hand dealt in one suit, with its suited EVs, as SuitedNetEV does for Opt.
+    ''' </summary>
+    Private Sub AddSuitedEVs(ByVal index As Integer, ByVal upcard As Integer, ByRef ev As Double, ByRef bjEV As Double)
+        Dim s As Integer
+        Dim share, suitedBJEV As Double
+        Dim plainEV As Double = ev
+        Dim plainBJEV As Double = bjEV
+        For s = 0 To 3
+            share = PlayerHands(index).HandEVs.ProbSuited(upcard, s) / PlayerHands(index).HandEVs.Prob(upcard)
+            suitedBJEV = PlayerHands(index).SuitedBonusEVs.SuitedStratBJEV(upcard, s)
+            If suitedBJEV = 0 And Not PlayerHands(index).Hand.IsBJ Then suitedBJEV = -1
+            ev = ev + share * (PlayerHands(index).SuitedBonusEVs.SuitedStratEV(upcard, s) - plainEV)
+            bjEV = bjEV + share * (suitedBJEV - plainBJEV)
+        Next s
     End Sub
 
     ''' <summary>

@@ -28,7 +28,8 @@
         ExactMatch = False
         OrMore = False
         OrLess = False
-        PreSplit = False
+        ' A rule applies to some hands, so an empty one starts before splits.
+        PreSplit = True
         PostSplit = False
         Upcard = 0
         Strat = 0

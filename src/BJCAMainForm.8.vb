@@ -509,11 +509,11 @@ Partial Public Class BJCAMainForm
 
     Private Sub SaveRuleSetMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SaveRuleSetMenuItem.Click
         ' The box being edited is checked first, as leaving it would.
-        If Validate() Then SaveRuleSetFile()
+        If ValidateActiveBox() Then SaveRuleSetFile()
     End Sub
 
     Private Sub SetDefaultsMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SetDefaultsMenuItem.Click
-        If Validate() Then
+        If ValidateActiveBox() Then
             GetFormRules()
             SaveObjectFile(DefaultsFileName(), FormRules)
         End If
@@ -536,11 +536,27 @@ Partial Public Class BJCAMainForm
     ''' </summary>
     Private Function GetFormRulesToCompute() As Boolean
         Dim problem As String
-        If Not Validate() Then Return False
+        If Not ValidateActiveBox() Then Return False
         GetFormRules()
         problem = ShoeProblem()
         If problem <> "" Then MsgBox(problem)
         Return problem = ""
+    End Function
+
+    ''' <summary>
+    ''' Runs the Validating checks of the box being edited and of the controls holding it, as
+    ''' leaving it would; Mono leaves Validate undone, and a menu click takes no focus. False when
+    ''' one refuses its entry.
+    ''' </summary>
+    Private Function ValidateActiveBox() As Boolean
+        Dim box As Control = ActiveControl
+        Dim e As New System.ComponentModel.CancelEventArgs
+        Dim onValidating As Reflection.MethodInfo = GetType(Control).GetMethod("OnValidating", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Do While Not box Is Nothing AndAlso Not box Is Me AndAlso Not e.Cancel
+            onValidating.Invoke(box, New Object() {e})
+            box = box.Parent
+        Loop
+        Return Not e.Cancel
     End Function
 
     ''' <summary>

@@ -103,4 +103,37 @@ Public Class EngineTests
         Assert.InRange(OptGameEV(rules), -0.019233 - Tolerance, -0.019233 + Tolerance)
     End Sub
 
+    ' Against a 5 the dealer has no blackjack, so a suited blackjack (8 in 676 of the hands on an
+    ' infinite deck) paying 2.5 instead of 1.5 adds exactly its probability to both strategies.
+    <Fact>
+    Public Sub SuitedBlackjackBonusReachesTheGameEVs()
+        Dim plain As New BJCA
+        Dim suited As New BJCA
+        Dim rules As BJCARulesClass = InfiniteRules()
+        plain.TD.ComputeStrat = True
+        plain.ComputeAll(rules)
+        rules.BJBonuses.Suited = True
+        rules.BJBonuses.PayoffSuited = 2.5
+        suited.TD.ComputeStrat = True
+        suited.ComputeAll(rules)
+        Assert.Equal(8 / 676, suited.Opt.GameEVs.UpcardEVs(5) - plain.Opt.GameEVs.UpcardEVs(5), 12)
+        Assert.Equal(8 / 676, suited.TD.GameEVs.UpcardEVs(5) - plain.TD.GameEVs.UpcardEVs(5), 12)
+        Assert.True(suited.TD.GameEVs.NetGameEV > plain.TD.GameEVs.NetGameEV + 0.01)
+    End Sub
+
+    ' A player's 21 wins outright only where the dealer takes the bets before a blackjack.
+    <Fact>
+    Public Sub Player21AutowinCountsOnlyUnderBBOOBBOOrAOBBO()
+        Dim rules As BJCARulesClass = InfiniteRules()
+        rules.CheckAce = False
+        rules.CheckTen = False
+        Dim obo As Double = OptGameEV(rules)
+        rules.P21AutoWin = True
+        Assert.Equal(obo, OptGameEV(rules), 12)
+        rules.AOBBO = True
+        Dim aobbo As Double = OptGameEV(rules)
+        rules.P21AutoWin = False
+        Assert.True(aobbo > OptGameEV(rules) + 0.005)
+    End Sub
+
 End Class

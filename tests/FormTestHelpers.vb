@@ -38,15 +38,17 @@ Friend Module FormTestHelpers
     End Function
 
     ''' <summary>
-    ''' Runs action, closing the message box it shows with answer.
+    ''' Runs action, closing the message box it shows with answer. True when a box was shown.
     ''' </summary>
-    Friend Sub Answering(ByVal answer As DialogResult, ByVal action As Action)
+    Friend Function Answering(ByVal answer As DialogResult, ByVal action As Action) As Boolean
+        Dim answered As Boolean = False
         Dim answerer As New Timer With {.Interval = 50}
         AddHandler answerer.Tick, Sub()
                                       For Each shown As Form In Application.OpenForms
                                           If shown.Modal Then
                                               answerer.Stop()
                                               shown.DialogResult = answer
+                                              answered = True
                                               Exit For
                                           End If
                                       Next
@@ -57,6 +59,7 @@ Friend Module FormTestHelpers
         Finally
             answerer.Dispose()
         End Try
-    End Sub
+        Return answered
+    End Function
 
 End Module

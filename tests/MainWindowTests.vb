@@ -182,9 +182,43 @@ Public Class MainWindowTests
             Assert.True(Rules(form).ForcedStrat.ForcedRulesList.L(0).RuleOn)
             Assert.False(Rules(form).ForcedStrat.ForcedRulesList.L(1).RuleOn)
 
+            ' Saved, deleted and loaded back: the rules and their check marks return, and no
+            ' message is shown; unticking both split boxes of a rule still shows one.
+            Dim path As String = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "MainWindowTests.bjf")
+            SaveObjectFile(path, Rules(form).ForcedStrat.ForcedRulesList)
             Run(form, "DeleteAllForcedRules")
             Assert.Equal(0, Rules(form).ForcedStrat.ForcedRulesList.NumRules)
             Assert.Equal(0, list.Items.Count)
+            Rules(form).FileNames.ForcedRulesFileName = path
+            Ctl(Of CheckBox)(form, "PostSplitCheckFSTab").Checked = True
+            Assert.False(Answering(DialogResult.OK, Sub() Run(form, "LoadForcedRulesFile", False)))
+            Assert.Equal(2, list.Items.Count)
+            Assert.True(list.GetItemChecked(0))
+            Ctl(Of CheckBox)(form, "PostSplitCheckFSTab").Checked = False
+            Assert.True(Answering(DialogResult.OK, Sub() Ctl(Of CheckBox)(form, "PreSplitCheckFSTab").Checked = False))
+            System.IO.File.Delete(path)
+        End Using
+    End Sub
+
+    ' An invalid entry left in the box being edited is refused by the box's own check before
+    ' Calculate Now, Save Rule Set or Set Defaults reads it.
+    <Fact>
+    Public Sub InvalidEntryInTheBoxBeingEditedStopsTheMenus()
+        Using form As New BJCAMainForm
+            Ctl(Of RadioButton)(form, "FiniteDecksButtonMTab").Checked = True
+            form.Show()
+            Dim before As Integer = Application.OpenForms.Count
+            For Each box As String In New String() {"BJPaysBoxMTab", "BJSuitedBoxBJTab"}
+                Dim entry As String = Ctl(Of TextBox)(form, box).Text
+                Ctl(Of TextBox)(form, box).Text = "abc"
+                form.ActiveControl = Ctl(Of TextBox)(form, box)
+                For Each item As String In New String() {"CalcNowMenuItem", "SaveRuleSetMenuItem", "SetDefaultsMenuItem"}
+                    Assert.True(Answering(DialogResult.OK, Sub() Ctl(Of MenuItem)(form, item).PerformClick()))
+                Next
+                Assert.Equal(before, Application.OpenForms.Count)
+                Ctl(Of TextBox)(form, box).Text = entry
+            Next
+            CalculateNow(form).Dispose()
         End Using
     End Sub
 

@@ -5,16 +5,15 @@ Imports System.Linq
 Public Class ResultsForcedTests
 
     ''' <summary>
-    ''' The main window's default rules (one deck), with the chosen strategies computed besides CD
-    ''' (TD, and Forced unless withForced is False), and Calculate Now clicked. Returns the results
-    ''' window it opened.
+    ''' The main window's default rules (one deck), with TD and Forced computed besides CD unless
+    ''' allStrategies is False, and Calculate Now clicked. Returns the results window it opened.
     ''' </summary>
-    Private Shared Function ComputeFromMainWindow(Optional ByVal allStrategies As Boolean = True, Optional ByVal withForced As Boolean = True) As BJCAResultsForm
+    Private Shared Function ComputeFromMainWindow(Optional ByVal allStrategies As Boolean = True) As BJCAResultsForm
         Using main As New BJCAMainForm
             CType(GetMember(main, "FiniteDecksButtonMTab"), RadioButton).Checked = True
             CType(GetMember(main, "ComputeTDMenuItem"), MenuItem).Checked = allStrategies
             CType(GetMember(main, "ComputeTCMenuItem"), MenuItem).Checked = False
-            CType(GetMember(main, "ComputeForcedMenuItem"), MenuItem).Checked = allStrategies And withForced
+            CType(GetMember(main, "ComputeForcedMenuItem"), MenuItem).Checked = allStrategies
             Return CalculateNow(main)
         End Using
     End Function
@@ -225,12 +224,17 @@ Public Class ResultsForcedTests
 
     <Fact>
     Public Sub EORRemovingAFiveHelpsAndATenHurts()
-        Using form As BJCAResultsForm = ComputeFromMainWindow(True, False)
+        Using form As BJCAResultsForm = ComputeFromMainWindow()
             Click(form, "ComputeEORButtonEORTab_Click")
             Dim eors As Array = CType(GetMember(form, "EORs"), Array)
             Dim full As Double = CType(eors.GetValue(0), BJCAEORsClass).CDNetGameEV
             Assert.True(CType(eors.GetValue(5), BJCAEORsClass).CDNetGameEV > full)
             Assert.True(CType(eors.GetValue(10), BJCAEORsClass).CDNetGameEV < full)
+            ' The forced strategy of the full shoe, played on each shoe with a card removed.
+            full = CType(eors.GetValue(0), BJCAEORsClass).ForcedNetGameEV
+            Assert.Equal(form.Results.Forced.GameEVs.NetGameEV, full)
+            Assert.True(CType(eors.GetValue(5), BJCAEORsClass).ForcedNetGameEV > full)
+            Assert.True(CType(eors.GetValue(10), BJCAEORsClass).ForcedNetGameEV < full)
             ' The summary page's change row for CD.
             Assert.False(Cell(form, "EORNetEVsArray", 0, 5).Text.StartsWith("-"))
             Assert.True(Cell(form, "EORNetEVsArray", 0, 10).Text.StartsWith("-"))
