@@ -38,6 +38,8 @@ Partial Public Class BJCA
 		Dim pBody As Double
 		Dim suitProb As Double
 		Dim tenProb As Double
+		Dim tenPays As Double
+		Dim tenBJEV As Double
 		
 		If BJBonuses.SpecificTen = True Then
 			tenProb = BJBonuses.SpecificTenFraction
@@ -179,6 +181,22 @@ Partial Public Class BJCA
 							End If
 						End If
 					End If
+				End If
+				
+				' The suited blackjacks with the ten (tenProb of them) are paid the specific-ten
+				' payoffs, pBody's in every suit and suitProb's in the ten's own suit, against the
+				' dealer's blackjack as above. A payoff of 0 leaves them paid as the other ones.
+				tenPays = pBody * BJBonuses.PayoffGeneral + suitProb * BJBonuses.PayoffUCGeneral
+				If tenPays <> 0 Then
+					tenBJEV = tenPays
+					If BJBonuses.MustWin = True Then
+						tenBJEV = BJCEV
+						If (upcard = 1 And CheckAce = False) Or (upcard = 10 And CheckTen = False) Then tenPays = (1 - bjprob) * tenPays + bjprob * PDTies(22)
+					End If
+					With ApplyBJSuitedBonusesPayoffHand
+						.SuitedStandEV(upcard, s) = (1 - tenProb) * .SuitedStandEV(upcard, s) + tenProb * tenPays
+						If (upcard = 1 And CheckAce = True) Or (upcard = 10 And CheckTen = True) Then .SuitedStandBJEV(upcard, s) = (1 - tenProb) * .SuitedStandBJEV(upcard, s) + tenProb * tenBJEV
+					End With
 				End If
 			Else
 				' When this suit cannot make the hand, the ordinary stand EV is used.

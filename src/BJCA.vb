@@ -758,9 +758,9 @@ Partial Public Class BJCA
             'If this is a blackjack,
             'compute expected value and pass back as if stand
 
-            If BJBonuses.SpecificTen Then
+            If BJBonuses.SpecificTen And BJBonuses.PayoffGeneralBJ <> 0 Then
                 ' FracBJ is the share of blackjacks that earn PayoffGeneralBJ instead of BJPays.
-                ' It is zero when the bonus rule is off.
+                ' It is zero when the bonus rule is off or its payoff is 0.
                 FracBJ = BJBonuses.SpecificTenFraction : Else : FracBJ = 0
             End If
 

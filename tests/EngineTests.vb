@@ -121,6 +121,29 @@ Public Class EngineTests
         Assert.True(suited.TD.GameEVs.NetGameEV > plain.TD.GameEVs.NetGameEV + 0.01)
     End Sub
 
+    ' A quarter of the tens being the ten, suited blackjacks with it pay 5 instead of 1.5; with the
+    ' ten of spades only the spade ones do. Blackjacks with the ten keep 1.5 when its box is 0.
+    <Fact>
+    Public Sub SpecificTenSuitedBonusesPayTheSuitedBlackjacksWithTheTen()
+        Dim rules As BJCARulesClass = InfiniteRules()
+        Dim plain As Double = UpcardFiveEV(rules)
+        rules.BJBonuses.Suited = True
+        rules.BJBonuses.SpecificTen = True
+        rules.BJBonuses.SpecificTenFraction = 0.25
+        rules.BJBonuses.PayoffGeneral = 5
+        Assert.Equal(8 / 676 * 0.25 * 3.5, UpcardFiveEV(rules) - plain, 12)
+        rules.BJBonuses.PayoffGeneral = 0
+        rules.BJBonuses.PostSplit = True
+        rules.BJBonuses.PayoffUCGeneral = 5
+        Assert.Equal(2 / 676 * 0.25 * 3.5, UpcardFiveEV(rules) - plain, 12)
+    End Sub
+
+    Private Shared Function UpcardFiveEV(ByVal rules As BJCARulesClass) As Double
+        Dim engine As New BJCA
+        engine.ComputeAll(rules)
+        Return engine.Opt.GameEVs.UpcardEVs(5)
+    End Function
+
     ' A player's 21 wins outright only where the dealer takes the bets before a blackjack.
     <Fact>
     Public Sub Player21AutowinCountsOnlyUnderBBOOBBOOrAOBBO()
