@@ -101,8 +101,8 @@ Partial Public Class BJCA
         xlws = Nothing
         xlws = workBook.Worksheets("Special Rules")
         xlws.Select()
-        xlws.Range("A2").End(Excel.XlDirection.xlDown).ClearContents()
-        xlws.Range("C2").End(Excel.XlDirection.xlDown).ClearContents()
+        xlws.Range(xlws.Range("A2"), xlws.Range("A2").End(Excel.XlDirection.xlDown)).ClearContents()
+        xlws.Range(xlws.Range("C2"), xlws.Range("C2").End(Excel.XlDirection.xlDown)).ClearContents()
         xlws.Range("A1").Select()
         cRow = 0
         For ibc = 0 To BonusRulesList.NumRules - 1

@@ -284,7 +284,7 @@ Partial Public Class BJCA
 				dstratEV = 0
 				dstratPushEV = 0
 				For newCard = 1 To 10
-					newCardProb = CardProb(newCard, 0)
+					newCardProb = CardProb(newCard, upcard)
 					If newCardProb > 0 Then
 						hitIndex = PlayerHands(index).HitHand(newCard)
 						If hitIndex > 0 Then

@@ -265,6 +265,7 @@ Partial Public Class BJCA
 
                                                 ' Set the StandEV = 0
                                                 PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), n).StandEV(UC) = 0
+                                                PBoxStandEV(n) = 0
 
                                                 ' Fill Strat Objects using the first deviation found in the strategy series
                                                 Opt.HandEVs(p).SplitData(PlayerHands(p).PairIndex(h), n).Strat(UC) = 0
@@ -313,8 +314,9 @@ Partial Public Class BJCA
                                                     ' = 1 And CheckAce) Or (UC = 10 And CheckTen).
                                                     ' PBoxStandEV is not cleared between h, p or UC, so
                                                     ' the UCH and CH slots read here hold whatever was
-                                                    ' last stored in them. Slots that were never written
-                                                    ' are zero from the ReDim.
+                                                    ' last stored in them, 0 for an entry the shoe cannot
+                                                    ' supply. Slots that were never written are zero from
+                                                    ' the ReDim.
                                                     If UC = 1 And CheckAce Or UC = 10 And CheckTen Then
                                                         ' Compute the probability of NP Ace or Ten given that a card other than an ace or ten is down of UC is NP
                                                         PBoxStandEV(n) = ConditionalValue(PBoxStandEV(NPxHands(n).UCH), PBoxStandEV(NPxHands(n).CH), PBoxStandEV(NPxHands(n).UCH))
@@ -331,6 +333,7 @@ Partial Public Class BJCA
                                                 ' UCH and CH entries in the same proportion.
                                                 PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), n).StandPushEV(UC) = ConditionalValue(PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), NPxHands(n).UCH).StandPushEV(UC), PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), NPxHands(n).CH).StandPushEV(UC), PBoxStandEV(n))
                                                 PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), n).BonusEV(UC) = ConditionalValue(PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), NPxHands(n).UCH).BonusEV(UC), PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), NPxHands(n).CH).BonusEV(UC), PBoxStandEV(n))
+                                                Opt.HandEVs(p).SplitData(PlayerHands(p).PairIndex(h), n).Strat(UC) = 1
 
                                             End If  ' NPxHands(n).NP + PlayerHands(p).Hand.Cards(h) > CurrentShoe.Cards(h)
 
@@ -341,7 +344,6 @@ Partial Public Class BJCA
                                             PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), n).StandDone(UC) = True
 
                                             ' Fill Strat Classes
-                                            Opt.HandEVs(p).SplitData(PlayerHands(p).PairIndex(h), n).Strat(UC) = 1
                                             Opt.HandEVs(p).SplitData(PlayerHands(p).PairIndex(h), n).StratEV(UC) = PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), n).StandEV(UC)
                                             Opt.HandEVs(p).SplitData(PlayerHands(p).PairIndex(h), n).StratPushEV(UC) = PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), n).StandPushEV(UC)
                                         End If  ' UCAllowed(UC) 
@@ -482,6 +484,7 @@ Partial Public Class BJCA
 
                                             ' Set the StandEV = 0
                                             PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), n).StandEV(UC) = 0
+                                            PBoxStandEV(n) = 0
 
                                             ' Fill Strat Objects using the first deviation found in the strategy series
                                             Opt.HandEVs(p).SplitData(PlayerHands(p).PairIndex(h), n).Strat(UC) = 0
@@ -523,6 +526,7 @@ Partial Public Class BJCA
                                             ' Fill StandEV total objects with the correct condition resulting from whether there was or was not an nn or nni processed
                                             PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), n).StandEV(UC) = ConditionalValue(PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), NPxHands(n).UCH).StandEV(UC), PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), NPxHands(n).CH).StandEV(UC), PBoxStandEV(n))
                                             PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), n).StandPushEV(UC) = ConditionalValue(PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), NPxHands(n).UCH).StandPushEV(UC), PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), NPxHands(n).CH).StandPushEV(UC), PBoxStandEV(n))
+                                            Opt.HandEVs(p).SplitData(PlayerHands(p).PairIndex(h), n).Strat(UC) = 1
                                         End If  ' NPxHands(n).NP + PlayerHands(p).Hand.Cards(h) > CurrentShoe.Cards(h)
 
                                         ' Undeal UC from CurrentShoe
@@ -532,7 +536,6 @@ Partial Public Class BJCA
                                         PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), n).StandDone(UC) = True
 
                                         ' Fill Strat Classes
-                                        Opt.HandEVs(p).SplitData(PlayerHands(p).PairIndex(h), n).Strat(UC) = 1
                                         Opt.HandEVs(p).SplitData(PlayerHands(p).PairIndex(h), n).StratEV(UC) = PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), n).StandEV(UC)
                                         Opt.HandEVs(p).SplitData(PlayerHands(p).PairIndex(h), n).StratPushEV(UC) = PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), n).StandPushEV(UC)
                                     End If  ' UCAllowed(UC) 

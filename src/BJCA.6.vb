@@ -340,6 +340,7 @@ Partial Public Class BJCA
 
                                                 If NPxHands(j).NP + PlayerHands(i).Hand.Cards(h) > CurrentShoe.Cards(h) Then
                                                     PlayerHands(i).SplitEVs(PlayerHands(i).PairIndex(h), j).SurrEV(s) = 0
+                                                    SurrenderEVAdj(j) = 0
                                                 Else
                                                     If NPxHands(j).NN = 1 Then
                                                         If s = 1 And CheckAce Then

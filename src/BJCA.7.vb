@@ -235,15 +235,15 @@ Partial Public Class BJCA
                                             If (BBO Or OBBO Or AOBBO) AndAlso (upcard = 1 And Not (CheckAce) Or upcard = 10 And Not (CheckTen)) Then
                                                 ' Both check flags are forced on for this one call,
                                                 ' so RPCHDBJ is the card's probability as if the
-                                                ' dealer had peeked. They are set back to False at
-                                                ' once so the no-peek tests later in this pass still
-                                                ' hold.
+                                                ' dealer had peeked. They are set back at once so
+                                                ' the no-peek tests later in this pass still hold.
+                                                Dim savedCheckAce As Boolean = CheckAce, savedCheckTen As Boolean = CheckTen
                                                 CheckAce = True
                                                 CheckTen = True
 
                                                 RPCHDBJ = CardProb(CalcNP, upcard)
-                                                CheckAce = False
-                                                CheckTen = False
+                                                CheckAce = savedCheckAce
+                                                CheckTen = savedCheckTen
 
                                             End If
 
@@ -426,7 +426,7 @@ Partial Public Class BJCA
                                                         CHPolEV = CHPolEV + 2 * CardProb(CalcNP, 0) * CHEVs.DStratEV(upcard)
                                                         Call CurrentShoe.Undeal(10, 1)
                                                         Call DealPCard(CalcNP)
-                                                    ElseIf upcard = 10 And Not (CheckTen) And CardProb(1, 0) > 0 Then
+                                                    ElseIf upcard = 10 And Not (CheckTen) And CardProb(1, 0) > 0 And CHEVs.BJStandEV(upcard) = 1 Then
 
                                                         Call UndealPCard(CalcNP)
                                                         Call CurrentShoe.Deal(1, 1)
@@ -458,7 +458,7 @@ Partial Public Class BJCA
                                         cStrat.SplitStateEVs(paircard, upcard).PResCards(SplitCalcHands(CardCalc), CardCount) = PCHPCard
                                         cStrat.SplitStateEVs(paircard, upcard).PResEVCards(SplitCalcHands(CardCalc), CardCount) = CHPolEV
 
-                                        If CompStateNoHitEV = 0 Then
+                                        If cStrat.SplitStateEVs(paircard, upcard).EVCards(SplitCalcHands(CardCalc), CardCount) = 0 Then
                                             cStrat.SplitStateEVs(paircard, upcard).BBOCards(SplitCalcHands(CardCalc), CardCount) = 0
                                             cStrat.SplitStateEVs(paircard, upcard).OBBOCards(SplitCalcHands(CardCalc), CardCount) = 0
                                         Else

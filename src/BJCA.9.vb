@@ -310,7 +310,7 @@ Partial Public Class BJCA
         Try
             ' If attaching to a running instance throws, the instance created above opens the file
             ' instead.
-            objExcel = GetObject(, "Exel.Application")
+            objExcel = GetObject(, "Excel.Application")
             Try
                 ' A workbook that is already open is reused. If the lookup throws, the file is
                 ' opened from ExcelFilePath.

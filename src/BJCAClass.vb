@@ -61,14 +61,15 @@ Partial Public Class BJCA
                                         ' For an Ace or Ten up card not yet covered by the peek,
                                         ' both check flags are set for one call so CardProb(i3,
                                         ' i2) gives the next-card chance under the hole-card
-                                        ' check. They must be reset before the tests below, which
-                                        ' read the same flags.
+                                        ' check. They must be set back before the tests below,
+                                        ' which read the same flags.
                                         If (BBO Or OBBO Or AOBBO) And ((i2 = 1 And Not CheckAce) Or (i2 = 10 And Not CheckTen)) Then
+                                            Dim savedCheckAce As Boolean = CheckAce, savedCheckTen As Boolean = CheckTen
                                             CheckAce = True
                                             CheckTen = True
                                             SplitProbs(i1, i2).PCEVxCards(SplitCalcHands(j), i3) = CardProb(i3, i2)
-                                            CheckAce = False
-                                            CheckTen = False
+                                            CheckAce = savedCheckAce
+                                            CheckTen = savedCheckTen
 
                                             ' Zero defaults stay when neither the Ace nor the Ten
                                             ' branch applies.

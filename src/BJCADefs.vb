@@ -23,7 +23,7 @@ Partial Public Class BJCA
     xlsheet = workBook.Worksheets.Item("Exceptions")
     xlsheet.Select()
 
-    xlrange = xlsheet.Range("A6:R6").End(Excel.XlDirection.xlDown)
+    xlrange = xlsheet.Range(xlsheet.Range("A7:R7"), xlsheet.Range("A7:R7").End(Excel.XlDirection.xlDown))
     xlrange.ClearContents()
 
     ' When TD.ComputeStrat is false, nothing is written, and the counts in B1 to B3 are not

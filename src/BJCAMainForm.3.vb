@@ -438,13 +438,13 @@ Partial Public Class BJCAMainForm
 
     End Sub
 
-    Private Sub HardTDLabelComboboxFSTab_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles HardTDLabelComboboxFSTab.DropDown
+    Private Sub HardTDLabelComboboxFSTab_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles HardTDLabelComboboxFSTab.DropDownClosed
 
         Dim i As Integer
         Dim j As Integer
         Dim ProfileNum As Integer
 
-        ' Same work as SelectedIndexChanged. If an item is already selected when the list opens,
+        ' Same work as SelectedIndexChanged. If an item is selected when the list closes,
         ' it is written to the row, and the box is hidden either way.
         If HardTDLabelComboboxFSTab.SelectedIndex > -1 Then
 
@@ -510,13 +510,13 @@ Partial Public Class BJCAMainForm
 
     End Sub
 
-    Private Sub SoftTDLabelComboboxFSTab_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles SoftTDLabelComboboxFSTab.DropDown
+    Private Sub SoftTDLabelComboboxFSTab_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles SoftTDLabelComboboxFSTab.DropDownClosed
 
         Dim i As Integer
         Dim j As Integer
         Dim ProfileNum As Integer
 
-        ' Same work as SelectedIndexChanged. If an item is already selected when the list opens,
+        ' Same work as SelectedIndexChanged. If an item is selected when the list closes,
         ' it is written to the row, and the box is hidden either way.
         If SoftTDLabelComboboxFSTab.SelectedIndex > -1 Then
 
@@ -582,13 +582,13 @@ Partial Public Class BJCAMainForm
 
     End Sub
 
-    Private Sub HardCDLabelComboboxFSTab_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles HardCDLabelComboboxFSTab.DropDown
+    Private Sub HardCDLabelComboboxFSTab_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles HardCDLabelComboboxFSTab.DropDownClosed
 
         Dim i As Integer
         Dim j As Integer
         Dim ProfileNum As Integer
 
-        ' Same work as SelectedIndexChanged. If an item is already selected when the list opens,
+        ' Same work as SelectedIndexChanged. If an item is selected when the list closes,
         ' it is written to the row, and the box is hidden either way.
         If HardCDLabelComboboxFSTab.SelectedIndex > -1 Then
 

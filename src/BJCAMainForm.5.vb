@@ -361,14 +361,15 @@ Partial Public Class BJCAMainForm
         ' (otherwise, just leave them in place, and add the rules from frList into the end of form frList)
         If Not append Then DeleteAllForcedRules()
 
-        ' set local rule list to match placeholder list
-        FormRules.ForcedStrat.ForcedRulesList = CType(CloneObject(pfrList), BJCAForcedRulesListClass)
+        ' set local rule list to match placeholder list, or add the placeholder's rules after those in place
+        If Not append Then FormRules.ForcedStrat.ForcedRulesList = New BJCAForcedRulesListClass
 
         ' add each forced rule in frList to LISTBOX
         ' CAUTION - the list off the form does NOT match the forcedruleslist!
-        For index = 0 To FormRules.ForcedStrat.ForcedRulesList.NumRules - 1
+        For index = 0 To pfrList.NumRules - 1
+            FormRules.ForcedStrat.ForcedRulesList.AddForcedRule(pfrList.L(index))
             ' Each item's check state is taken from the rule's RuleOn.
-            ForcedRulesCheckListBoxFSTab.Items.Add(FormRules.ForcedStrat.ForcedRulesList.L(index).Name, FormRules.ForcedStrat.ForcedRulesList.L(index).RuleOn)
+            ForcedRulesCheckListBoxFSTab.Items.Add(pfrList.L(index).Name, pfrList.L(index).RuleOn)
         Next index
 
         ' populate current forced rule fields with blank values

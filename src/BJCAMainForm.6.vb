@@ -374,7 +374,7 @@ Partial Public Class BJCAMainForm
                                           "xS", "xD", "xH", "xR", "xP"})
 
         ' Initialise the value of the combo box to be the current value in the text box
-        StrategyComboBoxFSTab.Text = Constants.StratLongText(CurrentForcedRuleStrat)
+        StrategyComboBoxFSTab.Text = Constants.StratShortText(CurrentForcedRuleStrat)
 
         ' Make the combo box on show, drop down so the user can select a value from it
         StrategyComboBoxFSTab.Visible = True
@@ -463,7 +463,7 @@ Partial Public Class BJCAMainForm
 
     End Sub
 
-    Private Sub StrategyComboBoxFSTab_DropDown(ByVal Sender As Object, ByVal e As System.EventArgs) Handles StrategyComboBoxFSTab.DropDown
+    Private Sub StrategyComboBoxFSTab_DropDown(ByVal Sender As Object, ByVal e As System.EventArgs) Handles StrategyComboBoxFSTab.DropDownClosed
 
         ' This is the same logic as StrategyComboBoxFSTab_SelectedIndexChanged. Any change to one
         ' must be copied to the other, or the result will depend on which event fires.

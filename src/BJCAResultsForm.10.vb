@@ -307,11 +307,13 @@ Partial Public Class BJCAResultsForm
         If Not append Then
             DeleteAllForcedRules()
         End If
-        FormRules.ForcedStrat.ForcedRulesList = CType(CloneObject(temp), BJCAForcedRulesListClass)
+        ' With append, the rules from frList go after those already in place.
+        If Not append Then FormRules.ForcedStrat.ForcedRulesList = New BJCAForcedRulesListClass
 
-        For i = 0 To FormRules.ForcedStrat.ForcedRulesList.NumRules - 1
+        For i = 0 To temp.NumRules - 1
+            FormRules.ForcedStrat.ForcedRulesList.AddForcedRule(temp.L(i))
             ' Each entry is checked in the list box when its rule has RuleOn set.
-            ForcedRulesCheckListBoxFSTab.Items.Add(FormRules.ForcedStrat.ForcedRulesList.L(i).Name, FormRules.ForcedStrat.ForcedRulesList.L(i).RuleOn)
+            ForcedRulesCheckListBoxFSTab.Items.Add(temp.L(i).Name, temp.L(i).RuleOn)
         Next
 
         ClearForcedRule()

@@ -437,7 +437,7 @@ Partial Public Class BJCAResultsForm
         ' The combo box is refilled with short codes each time, because the selection handlers
         ' look the strategy up by short text.
         StrategyComboBoxFSTab.Items.AddRange(New Object() {"--", "S", "D", "DS", "H", "R", "RS", "P", "PS", "PD", "PH", "xS", "xD", "xH", "xR", "xP"})
-        StrategyComboBoxFSTab.Text = Constants.StratLongText(CurrentForcedRuleStrat)
+        StrategyComboBoxFSTab.Text = Constants.StratShortText(CurrentForcedRuleStrat)
         StrategyComboBoxFSTab.Visible = True
         StrategyComboBoxFSTab.DroppedDown = True
         StrategyComboBoxFSTab.Focus()
@@ -519,12 +519,12 @@ Straight:
     End Sub
 
     ''' <summary>
-    ''' Runs the same strategy check as the selection handler when the list opens. Here a card count
+    ''' Runs the same strategy check as the selection handler when the list closes. Here a card count
     ''' other than 2 jumps straight to the exit.
     ''' </summary>
     Private Sub StrategyComboBoxFSTab_DropDown(ByVal sender As Object, _
                                                ByVal e As EventArgs) _
-                                            Handles StrategyComboBoxFSTab.DropDown
+                                            Handles StrategyComboBoxFSTab.DropDownClosed
 
         Dim X As Integer
         Dim Y As Integer

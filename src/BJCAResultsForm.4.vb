@@ -85,9 +85,9 @@ Partial Public Class BJCAResultsForm
                     FillNumberTextBox(SuitedHandEVsArray(2, j), Results.PlayerHands(i).SuitedBonusEVs.SuitedStandEV(SelectedUC, j), 13, False, True, False)
                     FillNumberTextBox(SuitedHandEVsArray(3, j), Results.PlayerHands(i).SuitedBonusEVs.SuitedHitEV(SelectedUC, j), 13, False, True, False)
                     FillNumberTextBox(SuitedHandEVsArray(4, j), Results.PlayerHands(i).SuitedBonusEVs.SuitedStratBJEV(SelectedUC, j), 13, False, True, False)
-                    ' This check does not consult CheckAce or CheckTen. Any zero suited BJ EV
-                    ' against up card 1 or 10 is shown as a plain "0".
-                    If (SelectedUC = 1 Or SelectedUC = 10) And Results.PlayerHands(i).SuitedBonusEVs.SuitedStratBJEV(SelectedUC, j) = 0 Then
+                    ' As for the BJ stand box, a zero suited BJ EV against a checked up card is
+                    ' shown as a plain "0".
+                    If (SelectedUC = 1 And Results.CheckAce Or SelectedUC = 10 And Results.CheckTen) And Results.PlayerHands(i).SuitedBonusEVs.SuitedStratBJEV(SelectedUC, j) = 0 Then
                         SuitedHandEVsArray(4, j).Text = "0"
                     End If
                     FillNumberTextBox(SuitedHandEVsArray(5, j), Results.PlayerHands(i).SuitedBonusEVs.SuitedBonusEV(SelectedUC, j), 13, False, True, False)

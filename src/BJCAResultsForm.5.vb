@@ -15,14 +15,16 @@ Partial Public Class BJCAResultsForm
    Private Sub ExactMatchCheckHATab_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExactMatchCheckHATab.CheckedChanged
 
       ' Cannot set exact match when HandType = 0
-      If HAHand.Total = 0 Then
-         ' Clearing the box here raises CheckedChanged again, so this handler runs once more with
-         ' the box unchecked before the rest of this call continues.
+      If ExactMatchCheckHATab.Checked And HAHand.Total = 0 Then
+         ' Clearing the box here raises CheckedChanged again, and that call, with the box
+         ' unchecked, does the rest.
          ExactMatchCheckHATab.Checked = False
-      ElseIf HAHand.NumCards < 2 Then
+         Exit Sub
+      ElseIf ExactMatchCheckHATab.Checked And HAHand.NumCards < 2 Then
          ' Must also be at least two cards in hand
          MsgBox("The hand must have at least two card for an exact match.")
          ExactMatchCheckHATab.Checked = False
+         Exit Sub
       End If
 
       ' When checkbox is changed for exact match

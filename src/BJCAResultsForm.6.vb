@@ -121,6 +121,7 @@ Partial Public Class BJCAResultsForm
         BJCAShared.FillNumberTextBox(BaseSplitBoxETab, 0, 13, False, True, False)
         BaseHandUsedCheckETab.Checked = False
         ExNameBoxETab.Text = ""
+        ExRuleNameBoxETab.Text = ""
         ExStratETab.Text = ""
         ExStratETab.BackColor = FormRules.ColorTable.C(0)
         BJCAShared.FillNumberTextBox(ExStandBoxETab, 0, 13, False, True, False)

@@ -313,7 +313,7 @@ Partial Public Class BJCAResultsForm
     ''' This has the same body as the SelectedIndexChanged handler, so changes must be made to both.
     ''' </summary>
     Private Sub HardTDLabelComboboxFSTab_DropDown(ByVal sender As Object, _
-    ByVal e As System.EventArgs) Handles HardTDLabelComboboxFSTab.DropDown
+    ByVal e As System.EventArgs) Handles HardTDLabelComboboxFSTab.DropDownClosed
 
         Dim StratIdx As Integer
         Dim RowIdx As Integer
@@ -363,7 +363,7 @@ Partial Public Class BJCAResultsForm
     ''' This mirrors SoftTDLabelComboboxFSTab_SelectedIndexChanged, so keep the two in step.
     ''' </summary>
     Private Sub SoftTDLabelComboboxFSTab_DropDown(ByVal sender As Object, _
-    ByVal e As System.EventArgs) Handles SoftTDLabelComboboxFSTab.DropDown
+    ByVal e As System.EventArgs) Handles SoftTDLabelComboboxFSTab.DropDownClosed
 
         Dim StratIdx As Integer
         Dim RowIdx As Integer
@@ -412,7 +412,7 @@ Partial Public Class BJCAResultsForm
     ''' This mirrors HardCDLabelComboboxFSTab_SelectedIndexChanged, so keep the two in step.
     ''' </summary>
     Private Sub HardCDLabelComboboxFSTab_DropDown(ByVal sender As Object, _
-    ByVal e As System.EventArgs) Handles HardCDLabelComboboxFSTab.DropDown
+    ByVal e As System.EventArgs) Handles HardCDLabelComboboxFSTab.DropDownClosed
 
         Dim StratIdx As Integer
         Dim RowIdx As Integer
@@ -461,7 +461,7 @@ Partial Public Class BJCAResultsForm
     ''' This mirrors SoftCDLabelComboboxFSTab_SelectedIndexChanged, so keep the two in step.
     ''' </summary>
     Private Sub SoftCDLabelComboboxFSTab_DropDown(ByVal sender As Object, _
-    ByVal e As System.EventArgs) Handles SoftCDLabelComboboxFSTab.DropDown
+    ByVal e As System.EventArgs) Handles SoftCDLabelComboboxFSTab.DropDownClosed
 
         Dim StratIdx As Integer
         Dim RowIdx As Integer
@@ -510,7 +510,7 @@ Partial Public Class BJCAResultsForm
     ''' This mirrors PairCDLabelComboboxFSTab_SelectedIndexChanged, so keep the two in step.
     ''' </summary>
     Private Sub PairCDLabelComboboxFSTab_DropDown(ByVal sender As Object, _
-    ByVal e As System.EventArgs) Handles PairCDLabelComboboxFSTab.DropDown
+    ByVal e As System.EventArgs) Handles PairCDLabelComboboxFSTab.DropDownClosed
 
         Dim StratIdx As Integer
         Dim RowIdx As Integer

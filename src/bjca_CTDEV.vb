@@ -56,10 +56,10 @@ Partial Public Class BJCA
         UndealPCard(1)
 
         ' A-then-10 and 10-then-A are equally likely when cards are drawn without replacement, so
-        ' one order is computed and then doubled. P1 is the dealer ace-ten probability, and P2
-        ' also includes the player's ace-ten.
-        workSheet.Range("D3").Formula = 2 * (P1 - P2)
-        workSheet.Range("E3").Formula = 2 * P2
+        ' one order is computed and then doubled, and for both hands each of the four orders. P1
+        ' is the dealer ace-ten probability, and P2 also includes the player's ace-ten.
+        workSheet.Range("D3").Formula = 2 * P1 - 4 * P2
+        workSheet.Range("E3").Formula = 4 * P2
         workSheet.Range("F3").Formula = 2 * P1
 
         'Output the gameEVs in the appropriate table.

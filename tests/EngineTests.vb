@@ -84,6 +84,20 @@ Public Class EngineTests
         Assert.InRange(OptGameEV(rules), -0.005704 - Tolerance, -0.005704 + Tolerance)
     End Sub
 
+    ' With a peek under one upcard only, the no-peek split passes of the other upcard leave that
+    ' peek in force, so under BBO the game is worth what it is with both peeks.
+    <Fact>
+    Public Sub PeekUnderOneUpcardOnlyOutlastsTheOthersNoPeekSplits()
+        For Each aceChecked As Boolean In New Boolean() {True, False}
+            Dim rules As BJCARulesClass = InfiniteRules()
+            rules.CheckAce = aceChecked
+            rules.CheckTen = Not aceChecked
+            rules.BBO = True
+            rules.CDP = True
+            Assert.InRange(OptGameEV(rules), -0.005704 - Tolerance, -0.005704 + Tolerance)
+        Next
+    End Sub
+
     ' Without surrender after a split, a pair TD splits where its total surrenders is played
     ' like Opt's split (hit after the split), so an infinite deck gives no exception.
     <Fact>

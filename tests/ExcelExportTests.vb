@@ -53,6 +53,11 @@ Public Class ExcelExportTests
             Dim ev As Double = Double.Parse(ReadSheet(form.Results, "Summary")("C4"), CultureInfo.InvariantCulture)
             Assert.Equal(form.Results.Opt.GameEVs.NetGameEV, ev)
             Assert.Equal(CType(GetMember(form, "CDEVBoxSummTab"), TextBox).Text, CStr(Math.Round(ev * 100, 15)) & "%")
+            ' Dealer blackjack without and with the player's: an ace and a ten each, in either order.
+            Dim strategyEVs = ReadSheet(form.Results, "Strategy EVs")
+            Dim aceTen As Double = 2 * (1 / 13) * (4 / 13)
+            Assert.Equal(aceTen * aceTen, Double.Parse(strategyEVs("E3"), CultureInfo.InvariantCulture), 12)
+            Assert.Equal(aceTen - aceTen * aceTen, Double.Parse(strategyEVs("D3"), CultureInfo.InvariantCulture), 12)
 
             ' The CD pair plays of the strategy tables tab (pair rows aces first, upcard columns ace
             ' first) are the sheet's block C200:L209 (upcard columns 2 to ten, then ace).
@@ -66,6 +71,27 @@ Public Class ExcelExportTests
                     Assert.Equal(BJCAGlobalsClass.StratLongText(code), table(column & (199 + pair)))
                 Next
             Next
+            Directory.Delete(Path.GetDirectoryName(form.Results.ExcelFilePath), True)
+        End Using
+    End Sub
+
+    ' An export into a workbook whose rule list and exceptions table are longer from an earlier
+    ' export leaves none of their rows.
+    <Fact>
+    Public Sub ExportClearsTheLongerListsOfAnEarlierExport()
+        Using form As BJCAResultsForm = ComputeFromMainWindow()
+            Dim excel As New Microsoft.Office.Interop.Excel.Application
+            Dim book = excel.Workbooks.Open(form.Results.ExcelFilePath)
+            For row As Integer = 2 To 9
+                book.Worksheets("Special Rules").Range("A" & row).Formula = "Earlier rule"
+                book.Worksheets("Special Rules").Range("C" & row).Formula = "Earlier rule"
+            Next
+            book.Worksheets("Exceptions").Range("A7:R30").Formula = "Earlier exception"
+            Run(form.Results, "PrintRulesExcel", book)
+            Run(form.Results, "PrintExceptionsExcel", book)
+            excel.Visible = True
+            Assert.DoesNotContain("Earlier rule", ReadSheet(form.Results, "Special Rules").Values)
+            Assert.DoesNotContain("Earlier exception", ReadSheet(form.Results, "Exceptions").Values)
             Directory.Delete(Path.GetDirectoryName(form.Results.ExcelFilePath), True)
         End Using
     End Sub

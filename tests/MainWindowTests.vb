@@ -285,6 +285,42 @@ Public Class MainWindowTests
         IO.File.Delete(file)
     End Sub
 
+    ' A forced-strategy list stays up while open: a row label, a cell and the rule's strategy box
+    ' each take the play picked from it, and closing the list hides its box.
+    <Fact>
+    Public Sub ForcedStrategyListsStayOpenUntilAPlayIsPicked()
+        Using form As New BJCAMainForm
+            form.Show()
+            Ctl(Of TabControl)(form, "MainTabControl").SelectedIndex = 6
+            Dim label As Object = Ctl(Of Array)(form, "HardTDForcedTableLabelArray").GetValue(12 - 5)
+            Run(form, "HardTDForcedTableLabelArrayHandler_Click", label, EventArgs.Empty)
+            Dim rowBox As ComboBox = Ctl(Of ComboBox)(form, "HardTDLabelComboboxFSTab")
+            Assert.True(rowBox.Visible)
+            rowBox.SelectedItem = "D"
+            Assert.Equal("D", Cell(form, "HardTDForcedTableArray", 12 - 5, 9).Text)
+            Assert.False(rowBox.Visible)
+
+            Dim cellBox As ComboBox = Ctl(Of ComboBox)(form, "ForcedTableComboboxFSTab")
+            Run(form, "HardTDForcedTableArrayHandler_Click", Cell(form, "HardTDForcedTableArray", 13 - 5, 0), EventArgs.Empty)
+            Assert.True(cellBox.Visible)
+            cellBox.DroppedDown = False
+            Assert.False(cellBox.Visible)
+            Assert.Equal("--", Cell(form, "HardTDForcedTableArray", 13 - 5, 0).Text)
+
+            Ctl(Of TabControl)(form, "ForcedStratTabControlFSTab").SelectedIndex = 4
+            Dim strat As TextBox = Ctl(Of TextBox)(form, "ForcedRuleStratBoxFSTab")
+            Dim stratBox As ComboBox = Ctl(Of ComboBox)(form, "StrategyComboBoxFSTab")
+            Click(form, "ForcedRuleStratBoxFSTab_Click")
+            Assert.True(stratBox.Visible)
+            stratBox.SelectedItem = "H"
+            Assert.Equal("H", strat.Text)
+            Click(form, "ForcedRuleStratBoxFSTab_Click")
+            Assert.Equal("H", stratBox.Text)
+            stratBox.DroppedDown = False
+            Assert.Equal("H", strat.Text)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ColorTableRedrawsCellsAndRestores()
         Using form As New BJCAMainForm

@@ -162,9 +162,20 @@ Public Class ResultsForcedTests
     <Fact>
     Public Sub ForcedTableRowLabelSetsTheWholeRow()
         Using form As BJCAResultsForm = ComputeFromMainWindow(False)
+            Dim pages As TabControl = CType(GetMember(form, "ForcedStratTabControlFSTab"), TabControl)
+            CType(GetMember(form, "ResultsFormTabControl"), TabControl).SelectedTab = CType(pages.Parent, TabPage)
+            pages.SelectedTab = CType(CType(GetMember(form, "HardTDGroupFSTab"), Control).Parent, TabPage)
             Dim label As Object = CType(GetMember(form, "HardTDForcedTableLabelArray"), Array).GetValue(16 - 5)
             Click(form, "HardTDForcedTableLabelArrayHandler_Click", label)
+            ' The lists stay up while open: the row's, a cell's and the rule strategy's.
+            Assert.True(CType(GetMember(form, "HardTDLabelComboboxFSTab"), ComboBox).Visible)
             CType(GetMember(form, "HardTDLabelComboboxFSTab"), ComboBox).SelectedItem = "S"
+            Click(form, "HardTDForcedTableArrayHandler_Click", Cell(form, "HardTDForcedTableArray", 15 - 5, 9))
+            Assert.True(CType(GetMember(form, "ForcedTableComboboxFSTab"), ComboBox).Visible)
+            pages.SelectedTab = CType(CType(GetMember(form, "ForcedRuleDetailsGroupFSTab"), Control).Parent, TabPage)
+            Click(form, "ForcedRuleStratBoxFSTab_Click")
+            Assert.True(CType(GetMember(form, "StrategyComboBoxFSTab"), ComboBox).Visible)
+            CType(GetMember(form, "StrategyComboBoxFSTab"), ComboBox).DroppedDown = False
             For col As Integer = 0 To 9
                 Assert.Equal("S", Cell(form, "HardTDForcedTableArray", 16 - 5, col).Text)
                 Assert.Equal(1, CInt(Cell(form, "HardTDForcedTableArray", 16 - 5, col).Index))

@@ -123,6 +123,15 @@ Public Class Worksheet
     End Property
 
     ''' <summary>
+    ''' The block from one range to another, as in Excel: the smallest block holding both.
+    ''' </summary>
+    Public ReadOnly Property Range(ByVal Cell1 As Range, ByVal Cell2 As Range) As Range
+        Get
+            Return New Range(Me, Math.Min(Cell1.Row1, Cell2.Row1), Math.Min(Cell1.Col1, Cell2.Col1), Math.Max(Cell1.Row2, Cell2.Row2), Math.Max(Cell1.Col2, Cell2.Col2))
+        End Get
+    End Property
+
+    ''' <summary>
     ''' Writes every cell holding a value or a colour, row by row, to the file at path.
     ''' </summary>
     Friend Sub WriteText(ByVal path As String)
@@ -198,7 +207,7 @@ Public Class Range
     Private Const LastRow As Integer = 1048576
 
     Friend ReadOnly Sheet As Worksheet
-    Private ReadOnly Row1, Col1, Row2, Col2 As Integer
+    Friend ReadOnly Row1, Col1, Row2, Col2 As Integer
 
     Friend Sub New(ByVal onSheet As Worksheet, ByVal topRow As Integer, ByVal leftCol As Integer, ByVal bottomRow As Integer, ByVal rightCol As Integer)
         Sheet = onSheet
@@ -220,8 +229,11 @@ Public Class Range
     End Function
 
     Public Sub ClearContents()
-        For Each address In Addresses()
-            Sheet.Cells.Remove(address)
+        ' Only filled cells are looked at, as a block may reach the sheet's last row.
+        For Each address In Sheet.Cells.Keys.ToList()
+            Dim r, c As Integer
+            Worksheet.ParseCell(address, r, c)
+            If r >= Row1 AndAlso r <= Row2 AndAlso c >= Col1 AndAlso c <= Col2 Then Sheet.Cells.Remove(address)
         Next
     End Sub
 
