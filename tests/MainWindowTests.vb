@@ -293,7 +293,7 @@ Public Class MainWindowTests
             form.Show()
             Ctl(Of TabControl)(form, "MainTabControl").SelectedIndex = 6
             Dim label As Object = Ctl(Of Array)(form, "HardTDForcedTableLabelArray").GetValue(12 - 5)
-            Run(form, "HardTDForcedTableLabelArrayHandler_Click", label, EventArgs.Empty)
+            Click(form, "HardTDForcedTableLabelArrayHandler_Click", label)
             Dim rowBox As ComboBox = Ctl(Of ComboBox)(form, "HardTDLabelComboboxFSTab")
             Assert.True(rowBox.Visible)
             rowBox.SelectedItem = "D"
@@ -301,7 +301,7 @@ Public Class MainWindowTests
             Assert.False(rowBox.Visible)
 
             Dim cellBox As ComboBox = Ctl(Of ComboBox)(form, "ForcedTableComboboxFSTab")
-            Run(form, "HardTDForcedTableArrayHandler_Click", Cell(form, "HardTDForcedTableArray", 13 - 5, 0), EventArgs.Empty)
+            Click(form, "HardTDForcedTableArrayHandler_Click", Cell(form, "HardTDForcedTableArray", 13 - 5, 0))
             Assert.True(cellBox.Visible)
             cellBox.DroppedDown = False
             Assert.False(cellBox.Visible)
