@@ -1,4 +1,3 @@
-Imports Microsoft.Office.Core
 Partial Public Class BJCA
 
 

@@ -1,5 +1,4 @@
 Imports System.Math
-Imports Microsoft.Office.Core
 Imports Microsoft.Office.Interop.Excel
 
 Partial Public Class BJCA

@@ -3,8 +3,6 @@ Option Strict On
 Imports System.Math
 Imports Microsoft.Office.Interop
 Imports System.Runtime.InteropServices
-Imports System.DirectoryServices
-Imports Microsoft.Vbe.Interop
 
 
 Partial Public Class BJCA
