@@ -12,13 +12,9 @@ Public Module BJCAShared
     Public Const CTen As Integer = 10
 
     ''' <summary>
-    ''' Strategy code of an empty cell, reachable as StratBlank or Enumerations.StratBlank.
+    ''' Strategy code of an empty cell.
     ''' </summary>
-    Public Class Enumerations
-        Public Const StratBlank As Integer = 0
-    End Class
-
-    Public Const StratBlank As Integer = Enumerations.StratBlank
+    Public Const StratBlank As Integer = 0
 
     ' The forms also read these tables without the Constants qualifier. They are the same
     ' arrays as in BJCAGlobalsClass.
