@@ -2,52 +2,11 @@ Option Strict Off
 Option Explicit On
 
 Partial Public Class BJCA
-	'changes to the HandClass structure affect LoadOriginalShoe, ResetHandData
-	'and ApplyBonusRules2.  Peculiarity: Alter Playerhand(1) for calculation
-	'purposes only, but don't save to non-global playerhand().
-
-	'Changes to the Playerhand structure require changes to the Clear,
-	'LoadOriginalShoe and Maxbet functions.
-
-	'Pre-split hand assumes hand passed to ApplyBonusRulesPreSplit is
-	'nonsuited (or can be played as nonsuited).
-
-	'Changes:
-	'Handvalue and playerhandproblist are not reset in a sub; this must
-	'be done outside of the routine.
-    'Cardprob and HandProb classes have been replaced by two delegates by
-    'the same names
-
-	'ApplyBonusRules1 has been renamed ApplyBonusRulesNonSuitedHand
-	'ApplyBonusRules2 has been renamed ApplyBonusRulesPreSuited
-	'Loadoriginalshoe, Resetdata and Refilldata have been placed in the
-	'mod1.basimain module
-
-	'4/30/2000: Rules structure changed
-    'assigned to delegate function CardProb (formerly a class)
-
-	'5/18/2000: query rules, stop/play support included
-	'5/18/2000: randomized index application added (to basicmain.basisim
-	'and bjcasuited.applybonusrulessuited)
-
-	'5/19/2000: new approach to handprob.handprob; now stores P(hand|!bj)*(1-PBJ)
-	' and P(BJ) separately
-
-
-	'Preprocessing when Hand Class is used to record basic strategy data is
-	'not complicated as it is with advantage play.  BJHandDivisor will simply be
-	'set up as the number of possible three or more card player hands of each
-	'type-- the maximum number possible-- given the number of cards in
-	'the shoe.  BJHandNumerator is subsequently filled in as the number of times
-	'the player hand appears in simulations.
-
-	' variables used to store the player's hand(s) and the original dealing
-	' shoe composition
 
     ''' <summary>
     ''' When False, ApplyBonusRulesPreSuited does nothing.
     ''' </summary>
-    Public BonusRuleOn As Boolean  'modified 5/6/00
+    Public BonusRuleOn As Boolean
     'this variable indicates whether or not we are using bonus ruls
     'in a given run
 
@@ -81,7 +40,7 @@ Partial Public Class BJCA
         ' A natural blackjack that did not come from a split skips the whole rule loop, so
         ' noRuleYet stays True and the unadjusted stand EVs are returned. A 21 made after a split
         ' goes through the rules as an ordinary hand.
-        If (pHand.Hand.IsBJ() = False) Or (postSplit = True) Then 'truthtable: modified 5/6/00??
+        If (pHand.Hand.IsBJ() = False) Or (postSplit = True) Then
             ' if split and BJ, it should be considered a normal hand.
             stayResult = (1 - pHand.HandEVs.StandEV(upcard) - pHand.HandEVs.StandPushEV(upcard)) / 2
             ' this is the EV the player can expect to gain from this hand
@@ -119,16 +78,15 @@ Partial Public Class BJCA
                             ' matches any card count. With HardSoftOnly, the hand's softness must
                             ' match the rule's hand. OrLess and OrMore widen the card-count test:
                             ' NumCards 5 with OrMore matches hands of 5 or more cards.
-                            If ((pHand.Hand.Total = BonusRulesList.L(j).Hand.Total) Or (BonusRulesList.L(j).Hand.Total = 0)) AndAlso ((BonusRulesList.L(j).HardSoftOnly = False) Or ((BonusRulesList.L(j).HardSoftOnly = True) And (BonusRulesList.L(j).Hand.Soft = False) And (pHand.Hand.Soft = False)) Or ((BonusRulesList.L(j).HardSoftOnly = True) And (BonusRulesList.L(j).Hand.Soft = True) And (pHand.Hand.Soft = True))) AndAlso ((BonusRulesList.L(j).Hand.NumCards = 0) Or (BonusRulesList.L(j).Hand.NumCards = pHand.Hand.NumCards) Or ((BonusRulesList.L(j).OrLess) And (pHand.Hand.NumCards <= BonusRulesList.L(j).Hand.NumCards)) Or ((BonusRulesList.L(j).OrMore) And (pHand.Hand.NumCards >= BonusRulesList.L(j).Hand.NumCards))) Then successfulbetchecked = True 'truthtable
+                            If ((pHand.Hand.Total = BonusRulesList.L(j).Hand.Total) Or (BonusRulesList.L(j).Hand.Total = 0)) AndAlso ((BonusRulesList.L(j).HardSoftOnly = False) Or ((BonusRulesList.L(j).HardSoftOnly = True) And (BonusRulesList.L(j).Hand.Soft = False) And (pHand.Hand.Soft = False)) Or ((BonusRulesList.L(j).HardSoftOnly = True) And (BonusRulesList.L(j).Hand.Soft = True) And (pHand.Hand.Soft = True))) AndAlso ((BonusRulesList.L(j).Hand.NumCards = 0) Or (BonusRulesList.L(j).Hand.NumCards = pHand.Hand.NumCards) Or ((BonusRulesList.L(j).OrLess) And (pHand.Hand.NumCards <= BonusRulesList.L(j).Hand.NumCards)) Or ((BonusRulesList.L(j).OrMore) And (pHand.Hand.NumCards >= BonusRulesList.L(j).Hand.NumCards))) Then successfulbetchecked = True
                         End If
                     End If
-                    'truthtable
                     If successfulbetchecked = True Then
                         noRuleYet = False
                         ' Each matching rule clears the result before writing its own, so rules
                         ' never combine. The last matching rule in list order decides the outcome;
                         ' an earlier match only matters by clearing noRuleYet.
-                        bonusHandResults.Empty() 'truthtable
+                        bonusHandResults.Empty()
 
                         ' CheckStandEV is the outcome if the dealer turns out to have blackjack.
                         ' It is the rule's blackjack payoff when the rule covers this ace or ten
@@ -144,11 +102,9 @@ Partial Public Class BJCA
                         End If
 
 
-                        'truthtable  3p
                         If (Not (upcard = 1)) And (Not (upcard = 10)) Or ((upcard = 1) And (CheckAce = True) And ((Not (pHand.Hand.NumCards <= 2)) Or (postSplit))) Or ((upcard = 10) And (CheckTen = True) And ((Not (pHand.Hand.NumCards <= 2)) Or (postSplit))) Then
                             'if not bj upcard; or bj upcard and must check; there is no adjustment for bonus payouts for a q. bj
 
-                            'truthtable
                             If (Not BonusRulesList.L(j).MustWin) And (Not BonusRulesList.L(j).HandContinues) Then
                                 'handle gen.payoff =0, ucpayoff=0
                                 If BonusRulesList.L(j).PayoffGeneral = 0 And (Not ((BonusRulesList.L(j).Upcard = upcard) And (BonusRulesList.L(j).PayoffUCGeneral > 0))) Then
@@ -273,7 +229,6 @@ Partial Public Class BJCA
                             Else 'qbj upcard, hand=1.0
                                 'upcard is bj, hand checked, bonus must be checked, treat as noBJ payouts
 
-                                'truthtable
                                 If Not BonusRulesList.L(j).MustWin And Not BonusRulesList.L(j).HandContinues Then
                                     If ((BonusRulesList.L(j).PayoffGeneral = 0) And (Not ((BonusRulesList.L(j).Upcard = upcard) And (BonusRulesList.L(j).PayoffUCGeneral > 0)))) Then
                                         ' Here the dealer checks and the hand is a two-card
@@ -519,15 +474,12 @@ Partial Public Class BJCA
                             standBJEV = -1
                         End If
 
-                        'truthtable 3p
                         'modification:if upcard = 1, can't simply modify the nosuited by the suited probability;
                         'must handle separately
 
-                        'truthtable
                         If (Not (upcard = 1)) And (Not (upcard = 10)) Or ((upcard = 1) And (CheckAce = True) And (pHand.Hand.NumCards > 2)) Or ((upcard = 10) And (CheckTen = True) And (pHand.Hand.NumCards > 2)) Then
                             If Not BonusRulesList.L(rule).MustWin And Not BonusRulesList.L(rule).HandContinues Then
 
-                                'truthtablep4
                                 If nonSuitChance > 0 Then
                                     If BonusRulesList.L(rule).PayoffSuited = 0 And (Not ((BonusRulesList.L(rule).Upcard = upcard) And (BonusRulesList.L(rule).PayoffUCSuited > 0))) Then
                                         SuitedBonusEV.SuitedStandEV(upcard, suit) = nonSuitChance * (standEV1 - adjustedEV)
@@ -541,7 +493,6 @@ Partial Public Class BJCA
                                 End If
 
                                 If suitChance > 0 Then
-                                    'truthtablep4
                                     If (BonusRulesList.L(rule).PayoffSpecificSuit = 0) And (Not ((BonusRulesList.L(rule).Upcard = upcard) And (BonusRulesList.L(rule).PayoffUCSpecificSuit > 0))) Then
                                         SuitedBonusEV.SuitedStandEV(upcard, suit) = suitChance * (standEV1 - adjustedEV)
                                     Else
@@ -571,7 +522,6 @@ Partial Public Class BJCA
                                     End If
 
                                     If suitChance > 0 Then
-                                        'truthtablep4
                                         If BonusRulesList.L(rule).PayoffSpecificSuit = 0 And (Not ((BonusRulesList.L(rule).Upcard = upcard) And (BonusRulesList.L(rule).PayoffUCSpecificSuit > 0))) Then
                                             SuitedBonusEV.SuitedStandEV(upcard, suit) = suitChance * (standEV1 - adjustedEV)
                                         Else
@@ -604,7 +554,6 @@ Partial Public Class BJCA
                                     End If
 
                                     If suitChance > 0 Then
-                                        'truthtablep4
                                         If BonusRulesList.L(rule).PayoffSpecificSuit = 0 And (Not ((BonusRulesList.L(rule).Upcard = upcard) And (BonusRulesList.L(rule).PayoffUCSpecificSuit > 0))) Then
                                             SuitedBonusEV.SuitedStandEV(upcard, suit) = suitChance * (standEV1 - adjustedEV)
                                         Else
@@ -627,7 +576,6 @@ Partial Public Class BJCA
                                 If (Not BonusRulesList.L(rule).MustWin) And (Not BonusRulesList.L(rule).HandContinues) Then
                                     If nonSuitChance > 0 Then
 
-                                        'truthtablep4
                                         If ((BonusRulesList.L(rule).PayoffSuited = 0) And (Not ((BonusRulesList.L(rule).Upcard = upcard) And (BonusRulesList.L(rule).PayoffUCSuited > 0)))) Then
                                             SuitedBonusEV.SuitedStandEV(upcard, suit) = nonSuitChance * ((1 - bjprob) * (standEV1 - adjustedEV + bjprob) + bjprob * standBJEV)
                                             SuitedBonusEV.SuitedStandBJEV(upcard, suit) = nonSuitChance * standBJEV
@@ -643,7 +591,6 @@ Partial Public Class BJCA
                                     End If
 
                                     If suitChance > 0 Then
-                                        'truthtablep4
                                         If ((BonusRulesList.L(rule).PayoffSpecificSuit = 0) And (Not ((BonusRulesList.L(rule).Upcard = upcard) And (BonusRulesList.L(rule).PayoffUCSpecificSuit > 0)))) Then
                                             SuitedBonusEV.SuitedStandEV(upcard, suit) = suitChance * ((1 - bjprob) * (standEV1 - adjustedEV + bjprob) + bjprob * standBJEV)
 
@@ -661,7 +608,6 @@ Partial Public Class BJCA
                                 Else
                                     If BonusRulesList.L(rule).HandContinues Then
                                         If nonSuitChance > 0 Then
-                                            'truthtablep4
                                             If BonusRulesList.L(rule).PayoffSuited = 0 And (Not ((BonusRulesList.L(rule).Upcard = upcard) And (BonusRulesList.L(rule).PayoffUCSuited > 0))) Then
                                                 SuitedBonusEV.SuitedStandEV(upcard, suit) = nonSuitChance * (standEV1 - adjustedEV)
                                             Else
@@ -676,7 +622,6 @@ Partial Public Class BJCA
                                         End If
 
                                         If suitChance > 0 Then
-                                            'truthtablep4
                                             If BonusRulesList.L(rule).PayoffSpecificSuit = 0 And (Not ((BonusRulesList.L(rule).Upcard = upcard) And (BonusRulesList.L(rule).PayoffUCSpecificSuit > 0))) Then
                                                 SuitedBonusEV.SuitedStandEV(upcard, suit) = suitChance * (standEV1 - adjustedEV)
                                             Else
@@ -691,7 +636,6 @@ Partial Public Class BJCA
                                         End If
                                     Else
                                         If nonSuitChance > 0 Then
-                                            'truthtablep4
                                             If (BonusRulesList.L(rule).PayoffSuited = 0) And (Not ((BonusRulesList.L(rule).Upcard = upcard) And (BonusRulesList.L(rule).PayoffUCSuited > 0))) Then
                                                 SuitedBonusEV.SuitedStandEV(upcard, suit) = nonSuitChance * (standEV1 - adjustedEV)
                                             Else
@@ -704,7 +648,6 @@ Partial Public Class BJCA
                                         End If
 
                                         If suitChance > 0 Then
-                                            'truthtablep4
                                             If BonusRulesList.L(rule).PayoffSpecificSuit = 0 And (Not ((BonusRulesList.L(rule).Upcard = upcard) And (BonusRulesList.L(rule).PayoffUCSpecificSuit > 0))) Then
                                                 SuitedBonusEV.SuitedStandEV(upcard, suit) = suitChance * (standEV1 - adjustedEV)
                                             Else
@@ -721,7 +664,6 @@ Partial Public Class BJCA
                                 'BJ hands (true) handconts (false)
                                 If (Not BonusRulesList.L(rule).MustWin) And (Not BonusRulesList.L(rule).HandContinues) Then
                                     If nonSuitChance > 0 Then
-                                        'truthtablep4
                                         If (BonusRulesList.L(rule).PayoffSuited = 0) And (Not ((BonusRulesList.L(rule).Upcard = upcard) And (BonusRulesList.L(rule).PayoffUCSuited > 0))) Then
                                             SuitedBonusEV.SuitedStandEV(upcard, suit) = nonSuitChance * (standEV1 - adjustedEV)
                                             SuitedBonusEV.SuitedStandBJEV(upcard, suit) = nonSuitChance * standBJEV
@@ -737,7 +679,6 @@ Partial Public Class BJCA
                                     End If
 
                                     If suitChance > 0 Then
-                                        'truthtablep4
                                         If BonusRulesList.L(rule).PayoffSpecificSuit = 0 And (Not ((BonusRulesList.L(rule).Upcard = upcard) And (BonusRulesList.L(rule).PayoffUCSpecificSuit > 0))) Then
                                             SuitedBonusEV.SuitedStandEV(upcard, suit) = suitChance * (standEV1 - adjustedEV)
                                             SuitedBonusEV.SuitedStandBJEV(upcard, suit) = suitChance * standBJEV
@@ -755,7 +696,6 @@ Partial Public Class BJCA
                                 Else
                                     If BonusRulesList.L(rule).HandContinues Then
                                         If nonSuitChance > 0 Then
-                                            'truthtablep4
                                             If BonusRulesList.L(rule).PayoffSuited = 0 And (Not ((BonusRulesList.L(rule).Upcard = upcard) And (BonusRulesList.L(rule).PayoffUCSuited > 0))) Then
                                                 SuitedBonusEV.SuitedStandEV(upcard, suit) = nonSuitChance * (standEV1 - adjustedEV)
                                                 SuitedBonusEV.SuitedStandBJEV(upcard, suit) = nonSuitChance * -1
@@ -773,7 +713,6 @@ Partial Public Class BJCA
                                         End If
 
                                         If suitChance > 0 Then
-                                            'truthtablep4
                                             If BonusRulesList.L(rule).PayoffSpecificSuit = 0 And (Not ((BonusRulesList.L(rule).Upcard = upcard) And (BonusRulesList.L(rule).PayoffUCSpecificSuit > 0))) Then
                                                 SuitedBonusEV.SuitedStandEV(upcard, suit) = suitChance * (standEV1 - adjustedEV)
                                                 SuitedBonusEV.SuitedStandBJEV(upcard, suit) = suitChance * -1
@@ -791,7 +730,6 @@ Partial Public Class BJCA
                                         End If
                                     Else
                                         If nonSuitChance > 0 Then
-                                            'truthtablep4
                                             If (BonusRulesList.L(rule).PayoffSuited = 0) And (Not ((BonusRulesList.L(rule).Upcard = upcard) And (BonusRulesList.L(rule).PayoffUCSuited > 0))) Then
                                                 SuitedBonusEV.SuitedStandEV(upcard, suit) = nonSuitChance * (standEV1 - adjustedEV)
                                             Else
@@ -804,7 +742,6 @@ Partial Public Class BJCA
                                         End If
 
                                         If suitChance > 0 Then
-                                            'truthtablep4
                                             If (BonusRulesList.L(rule).PayoffSpecificSuit = 0) And (Not ((BonusRulesList.L(rule).Upcard = upcard) And (BonusRulesList.L(rule).PayoffUCSpecificSuit > 0))) Then
                                                 SuitedBonusEV.SuitedStandEV(upcard, suit) = suitChance * (standEV1 - adjustedEV)
                                             Else

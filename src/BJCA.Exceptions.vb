@@ -98,7 +98,7 @@ Partial Public Class BJCA
                                 ' An optimal code of 0 never produces an exception.
                                 If Opt.HandEVs(pr).EVs.Strat(u) <> TRO And _
                                    Opt.HandEVs(pr).EVs.Strat(u) <> 0 _
-                                Then    'Unified 1/4/2004 to 0
+                                Then
                                     NewException.Empty()
                                     NewException.Index = pr
                                     NewException.Upcard = u
@@ -190,7 +190,7 @@ Partial Public Class BJCA
 
                                     If Opt.HandEVs(pr).EVs.Strat(u) <> TRO And _
                                        Opt.HandEVs(pr).EVs.Strat(u) <> 0 _
-                                    Then    'Unified 1/4/2004 to 0
+                                    Then
                                         NewException.Empty()
                                         NewException.Index = pr
                                         NewException.Upcard = u
