@@ -1,9 +1,5 @@
 Partial Public Class BJCA
 
-
-    'Handling player rules.
-
-
     ''' <summary>
     ''' This fills the "Strategy EVs" sheet. It writes the blackjack probabilities, per-total
     ''' strategy EVs with and without the upcard condition, two-card pair EVs, two-rank hand EVs,

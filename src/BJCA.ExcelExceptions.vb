@@ -1,13 +1,11 @@
 Partial Public Class BJCA
 
-  ' Pair strategy stuff
-
   ''' <summary>
   ''' Gates the two post-split passes of PrintExceptionsExcel.
   ''' </summary>
   Public PrintPSExceptions As Boolean
 
-#Region "Flexibet"
+#Region " Exceptions sheet "
   ''' <summary>
   ''' Lists the hands and dealer cards where the full-composition strategy (Opt) differs from the
   ''' total-based strategy (TD), first before splits, then after splits, and finally Opt's split

@@ -8,7 +8,7 @@ Partial Public Class BJCA
 
 #End Region
 
-#Region " Normal Dealer Subroutines "
+#Region " Post-split aces and n-card EVs "
 
     ''' <summary>
     ''' Picks the play for a hand after splitting aces. Stand (code 1) is the baseline, and each

@@ -5,24 +5,6 @@ Imports VB = Microsoft.VisualBasic
 
 Partial Public Class BJCA
 
-    '*** New Version costs
-
-    '*** Use this instead of pointers
-
-    '*** Shoe
-
-    '*** Split Hands and Calculations
-
-    '*** Full Shoe Hand Probabilities
-
-    '*** BBO
-
-    '*** Check for dealer Ace/Ten under Peek ***
-
-    '*** Hands Allowed
-
-    '**************** Private Subroutines ***************
-
     Private Sub ComputeSplitHandProbs()
 
         Dim i1, i2, i3 As Integer
@@ -42,10 +24,8 @@ Partial Public Class BJCA
                             ' over from an earlier pass.
                             SplitProbs(i1, i2) = New BJCASplitProbsClass
 
-
                             For i3 = 1 To 10 ' Calc Cards
                                 If CardProb(i3, 0) > 0 Then
-                                    ' ----- new block down
                                     For j As Integer = 1 To NSplitCalcs
                                         Dim m As Integer = NPxHands(SplitCalcHands(j)).NP
 

@@ -4,18 +4,7 @@ Imports System.Math
 Imports Microsoft.Office.Interop
 Imports System.Runtime.InteropServices
 
-
 Partial Public Class BJCA
-
-
-    ' Strategy Objects
-
-    ' Data Structures For Storing Hand Probabilities
-
-    ' Player Hand Data
-
-    ' Shoe Objects
-
 
     ' Player Hand Split Data
     Public NPxHands() As BJCANPxClass
@@ -26,9 +15,6 @@ Partial Public Class BJCA
     ''' </summary>
     Public BJSplitAces As Boolean       ' Special BJ case for Split Aces
     Public BJSplitTens As Boolean    ' Special BJ case for Split Tens
-
-    ' Processing database
-
 
     '===================================================================================================================================================================================================================================
     '                                               Compute Split Card Decision EVs
