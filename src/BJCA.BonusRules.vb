@@ -57,10 +57,10 @@ Partial Public Class BJCA
             stand1Push = pHand.HandEVs.StandPushEV(upcard)
             'that's what it'll be if neither bonus or general bj bonus
             'applies
-            Dim successfulbetchecked As Boolean
+            Dim ruleMatches As Boolean
             For j = 0 To BonusRulesList.NumRules - 1
                 If BonusRulesList.L(j).RuleOn Then
-                    successfulbetchecked = False
+                    ruleMatches = False
                     ' PreSplit rules are tested only when postSplit is False, and PostSplit rules
                     ' only when it is True. A rule with both flags set applies in either case.
                     If (BonusRulesList.L(j).PreSplit And (postSplit = False)) Or (BonusRulesList.L(j).PostSplit And postSplit = True) Then
@@ -72,16 +72,16 @@ Partial Public Class BJCA
                         If BonusRulesList.L(j).UseSpecificHand Then
                             ' ExactMatch needs the same cards as the rule's hand; otherwise the
                             ' player's hand only has to contain the rule's cards.
-                            If ((BonusRulesList.L(j).ExactMatch And pHand.Hand.SameAs(BonusRulesList.L(j).Hand)) Or ((BonusRulesList.L(j).ExactMatch = False) And pHand.Hand.Includes(BonusRulesList.L(j).Hand))) Then successfulbetchecked = True
+                            If ((BonusRulesList.L(j).ExactMatch And pHand.Hand.SameAs(BonusRulesList.L(j).Hand)) Or ((BonusRulesList.L(j).ExactMatch = False) And pHand.Hand.Includes(BonusRulesList.L(j).Hand))) Then ruleMatches = True
                         Else  'use all qualifying hands
                             ' A rule Total of 0 matches any total, and a rule NumCards of 0
                             ' matches any card count. With HardSoftOnly, the hand's softness must
                             ' match the rule's hand. OrLess and OrMore widen the card-count test:
                             ' NumCards 5 with OrMore matches hands of 5 or more cards.
-                            If ((pHand.Hand.Total = BonusRulesList.L(j).Hand.Total) Or (BonusRulesList.L(j).Hand.Total = 0)) AndAlso ((BonusRulesList.L(j).HardSoftOnly = False) Or ((BonusRulesList.L(j).HardSoftOnly = True) And (BonusRulesList.L(j).Hand.Soft = False) And (pHand.Hand.Soft = False)) Or ((BonusRulesList.L(j).HardSoftOnly = True) And (BonusRulesList.L(j).Hand.Soft = True) And (pHand.Hand.Soft = True))) AndAlso ((BonusRulesList.L(j).Hand.NumCards = 0) Or (BonusRulesList.L(j).Hand.NumCards = pHand.Hand.NumCards) Or ((BonusRulesList.L(j).OrLess) And (pHand.Hand.NumCards <= BonusRulesList.L(j).Hand.NumCards)) Or ((BonusRulesList.L(j).OrMore) And (pHand.Hand.NumCards >= BonusRulesList.L(j).Hand.NumCards))) Then successfulbetchecked = True
+                            If ((pHand.Hand.Total = BonusRulesList.L(j).Hand.Total) Or (BonusRulesList.L(j).Hand.Total = 0)) AndAlso ((BonusRulesList.L(j).HardSoftOnly = False) Or ((BonusRulesList.L(j).HardSoftOnly = True) And (BonusRulesList.L(j).Hand.Soft = False) And (pHand.Hand.Soft = False)) Or ((BonusRulesList.L(j).HardSoftOnly = True) And (BonusRulesList.L(j).Hand.Soft = True) And (pHand.Hand.Soft = True))) AndAlso ((BonusRulesList.L(j).Hand.NumCards = 0) Or (BonusRulesList.L(j).Hand.NumCards = pHand.Hand.NumCards) Or ((BonusRulesList.L(j).OrLess) And (pHand.Hand.NumCards <= BonusRulesList.L(j).Hand.NumCards)) Or ((BonusRulesList.L(j).OrMore) And (pHand.Hand.NumCards >= BonusRulesList.L(j).Hand.NumCards))) Then ruleMatches = True
                         End If
                     End If
-                    If successfulbetchecked = True Then
+                    If ruleMatches = True Then
                         noRuleYet = False
                         ' Each matching rule clears the result before writing its own, so rules
                         ' never combine. The last matching rule in list order decides the outcome;
