@@ -24,14 +24,14 @@ Partial Public Class BJCA
 
         ' Declare
         Dim h, n, p, UC As Integer
-        Dim PBoxStandEV(), Rat As Double
+        Dim PairCardProb(), Rat As Double
         Dim DHDealStand As New BJCAHandClass
 
         Dim PostUCStand, EBonusRules As New BJCAHandEVsClass
         Dim PostSplitStand As New BJCAPlayerHandClass
 
         ' Slots 0 to 11 are indexed by n from 0 to NSplitHands, so NSplitHands must not exceed 11.
-        ReDim PBoxStandEV(11)
+        ReDim PairCardProb(11)
 
         ' Begin the computations for each card of the hand that may be split
         For h = 1 To 10
@@ -249,7 +249,7 @@ Partial Public Class BJCA
 
                                                 ' Set the StandEV = 0
                                                 PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), n).StandEV(UC) = 0
-                                                PBoxStandEV(n) = 0
+                                                PairCardProb(n) = 0
 
                                                 ' Fill Strat Objects using the first deviation found in the strategy series
                                                 Opt.HandEVs(p).SplitData(PlayerHands(p).PairIndex(h), n).Strat(UC) = 0
@@ -276,47 +276,47 @@ Partial Public Class BJCA
                                                     If UC = 1 And CheckAce Then
                                                         If h = 10 Then
                                                             ' Compute the probability of NP Ace given that a card other than an ace down of UC is NP and n1 = 1
-                                                            PBoxStandEV(n) = (CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP)
+                                                            PairCardProb(n) = (CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP)
                                                         Else
                                                             ' Compute the probability of NP Ten given that a card other than a ten down of UC is NP and n1 = 1
-                                                            PBoxStandEV(n) = ((CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) - ((CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP + 1 - (CurrentShoe.Cards(10) - PlayerHands(p).Hand.Cards(10))))) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP)
+                                                            PairCardProb(n) = ((CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) - ((CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP + 1 - (CurrentShoe.Cards(10) - PlayerHands(p).Hand.Cards(10))))) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP)
                                                         End If      ' h = 10
                                                     ElseIf UC = 10 And CheckTen Then
                                                         If h = 1 Then
                                                             ' Compute the probability of NP Ten given that a card other than a ten down of UC is NP and n1 = 1
-                                                            PBoxStandEV(n) = (CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP)
+                                                            PairCardProb(n) = (CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP)
                                                         Else
                                                             ' Compute the probability of NP Ace given that a card other than an ace down of UC is NP and n1 = 1
-                                                            PBoxStandEV(n) = ((CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) - ((CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP + 1 - (CurrentShoe.Cards(1) - PlayerHands(p).Hand.Cards(1))))) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP)
+                                                            PairCardProb(n) = ((CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) - ((CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP + 1 - (CurrentShoe.Cards(1) - PlayerHands(p).Hand.Cards(1))))) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP)
                                                         End If      ' h = 1
                                                     Else
                                                         ' Deal with the prob of NP a card given that a card other than the UC was not drawn
-                                                        PBoxStandEV(n) = (CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP + 1)
+                                                        PairCardProb(n) = (CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP + 1)
                                                     End If  ' UC = 1 And CheckAce
                                                 Else
                                                     ' VB's And binds tighter than Or, so this reads (UC
                                                     ' = 1 And CheckAce) Or (UC = 10 And CheckTen).
-                                                    ' PBoxStandEV is not cleared between h, p or UC, so
+                                                    ' PairCardProb is not cleared between h, p or UC, so
                                                     ' the UCH and CH slots read here hold whatever was
                                                     ' last stored in them, 0 for an entry the shoe cannot
                                                     ' supply. Slots that were never written are zero from
                                                     ' the ReDim.
                                                     If UC = 1 And CheckAce Or UC = 10 And CheckTen Then
                                                         ' Compute the probability of NP Ace or Ten given that a card other than an ace or ten is down of UC is NP
-                                                        PBoxStandEV(n) = ConditionalValue(PBoxStandEV(NPxHands(n).UCH), PBoxStandEV(NPxHands(n).CH), PBoxStandEV(NPxHands(n).UCH))
+                                                        PairCardProb(n) = ConditionalValue(PairCardProb(NPxHands(n).UCH), PairCardProb(NPxHands(n).CH), PairCardProb(NPxHands(n).UCH))
                                                     Else
                                                         ' Deal with the prob of NP a card given that a card other than the UC was not drawn
-                                                        PBoxStandEV(n) = (CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP + 1)
+                                                        PairCardProb(n) = (CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP + 1)
                                                     End If      ' UC = 10 And CheckTen
                                                 End If  ' NPxHands(n).NN = 1
 
                                                 ' Fill StandEV total objects with the correct condition resulting from whether there was or was not an nn or nni processed
-                                                PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), n).StandEV(UC) = ConditionalValue(PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), NPxHands(n).UCH).StandEV(UC), PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), NPxHands(n).CH).StandEV(UC), PBoxStandEV(n))
+                                                PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), n).StandEV(UC) = ConditionalValue(PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), NPxHands(n).UCH).StandEV(UC), PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), NPxHands(n).CH).StandEV(UC), PairCardProb(n))
                                                 ' StandPushEV and BonusEV use the same weight
-                                                ' PBoxStandEV(n) as StandEV, so all three mix the
+                                                ' PairCardProb(n) as StandEV, so all three mix the
                                                 ' UCH and CH entries in the same proportion.
-                                                PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), n).StandPushEV(UC) = ConditionalValue(PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), NPxHands(n).UCH).StandPushEV(UC), PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), NPxHands(n).CH).StandPushEV(UC), PBoxStandEV(n))
-                                                PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), n).BonusEV(UC) = ConditionalValue(PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), NPxHands(n).UCH).BonusEV(UC), PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), NPxHands(n).CH).BonusEV(UC), PBoxStandEV(n))
+                                                PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), n).StandPushEV(UC) = ConditionalValue(PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), NPxHands(n).UCH).StandPushEV(UC), PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), NPxHands(n).CH).StandPushEV(UC), PairCardProb(n))
+                                                PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), n).BonusEV(UC) = ConditionalValue(PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), NPxHands(n).UCH).BonusEV(UC), PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), NPxHands(n).CH).BonusEV(UC), PairCardProb(n))
                                                 Opt.HandEVs(p).SplitData(PlayerHands(p).PairIndex(h), n).Strat(UC) = 1
 
                                             End If  ' NPxHands(n).NP + PlayerHands(p).Hand.Cards(h) > CurrentShoe.Cards(h)
@@ -353,12 +353,12 @@ Partial Public Class BJCA
 
         ' Declare
         Dim h, n, p, UC As Integer
-        Dim PBoxStandEV() As Double
+        Dim PairCardProb() As Double
         Dim DHDealStand As New BJCAHandClass
         Dim PostUCStand As New BJCAHandEVsClass
 
         ' ReDim Arrays
-        ReDim PBoxStandEV(11)
+        ReDim PairCardProb(11)
 
         ' Check to see if the player could have a pair given that he has just produced a blackjack
         p = BJIndex
@@ -468,7 +468,7 @@ Partial Public Class BJCA
 
                                             ' Set the StandEV = 0
                                             PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), n).StandEV(UC) = 0
-                                            PBoxStandEV(n) = 0
+                                            PairCardProb(n) = 0
 
                                             ' Fill Strat Objects using the first deviation found in the strategy series
                                             Opt.HandEVs(p).SplitData(PlayerHands(p).PairIndex(h), n).Strat(UC) = 0
@@ -480,36 +480,36 @@ Partial Public Class BJCA
                                                 If UC = 1 And CheckAce Then
                                                     If h = 10 Then
                                                         ' Compute the probability of NP Ace given that a card other than an ace down of UC is NP and n1 = 1
-                                                        PBoxStandEV(n) = (CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP)
+                                                        PairCardProb(n) = (CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP)
                                                     Else
                                                         ' Compute the probability of NP Ten given that a card other than a ten down of UC is NP and n1 = 1
-                                                        PBoxStandEV(n) = ((CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) - ((CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP + 1 - (CurrentShoe.Cards(10) - PlayerHands(p).Hand.Cards(10))))) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP)
+                                                        PairCardProb(n) = ((CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) - ((CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP + 1 - (CurrentShoe.Cards(10) - PlayerHands(p).Hand.Cards(10))))) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP)
                                                     End If      ' h = 10
                                                 ElseIf UC = 10 And CheckTen Then
                                                     If h = 1 Then
                                                         ' Compute the probability of NP Ten given that a card other than a ten down of UC is NP and n1 = 1
-                                                        PBoxStandEV(n) = (CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP)
+                                                        PairCardProb(n) = (CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP)
                                                     Else
                                                         ' Compute the probability of NP Ace given that a card other than an ace down of UC is NP and n1 = 1
-                                                        PBoxStandEV(n) = ((CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) - ((CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP + 1 - (CurrentShoe.Cards(1) - PlayerHands(p).Hand.Cards(1))))) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP)
+                                                        PairCardProb(n) = ((CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) - ((CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP + 1 - (CurrentShoe.Cards(1) - PlayerHands(p).Hand.Cards(1))))) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP)
                                                     End If      ' h = 1
                                                 Else
                                                     ' Deal with the prob of NP a card given that a card other than the UC was not drawn
-                                                    PBoxStandEV(n) = (CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP + 1)
+                                                    PairCardProb(n) = (CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP + 1)
                                                 End If  ' UC = 1 And CheckAce
                                             Else
                                                 If UC = 1 And CheckAce Or UC = 10 And CheckTen Then
                                                     ' Compute the probability of NP Ace or Ten given that a card other than an ace or ten is down of UC is NP
-                                                    PBoxStandEV(n) = ConditionalValue(PBoxStandEV(NPxHands(n).UCH), PBoxStandEV(NPxHands(n).CH), PBoxStandEV(NPxHands(n).UCH))
+                                                    PairCardProb(n) = ConditionalValue(PairCardProb(NPxHands(n).UCH), PairCardProb(NPxHands(n).CH), PairCardProb(NPxHands(n).UCH))
                                                 Else
                                                     ' Deal with the prob of NP a card given that a card other than the UC was not drawn
-                                                    PBoxStandEV(n) = (CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP + 1)
+                                                    PairCardProb(n) = (CurrentShoe.Cards(h) - PlayerHands(p).Hand.Cards(h) - NPxHands(n).NP) / (CurrentShoe.CardsLeft - PlayerHands(p).Hand.NumCards - NPxHands(n).NN - NPxHands(n).NP + 1)
                                                 End If      ' UC = 10 And CheckTen
                                             End If  ' NPxHands(n).NN = 1
 
                                             ' Fill StandEV total objects with the correct condition resulting from whether there was or was not an nn or nni processed
-                                            PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), n).StandEV(UC) = ConditionalValue(PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), NPxHands(n).UCH).StandEV(UC), PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), NPxHands(n).CH).StandEV(UC), PBoxStandEV(n))
-                                            PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), n).StandPushEV(UC) = ConditionalValue(PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), NPxHands(n).UCH).StandPushEV(UC), PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), NPxHands(n).CH).StandPushEV(UC), PBoxStandEV(n))
+                                            PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), n).StandEV(UC) = ConditionalValue(PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), NPxHands(n).UCH).StandEV(UC), PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), NPxHands(n).CH).StandEV(UC), PairCardProb(n))
+                                            PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), n).StandPushEV(UC) = ConditionalValue(PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), NPxHands(n).UCH).StandPushEV(UC), PlayerHands(p).SplitEVs(PlayerHands(p).PairIndex(h), NPxHands(n).CH).StandPushEV(UC), PairCardProb(n))
                                             Opt.HandEVs(p).SplitData(PlayerHands(p).PairIndex(h), n).Strat(UC) = 1
                                         End If  ' NPxHands(n).NP + PlayerHands(p).Hand.Cards(h) > CurrentShoe.Cards(h)
 
