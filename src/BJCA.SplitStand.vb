@@ -24,7 +24,7 @@ Partial Public Class BJCA
 
         ' Declare
         Dim h, n, p, UC As Integer
-        Dim PairCardProb(), Rat As Double
+        Dim PairCardProb(), bjProb As Double
         Dim DHDealStand As New BJCAHandClass
 
         Dim PostUCStand, EBonusRules As New BJCAHandEVsClass
@@ -102,32 +102,32 @@ Partial Public Class BJCA
                                         If BonusRuleOn Then
                                             ' A bonus ratio is computed only for an ace up without
                                             ' CheckAce or a ten up without CheckTen. For any other
-                                            ' UC, Rat is 0, but the bonus rules still run.
+                                            ' UC, bjProb is 0, but the bonus rules still run.
                                             If (UC = 1 And Not CheckAce) Or (UC = 10 And Not CheckTen) Then
                                                 ' Compute the Bonus Rule EV
                                                 If UC = 1 And Not CheckAce Then
-                                                    ' Rat reads the other blackjack rank: with an ace up
+                                                    ' bjProb reads the other blackjack rank: with an ace up
                                                     ' it uses the number of tens held, and with a ten up
                                                     ' the number of aces held. Both read the augmented
                                                     ' DHDealStand, so the NP + 1 extra h cards count.
                                                     ' The divisor row is one above its card count.
-                                                    Rat = BJHandNumerator(10, DHDealStand.Cards(10), 1) / BJHandDivisor(DHDealStand.NumCards + 1, 1)
+                                                    bjProb = BJHandNumerator(10, DHDealStand.Cards(10), 1) / BJHandDivisor(DHDealStand.NumCards + 1, 1)
                                                 ElseIf UC = 10 And Not CheckTen Then
-                                                    Rat = BJHandNumerator(1, DHDealStand.Cards(1), 1) / BJHandDivisor(DHDealStand.NumCards + 1, 1)
+                                                    bjProb = BJHandNumerator(1, DHDealStand.Cards(1), 1) / BJHandDivisor(DHDealStand.NumCards + 1, 1)
                                                 Else
-                                                    Rat = 0.0
+                                                    bjProb = 0.0
                                                 End If  ' UC = 1 And Not CheckAce
 
                                             Else
                                                 ' Set bonus rule = 0
-                                                Rat = 0.0
+                                                bjProb = 0.0
                                             End If  ' (UC = 1 And Not CheckAce) Or (UC = 10 And Not CheckTen)
 
                                             ' Empty EBonus
                                             EBonusRules.Empty()
 
                                             ' Apply Bonus Rules
-                                            EBonusRules = ApplyBonusRulesNonSuitedHand(PostSplitStand, UC, Rat, True, False)
+                                            EBonusRules = ApplyBonusRulesNonSuitedHand(PostSplitStand, UC, bjProb, True, False)
 
                                             ' Add the Stand EVs without the bonus rules to the current player split EVs class
                                             PostSplitStand.HandEVs.StandEV(UC) = EBonusRules.StandEV(UC)
