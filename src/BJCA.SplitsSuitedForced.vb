@@ -19,13 +19,13 @@ Partial Public Class BJCA
         canH = (paircard <> 1 Or HSA) And cStrat.HandEVs(index).HPostallowed(upcard)
 
         Select Case strat
-            Case JBJCAStratEVs.JDbl, JBJCAStratEVs.JHS4
+            Case JBJCAStratEVs.JDbl, JBJCAStratEVs.JSplitDbl
                 If canD Then play = 2 Else play = 4
             Case JBJCAStratEVs.JRD
                 If canD Then play = 2 Else play = 1
-            Case JBJCAStratEVs.JHit, JBJCAStratEVs.JHS3
+            Case JBJCAStratEVs.JHit, JBJCAStratEVs.JSplitHit
                 play = 4
-            Case JBJCAStratEVs.JRHit, JBJCAStratEVs.JHS6
+            Case JBJCAStratEVs.JRHit, JBJCAStratEVs.JSplitSurr
                 If canR Then play = 5 Else play = 4
             Case JBJCAStratEVs.JRStand, JBJCAStratEVs.JRSur
                 If canR Then play = 5 Else play = 1
@@ -601,7 +601,7 @@ Partial Public Class BJCA
         Dim match As Boolean
 
         If Not rule.RuleOn Or (rule.Upcard <> 0 And rule.Upcard <> upcard) Then Exit Sub
-        If rule.Strat >= JBJCAStratEVs.JHS2 And rule.Strat <= JBJCAStratEVs.JHS6 Then
+        If rule.Strat >= JBJCAStratEVs.JSplit And rule.Strat <= JBJCAStratEVs.JSplitSurr Then
             If pair = 0 Then Exit Sub
             If SplitIndex(pair, upcard) <> index Then Exit Sub
         End If
@@ -750,7 +750,7 @@ Partial Public Class BJCA
             For u = 1 To 10
                 If SplitIndex(n, u) > 0 Then
                     strat = cStrat.HandEVs(SplitIndex(n, u)).EVs.Strat(u)
-                    If strat >= JBJCAStratEVs.JHS2 And strat <= JBJCAStratEVs.JHS6 Then
+                    If strat >= JBJCAStratEVs.JSplit And strat <= JBJCAStratEVs.JSplitSurr Then
                         rule.Hand.Copy(PlayerHands(SplitIndex(n, u)).Hand)
                         rule.Upcard = u
                         rule.Strat = strat

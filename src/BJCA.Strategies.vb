@@ -238,7 +238,7 @@ Partial Public Class BJCA
                 If cStrat.HandEVs(index).RPreallowed(upcard) > 0 Then play = 5 Else play = 4
             Case JBJCAStratEVs.JRStand, JBJCAStratEVs.JRSur
                 If cStrat.HandEVs(index).RPreallowed(upcard) > 0 Then play = 5 Else play = 1
-            Case JBJCAStratEVs.JHS2 To JBJCAStratEVs.JHS6
+            Case JBJCAStratEVs.JSplit To JBJCAStratEVs.JSplitSurr
                 play = 7
             Case Else
                 play = 1

@@ -93,8 +93,8 @@ Partial Public Class BJCA
                     If cStrat.HandEVs(index).RPreallowed(upcard) = 0 Then
                         cStrat.HandEVs(index).EVs.Strat(upcard) = JBJCAStratEVs.JHit
                     End If
-                Case JBJCAStratEVs.JHS2, JBJCAStratEVs.JHS3, JBJCAStratEVs.JHS4, _
-                JBJCAStratEVs.JHS5, JBJCAStratEVs.JHS6
+                Case JBJCAStratEVs.JSplit, JBJCAStratEVs.JSplitHit, JBJCAStratEVs.JSplitDbl, _
+                JBJCAStratEVs.JSplitStand, JBJCAStratEVs.JSplitSurr
                     'Find value of pair card
                     handValue = 1
                     ' Precondition: the hand holds exactly two cards of one rank. Otherwise
@@ -110,24 +110,24 @@ Partial Public Class BJCA
 
                         Select Case cStrat.HandEVs(index).EVs.Strat(upcard)
 
-                            Case JBJCAStratEVs.JHS2
+                            Case JBJCAStratEVs.JSplit
 
-                                ' JHS2 to JHS6 choose what the hands do after the split. JHS2 and
-                                ' a JHS4 or JHS6 whose option is not allowed fall back to an
+                                ' JSplit to JSplitSurr choose what the hands do after the split. JSplit and a
+                                ' JSplitDbl or JSplitSurr whose option is not allowed fall back to an
                                 ' unforced stand.
                                 cStrat.HandEVs(index).PostForced(upcard) = False
                                 cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JStand
 
-                            Case JBJCAStratEVs.JHS3
+                            Case JBJCAStratEVs.JSplitHit
                                 cStrat.HandEVs(index).PostForced(upcard) = True
                                 cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JHit
 
-                            Case JBJCAStratEVs.JHS5
+                            Case JBJCAStratEVs.JSplitStand
 
                                 cStrat.HandEVs(index).PostForced(upcard) = True
                                 cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JRSur
 
-                            Case JBJCAStratEVs.JHS4
+                            Case JBJCAStratEVs.JSplitDbl
 
                                 If cStrat.HandEVs(index).DPostallowed(upcard) Then
                                     cStrat.HandEVs(index).PostForced(upcard) = True
@@ -137,7 +137,7 @@ Partial Public Class BJCA
                                     cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JStand
                                 End If
 
-                            Case JBJCAStratEVs.JHS6
+                            Case JBJCAStratEVs.JSplitSurr
 
                                 ' RPostallowed is a count, not a flag, so zero means surrender is
                                 ' not allowed.
@@ -216,8 +216,8 @@ Partial Public Class BJCA
                     If cStrat.HandEVs(index).RPostallowed(upcard) = 0 Then
                         cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JHit
                     End If
-                Case JBJCAStratEVs.JHS2, JBJCAStratEVs.JHS3, JBJCAStratEVs.JHS4, _
-                    JBJCAStratEVs.JHS5, JBJCAStratEVs.JHS6
+                Case JBJCAStratEVs.JSplit, JBJCAStratEVs.JSplitHit, JBJCAStratEVs.JSplitDbl, _
+                    JBJCAStratEVs.JSplitStand, JBJCAStratEVs.JSplitSurr
                     'Find value of pair card
                     handValue = 1
                     Do While PlayerHands(index).Hand.Cards(handValue) <> 2
@@ -227,19 +227,19 @@ Partial Public Class BJCA
                     If SplitIndex(handValue, upcard) > 0 Then
 
                         Select Case cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard)
-                            Case JBJCAStratEVs.JHS2
+                            Case JBJCAStratEVs.JSplit
                                 cStrat.HandEVs(index).PostForced(upcard) = False
                                 cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JStand
 
-                            Case JBJCAStratEVs.JHS3
+                            Case JBJCAStratEVs.JSplitHit
                                 cStrat.HandEVs(index).PostForced(upcard) = True
                                 cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JHit
 
-                            Case JBJCAStratEVs.JHS5
+                            Case JBJCAStratEVs.JSplitStand
                                 cStrat.HandEVs(index).PostForced(upcard) = True
                                 cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JRSur
 
-                            Case JBJCAStratEVs.JHS4
+                            Case JBJCAStratEVs.JSplitDbl
                                 If cStrat.HandEVs(index).DPostallowed(upcard) Then
                                     cStrat.HandEVs(index).PostForced(upcard) = True
                                     cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JDbl
@@ -248,7 +248,7 @@ Partial Public Class BJCA
                                     cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JStand
                                 End If
 
-                            Case JBJCAStratEVs.JHS6
+                            Case JBJCAStratEVs.JSplitSurr
                                 If cStrat.HandEVs(index).RPostallowed(upcard) > 0 Then
                                     cStrat.HandEVs(index).PostForced(upcard) = True
                                     cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JRSur

@@ -18,11 +18,11 @@ Public Enum JBJCAStratEVs
     JHit = 4        'hit
     JRHit = 5       'surrender, else hit
     JRStand = 6     'surrender, else stand
-    JHS2 = 7        'split; the split hands play freely
-    JHS5 = 8        'split, then stand (surrender where a forced surrender is allowed)
-    JHS4 = 9        'split, then double
-    JHS3 = 10       'split, then hit
-    JHS6 = 11       'split, then surrender
+    JSplit = 7      'split; the split hands play freely
+    JSplitStand = 8 'split, then stand (surrender where a forced surrender is allowed)
+    JSplitDbl = 9   'split, then double
+    JSplitHit = 10  'split, then hit
+    JSplitSurr = 11 'split, then surrender
     JHSf = 12       'no stand
     JDbf = 13       'no double
     JHHf = 14       'no hit
