@@ -58,26 +58,26 @@ Partial Public Class BJCA
 
             Select Case cStrat.HandEVs(index).EVs.Strat(upcard)
 
-                ' A forced stand ends up unforced. All options are re-enabled and JStand is kept
+                ' A code that forces nothing. All options are re-enabled and JUnforced is kept
                 ' only as the strategy label. Double and surrender flags come back from
                 ' PlayerHands rather than True, so rule limits still hold.
-                Case JBJCAStratEVs.JStand             'If stand is forced, restore the original allowed options
+                Case JBJCAStratEVs.JUnforced             'If nothing is forced, restore the original allowed options
                     cStrat.HandEVs(index).SPreallowed(upcard) = True
                     cStrat.HandEVs(index).HPreallowed(upcard) = True
                     cStrat.HandEVs(index).PAllowed(upcard) = True
                     cStrat.HandEVs(index).DPreallowed(upcard) = PlayerHands(index).DPreallowed(upcard)
                     cStrat.HandEVs(index).RPreallowed(upcard) = PlayerHands(index).RPreallowed(upcard)
                     cStrat.HandEVs(index).PreForced(upcard) = False
-                    cStrat.HandEVs(index).EVs.Strat(upcard) = JBJCAStratEVs.JStand
+                    cStrat.HandEVs(index).EVs.Strat(upcard) = JBJCAStratEVs.JUnforced
                 ' JHit and JRSur pass through unchanged and stay forced.
                 Case JBJCAStratEVs.JHit 'If hit is forced, do nothing
                 Case JBJCAStratEVs.JRSur
                 ' Forced composite actions fall back to their plain form when the needed option
-                ' was not allowed. JRD and JRStand become JRH, and JDbl and JRHit become JHit.
+                ' was not allowed. JRD and JRStand become JStand, and JDbl and JRHit become JHit.
                 Case JBJCAStratEVs.JRD                       'If RD forced, allow only if original allowed
 
                     If cStrat.HandEVs(index).DPreallowed(upcard) = False Then
-                        cStrat.HandEVs(index).EVs.Strat(upcard) = JBJCAStratEVs.JRH
+                        cStrat.HandEVs(index).EVs.Strat(upcard) = JBJCAStratEVs.JStand
                     End If
 
                 Case JBJCAStratEVs.JDbl                      'If double forced, allow only if original allowed
@@ -87,7 +87,7 @@ Partial Public Class BJCA
 
                 Case JBJCAStratEVs.JRStand                      'If RStand forced, allow only if original allowed
                     If cStrat.HandEVs(index).RPreallowed(upcard) = 0 Then
-                        cStrat.HandEVs(index).EVs.Strat(upcard) = JBJCAStratEVs.JRH
+                        cStrat.HandEVs(index).EVs.Strat(upcard) = JBJCAStratEVs.JStand
                     End If
                 Case JBJCAStratEVs.JRHit                       'If RHit forced, allow only if original allowed
                     If cStrat.HandEVs(index).RPreallowed(upcard) = 0 Then
@@ -114,9 +114,9 @@ Partial Public Class BJCA
 
                                 ' JSplit to JSplitSurr choose what the hands do after the split. JSplit and a
                                 ' JSplitDbl or JSplitSurr whose option is not allowed fall back to an
-                                ' unforced stand.
+                                ' unforced play.
                                 cStrat.HandEVs(index).PostForced(upcard) = False
-                                cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JStand
+                                cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JUnforced
 
                             Case JBJCAStratEVs.JSplitHit
                                 cStrat.HandEVs(index).PostForced(upcard) = True
@@ -134,7 +134,7 @@ Partial Public Class BJCA
                                     cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JDbl
                                 Else
                                     cStrat.HandEVs(index).PostForced(upcard) = False
-                                    cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JStand
+                                    cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JUnforced
                                 End If
 
                             Case JBJCAStratEVs.JSplitSurr
@@ -146,7 +146,7 @@ Partial Public Class BJCA
                                     cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JRSur
                                 Else
                                     cStrat.HandEVs(index).PostForced(upcard) = False
-                                    cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JStand
+                                    cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JUnforced
                                 End If
                         End Select
                     End If
@@ -187,19 +187,19 @@ Partial Public Class BJCA
         If cStrat.HandEVs(index).PostForced(upcard) Then
             Select Case cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard)
 
-                Case JBJCAStratEVs.JStand
-                    'If stand is forced post split, restore the original allowed options
+                Case JBJCAStratEVs.JUnforced
+                    'If nothing is forced post split, restore the original allowed options
                     cStrat.HandEVs(index).SPostallowed(upcard) = True
                     cStrat.HandEVs(index).HPostallowed(upcard) = True
                     cStrat.HandEVs(index).DPostallowed(upcard) = PlayerHands(index).DPostallowed(upcard)
                     cStrat.HandEVs(index).RPostallowed(upcard) = PlayerHands(index).RPostallowed(upcard)
                     cStrat.HandEVs(index).PostForced(upcard) = False
-                    cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JStand
+                    cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JUnforced
                 Case JBJCAStratEVs.JHit 'If hit is forced, do nothing
                 Case JBJCAStratEVs.JRSur
                 Case JBJCAStratEVs.JRD   'If RD forced, allow only if original allowed
                     If cStrat.HandEVs(index).DPostallowed(upcard) = False Then
-                        cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JRH
+                        cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JStand
                     End If
 
                 Case JBJCAStratEVs.JDbl   'If double forced, allow only if original allowed
@@ -209,7 +209,7 @@ Partial Public Class BJCA
 
                 Case JBJCAStratEVs.JRStand   'If RStand forced, allow only if original allowed
                     If cStrat.HandEVs(index).RPostallowed(upcard) = 0 Then
-                        cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JRH
+                        cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JStand
                     End If
 
                 Case JBJCAStratEVs.JRHit  'If RHit forced, allow only if original allowed
@@ -229,7 +229,7 @@ Partial Public Class BJCA
                         Select Case cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard)
                             Case JBJCAStratEVs.JSplit
                                 cStrat.HandEVs(index).PostForced(upcard) = False
-                                cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JStand
+                                cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JUnforced
 
                             Case JBJCAStratEVs.JSplitHit
                                 cStrat.HandEVs(index).PostForced(upcard) = True
@@ -245,7 +245,7 @@ Partial Public Class BJCA
                                     cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JDbl
                                 Else
                                     cStrat.HandEVs(index).PostForced(upcard) = False
-                                    cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JStand
+                                    cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JUnforced
                                 End If
 
                             Case JBJCAStratEVs.JSplitSurr
@@ -254,7 +254,7 @@ Partial Public Class BJCA
                                     cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JRSur
                                 Else
                                     cStrat.HandEVs(index).PostForced(upcard) = False
-                                    cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JStand
+                                    cStrat.HandEVs(index).EVs.ForcedPostStrat(upcard) = JBJCAStratEVs.JUnforced
                                 End If
 
                         End Select

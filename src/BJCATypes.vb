@@ -12,7 +12,7 @@ Public Delegate Function CardProbDelegate(ByVal card As Integer, ByVal upcard As
 ''' </summary>
 Public Enum JBJCAStratEVs
     JNone = 0       'no strategy
-    JStand = 0      'no forced play: ApplyForcedRuleHandUpcard restores the options (JRH is stand)
+    JUnforced = 0   'no forced play: ApplyForcedRuleHandUpcard restores the options
     JDbl = 2        'double, else hit
     JRD = 3         'double, else stand
     JHit = 4        'hit
@@ -29,7 +29,7 @@ Public Enum JBJCAStratEVs
     JRHf = 15       'no surrender
     JPf = 16        'no split
     JRSur = 17      'surrender, set only as a forced post-split play (never shown)
-    JRH = 1         'what a double-else-stand or surrender-else-stand falls back to: stand
+    JStand = 1      'stand; what a double-else-stand or surrender-else-stand falls back to
 End Enum
 
 ''' <summary>
