@@ -190,7 +190,7 @@ Public Module BJCAShared
     ''' </summary>
     Public Function GetStringHand(ByVal text As String) As BJCAHandClass
         Dim hand As New BJCAHandClass
-        For Each ch As Char In CStr(text)
+        For Each ch As Char In text
             Select Case Char.ToUpper(ch)
                 Case "A"c, "1"c : hand.Cards(1) += 1
                 Case "T"c : hand.Cards(10) += 1
@@ -202,7 +202,7 @@ Public Module BJCAShared
     End Function
 
     Public Function ValidCardString(ByVal text As String) As Boolean
-        For Each ch As Char In CStr(text)
+        For Each ch As Char In text
             Select Case Char.ToUpper(ch)
                 Case "A"c, "T"c, "1"c To "9"c
                 Case Else
