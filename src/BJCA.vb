@@ -471,7 +471,7 @@ Partial Public Class BJCA
 
         Dim DealerProb As Double
         Dim HandTotal As Integer
-        Dim TempControl As New BJCAHandEVsClass
+        Dim result As New BJCAHandEVsClass
         'temp structure used to store as dealer probabilities
 
 
@@ -491,7 +491,7 @@ Partial Public Class BJCA
                 For usupcard = minUC To maxUC
 
                     If UCAllowed(usupcard) Then
-                        TempControl.DealerProbs(usupcard, HandTotal - 17) = Me.DealerProbs(key).p(usupcard, HandTotal - 17)
+                        result.DealerProbs(usupcard, HandTotal - 17) = Me.DealerProbs(key).p(usupcard, HandTotal - 17)
 
                     End If      'If upcard is possible
 
@@ -525,7 +525,7 @@ Partial Public Class BJCA
                             BJHandNumerator(usupcard, hand.Cards(usupcard), 1) <> 0.0 Then            'If upcard is possible
                                 '     the current dealer hand multiplier  is not zero
                                 '     the result of validate hand is not zero
-                                TempControl.DealerProbs(usupcard, DealerHands(DHCount).Hand.Total - 17) = TempControl.DealerProbs(usupcard, DealerHands(DHCount).Hand.Total - 17) _
+                                result.DealerProbs(usupcard, DealerHands(DHCount).Hand.Total - 17) = result.DealerProbs(usupcard, DealerHands(DHCount).Hand.Total - 17) _
                                 + CurrentProb * DealerHands(DHCount).Multiplier(usupcard) / BJHandNumerator(usupcard, hand.Cards(usupcard), 1)
 
 
@@ -559,7 +559,7 @@ Partial Public Class BJCA
                             Not BJHandNumerator(usupcard, hand.Cards(usupcard), 1) = 0.0 Then                           'If upcard is possible
                                 '     the current dealer hand multiplier  is not zero
                                 '     the result of validate hand is not zero
-                                TempControl.DealerProbs(usupcard, DealerHands(DHCount).Hand.Total - 17) = TempControl.DealerProbs(usupcard, DealerHands(DHCount).Hand.Total - 17) _
+                                result.DealerProbs(usupcard, DealerHands(DHCount).Hand.Total - 17) = result.DealerProbs(usupcard, DealerHands(DHCount).Hand.Total - 17) _
                                 + CurrentProb * DealerHands(DHCount).Multiplier(usupcard) / BJHandNumerator(usupcard, hand.Cards(usupcard), 1)
                                 'Increments probability by probability of dealing that hand
                                 'multiplied by the dealer multiplier
@@ -591,7 +591,7 @@ Partial Public Class BJCA
                                 '     the current dealer hand multiplier  is not zero
                                 '     the result of validate hand is not zero
 
-                                TempControl.DealerProbs(usupcard, DealerHands(DHCount).Hand.Total - 17) = TempControl.DealerProbs(usupcard, DealerHands(DHCount).Hand.Total - 17) _
+                                result.DealerProbs(usupcard, DealerHands(DHCount).Hand.Total - 17) = result.DealerProbs(usupcard, DealerHands(DHCount).Hand.Total - 17) _
                                 + CurrentProb * DealerHands(DHCount).Multiplier(usupcard) / BJHandNumerator(usupcard, hand.Cards(usupcard), 1)
                                 'Increments probability by probability of dealing that hand
                                 'multiplied by the dealer multiplier
@@ -622,12 +622,12 @@ Partial Public Class BJCA
 
             'Save this dealer probabilities to the storage dictionary
             For usupcard = 1 To 10
-                ' The cached entry is filled from TempControl before the peek adjustment below
-                ' changes TempControl. The dictionary therefore holds unadjusted probabilities,
+                ' The cached entry is filled from result before the peek adjustment below
+                ' changes result. The dictionary therefore holds unadjusted probabilities,
                 ' and the cache-hit path re-applies the adjustment on every use. Moving this save
                 ' below the adjustment would apply it twice to cached hands.
                 For HandTotal = 17 To 21
-                    DealerProbs.p(usupcard, HandTotal - 17) = TempControl.DealerProbs(usupcard, HandTotal - 17)
+                    DealerProbs.p(usupcard, HandTotal - 17) = result.DealerProbs(usupcard, HandTotal - 17)
                 Next
             Next
 
@@ -637,11 +637,11 @@ Partial Public Class BJCA
         End If
 
         For usupcard = minUC To maxUC           'Adjusts the probabilities for each upcard
-            DealerProb = TempControl.DealerProbs(usupcard, 0) _
-            + TempControl.DealerProbs(usupcard, 1) _
-            + TempControl.DealerProbs(usupcard, 2) _
-            + TempControl.DealerProbs(usupcard, 3) _
-            + TempControl.DealerProbs(usupcard, 4)
+            DealerProb = result.DealerProbs(usupcard, 0) _
+            + result.DealerProbs(usupcard, 1) _
+            + result.DealerProbs(usupcard, 2) _
+            + result.DealerProbs(usupcard, 3) _
+            + result.DealerProbs(usupcard, 4)
             'create the temp variable dealerprob
             'store in temp dealer probs. do not change value stored in dictionary dealer probabilities
 
@@ -655,19 +655,19 @@ Partial Public Class BJCA
                 If usupcard = 1 Then
                     ProbBJ = BJHandNumerator(10, hand.Cards(10), 1) / BJHandDivisor(hand.NumCards + 1, 1)
                     If CheckAce = True Then
-                        TempControl.DealerProbs(usupcard, 0) = TempControl.DealerProbs(usupcard, 0) _
+                        result.DealerProbs(usupcard, 0) = result.DealerProbs(usupcard, 0) _
                         / (1 - ProbBJ)
-                        TempControl.DealerProbs(usupcard, 1) = TempControl.DealerProbs(usupcard, 1) _
+                        result.DealerProbs(usupcard, 1) = result.DealerProbs(usupcard, 1) _
                         / (1 - ProbBJ)
-                        TempControl.DealerProbs(usupcard, 2) = TempControl.DealerProbs(usupcard, 2) _
+                        result.DealerProbs(usupcard, 2) = result.DealerProbs(usupcard, 2) _
                         / (1 - ProbBJ)
-                        TempControl.DealerProbs(usupcard, 3) = TempControl.DealerProbs(usupcard, 3) _
+                        result.DealerProbs(usupcard, 3) = result.DealerProbs(usupcard, 3) _
                         / (1 - ProbBJ)
                         ' Conditions on the dealer not having blackjack. Dealer blackjacks sit in
                         ' the total-21 slot, so ProbBJ is taken out of slot 4 only, and then every
                         ' slot is divided by 1 - ProbBJ. Example: ProbBJ = 0.3, P(21) = 0.4 and
                         ' P(17) = 0.14 give (0.4 - 0.3) / 0.7 ≈ 0.143 and 0.14 / 0.7 = 0.2.
-                        TempControl.DealerProbs(usupcard, 4) = (TempControl.DealerProbs(usupcard, 4) - ProbBJ) _
+                        result.DealerProbs(usupcard, 4) = (result.DealerProbs(usupcard, 4) - ProbBJ) _
                         / (1 - ProbBJ)
                     End If          'If check ace only
                     'For upcard ace, recalculate probabilites if dealer checks for blackjack 
@@ -675,15 +675,15 @@ Partial Public Class BJCA
                 ElseIf usupcard = 10 Then
                     ProbBJ = BJHandNumerator(1, hand.Cards(1), 1) / BJHandDivisor(hand.NumCards + 1, 1)
                     If CheckTen = True Then
-                        TempControl.DealerProbs(usupcard, 0) = TempControl.DealerProbs(usupcard, 0) _
+                        result.DealerProbs(usupcard, 0) = result.DealerProbs(usupcard, 0) _
                         / (1 - ProbBJ)
-                        TempControl.DealerProbs(usupcard, 1) = TempControl.DealerProbs(usupcard, 1) _
+                        result.DealerProbs(usupcard, 1) = result.DealerProbs(usupcard, 1) _
                         / (1 - ProbBJ)
-                        TempControl.DealerProbs(usupcard, 2) = TempControl.DealerProbs(usupcard, 2) _
+                        result.DealerProbs(usupcard, 2) = result.DealerProbs(usupcard, 2) _
                         / (1 - ProbBJ)
-                        TempControl.DealerProbs(usupcard, 3) = TempControl.DealerProbs(usupcard, 3) _
+                        result.DealerProbs(usupcard, 3) = result.DealerProbs(usupcard, 3) _
                         / (1 - ProbBJ)
-                        TempControl.DealerProbs(usupcard, 4) = (TempControl.DealerProbs(usupcard, 4) - ProbBJ) _
+                        result.DealerProbs(usupcard, 4) = (result.DealerProbs(usupcard, 4) - ProbBJ) _
                         / (1 - ProbBJ)
                     End If          'If check ten only
                     'For upcard ten, recalculate probabilities if dealer checks for blackjack 
@@ -698,16 +698,16 @@ Partial Public Class BJCA
                 (usupcard = 10 And CheckTen = False)))) Then ProbBJ = 0.0
 
                 TempHandEV.Empty()              'Clear the hand object
-                TempHandEV = GetHandEV(hand.Total, TempControl, usupcard, ProbBJ)
-                TempControl.StandEV(usupcard) = TempHandEV.StandEV(usupcard)
-                TempControl.StandPushEV(usupcard) = TempHandEV.StandPushEV(usupcard)
-                TempControl.BJStandEV(usupcard) = TempHandEV.BJStandEV(usupcard)
+                TempHandEV = GetHandEV(hand.Total, result, usupcard, ProbBJ)
+                result.StandEV(usupcard) = TempHandEV.StandEV(usupcard)
+                result.StandPushEV(usupcard) = TempHandEV.StandPushEV(usupcard)
+                result.BJStandEV(usupcard) = TempHandEV.BJStandEV(usupcard)
 
             End If  'If upcard is allowed and there is nonzero prob of getting the dealer hand
 
         Next usupcard
 
-        Return TempControl
+        Return result
 
     End Function
 
