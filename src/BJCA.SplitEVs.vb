@@ -7,7 +7,7 @@ Partial Public Class BJCA
     ''' them. Nothing is returned; all output goes through cStrat.
     ''' </summary>
     Private Sub ComputeSplitEVs(ByRef cStrat As BJCAStrategyClass, ByVal paircard As Integer, ByVal upcard As Integer)
-        Dim EVPlusOne, EVPlusOneHiLo, EVPlusOneHiLoOmega, SplitProbSum, CSplitChips, CSplitHiLo As Double
+        Dim EVPlusOne, EVPlusOne2, EVPlusOne3, SplitProbSum, CSplitChips, CSplitHiLo As Double
         Dim PBJ As Double
         ' PBJ starts at 0 because VB zeroes Double locals, and it is only set when one of the
         ' three rules is on. Every later read of PBJ sits in a branch that requires the same rule
@@ -44,12 +44,12 @@ Partial Public Class BJCA
             EVPlusOne = EVPlusOne - ((1 - cStrat.SplitStateEVs(paircard, upcard).PResx(0) * cStrat.SplitStateEVs(paircard, upcard).PResx(0)) * PBJ)
             ' In this variant the dealer-blackjack part is -PResx rather than +PResEVx. The same
             ' product correction is still taken off.
-            EVPlusOneHiLo = (2 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(0) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(0) * PBJ))
-            EVPlusOneHiLo = EVPlusOneHiLo - ((1 - cStrat.SplitStateEVs(paircard, upcard).PResx(0) * cStrat.SplitStateEVs(paircard, upcard).PResx(0)) * PBJ)
+            EVPlusOne2 = (2 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(0) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(0) * PBJ))
+            EVPlusOne2 = EVPlusOne2 - ((1 - cStrat.SplitStateEVs(paircard, upcard).PResx(0) * cStrat.SplitStateEVs(paircard, upcard).PResx(0)) * PBJ)
             ' BBOx already includes the per-hand dealer-blackjack weighting. Only the shared
             ' correction for all hands is taken off here.
-            EVPlusOneHiLoOmega = 2 * cStrat.SplitStateEVs(paircard, upcard).BBOx(0)
-            EVPlusOneHiLoOmega = EVPlusOneHiLoOmega - ((1 - cStrat.SplitStateEVs(paircard, upcard).PResx(0) * cStrat.SplitStateEVs(paircard, upcard).PResx(0)) * PBJ)
+            EVPlusOne3 = 2 * cStrat.SplitStateEVs(paircard, upcard).BBOx(0)
+            EVPlusOne3 = EVPlusOne3 - ((1 - cStrat.SplitStateEVs(paircard, upcard).PResx(0) * cStrat.SplitStateEVs(paircard, upcard).PResx(0)) * PBJ)
 
         ElseIf OBBO = True And (upcard = 1 And CheckAce = False Or upcard = 10 And CheckTen = False) Then
             'the original bet push can occur
@@ -59,17 +59,17 @@ Partial Public Class BJCA
             EVPlusOne = EVPlusOne + ((cStrat.SplitStateEVs(paircard, upcard).CEVx(0) * (1 - PBJ) + cStrat.SplitStateEVs(paircard, upcard).PResEVx(0) * PBJ))
             ' Under OBBO only the first hand uses the OBBO value, which carries the original-bet
             ' loss. The second hand is added below using the plain no-peek weighting.
-            EVPlusOneHiLo = cStrat.SplitStateEVs(paircard, upcard).OBBOx(0)
-            EVPlusOneHiLo = EVPlusOneHiLo + (cStrat.SplitStateEVs(paircard, upcard).CEVx(0) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(0) * PBJ)
-            EVPlusOneHiLoOmega = cStrat.SplitStateEVs(paircard, upcard).OBBOx(0)
-            EVPlusOneHiLoOmega = EVPlusOneHiLoOmega + cStrat.SplitStateEVs(paircard, upcard).BBOx(0)
+            EVPlusOne2 = cStrat.SplitStateEVs(paircard, upcard).OBBOx(0)
+            EVPlusOne2 = EVPlusOne2 + (cStrat.SplitStateEVs(paircard, upcard).CEVx(0) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(0) * PBJ)
+            EVPlusOne3 = cStrat.SplitStateEVs(paircard, upcard).OBBOx(0)
+            EVPlusOne3 = EVPlusOne3 + cStrat.SplitStateEVs(paircard, upcard).BBOx(0)
 
         ElseIf AOBBO = True And (upcard = 1 And CheckAce = False Or upcard = 10 And CheckTen = False) Then
             'the original bet push can occur
             EVPlusOne = (2 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(0) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResx(0)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVx(0)) * PBJ)))
             ' Under AOBBO every hand carries the -1 term, so the two-hand value is simply twice
             ' the one-hand value.
-            EVPlusOneHiLo = 2 * cStrat.SplitStateEVs(paircard, upcard).OBBOx(0)
+            EVPlusOne2 = 2 * cStrat.SplitStateEVs(paircard, upcard).OBBOx(0)
         Else
             ' With no no-peek rule in play, there is no dealer-blackjack weighting, and the value
             ' is two identical hands at EVx(0).
@@ -78,8 +78,8 @@ Partial Public Class BJCA
         ' SPL(1) is written on every call, whatever SPL is, so the one-split value is always
         ' current.
         cStrat.SplitStateEVs(paircard, upcard).SPL(1) = EVPlusOne
-        cStrat.SplitStateEVs(paircard, upcard).SPL2(1) = EVPlusOneHiLo
-        cStrat.SplitStateEVs(paircard, upcard).SPL3(1) = EVPlusOneHiLoOmega
+        cStrat.SplitStateEVs(paircard, upcard).SPL2(1) = EVPlusOne2
+        cStrat.SplitStateEVs(paircard, upcard).SPL3(1) = EVPlusOne3
         If SPL = 1 Then
             CSplitChips = EVPlusOne / 2
             CSplitHiLo = EVPlusOne / 2
@@ -96,28 +96,28 @@ Partial Public Class BJCA
                 ' The correction uses the product of both hands' PRes, PResN(0) * PResN(3),
                 ' instead of a square.
                 EVPlusOne = EVPlusOne - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * cStrat.SplitStateEVs(paircard, upcard).PResN(3)) * PBJ
-                EVPlusOneHiLo = cStrat.SplitStateEVs(paircard, upcard).CEVN(0) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * PBJ
-                EVPlusOneHiLo = EVPlusOneHiLo + (cStrat.SplitStateEVs(paircard, upcard).CEVN(3) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(3) * PBJ)
-                EVPlusOneHiLo = EVPlusOneHiLo - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * cStrat.SplitStateEVs(paircard, upcard).PResN(3)) * PBJ
-                EVPlusOneHiLoOmega = cStrat.SplitStateEVs(paircard, upcard).BBON(0) + cStrat.SplitStateEVs(paircard, upcard).BBON(3)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * cStrat.SplitStateEVs(paircard, upcard).PResN(3)) * PBJ
+                EVPlusOne2 = cStrat.SplitStateEVs(paircard, upcard).CEVN(0) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * PBJ
+                EVPlusOne2 = EVPlusOne2 + (cStrat.SplitStateEVs(paircard, upcard).CEVN(3) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(3) * PBJ)
+                EVPlusOne2 = EVPlusOne2 - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * cStrat.SplitStateEVs(paircard, upcard).PResN(3)) * PBJ
+                EVPlusOne3 = cStrat.SplitStateEVs(paircard, upcard).BBON(0) + cStrat.SplitStateEVs(paircard, upcard).BBON(3)
+                EVPlusOne3 = EVPlusOne3 - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * cStrat.SplitStateEVs(paircard, upcard).PResN(3)) * PBJ
 
             ElseIf OBBO = True And (upcard = 1 And CheckAce = False Or upcard = 10 And CheckTen = False) Then
                 'the original bet push can occur
                 'the only place the original bet push can occur regardless of success is splitting on the 1 draw
                 EVPlusOne = (cStrat.SplitStateEVs(paircard, upcard).CEVN(0) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVN(0)) * PBJ))
                 EVPlusOne = EVPlusOne + (cStrat.SplitStateEVs(paircard, upcard).CEVN(3) * (1 - PBJ) + cStrat.SplitStateEVs(paircard, upcard).PResEVN(3) * PBJ)
-                EVPlusOneHiLo = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
-                EVPlusOneHiLo = EVPlusOneHiLo + (cStrat.SplitStateEVs(paircard, upcard).CEVN(3) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(3) * PBJ)
-                EVPlusOneHiLoOmega = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega + cStrat.SplitStateEVs(paircard, upcard).BBON(3)
+                EVPlusOne2 = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
+                EVPlusOne2 = EVPlusOne2 + (cStrat.SplitStateEVs(paircard, upcard).CEVN(3) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(3) * PBJ)
+                EVPlusOne3 = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
+                EVPlusOne3 = EVPlusOne3 + cStrat.SplitStateEVs(paircard, upcard).BBON(3)
             ElseIf AOBBO = True And (upcard = 1 And CheckAce = False Or upcard = 10 And CheckTen = False) Then
                 ' Under AOBBO both hands take the form that loses the original bet with
                 ' probability 1 - PRes.
                 EVPlusOne = (cStrat.SplitStateEVs(paircard, upcard).CEVN(0) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVN(0)) * PBJ))
                 EVPlusOne = EVPlusOne + (cStrat.SplitStateEVs(paircard, upcard).CEVN(3) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResN(3)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVN(3)) * PBJ))
-                EVPlusOneHiLo = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
-                EVPlusOneHiLo = EVPlusOneHiLo + cStrat.SplitStateEVs(paircard, upcard).OBBON(3)
+                EVPlusOne2 = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
+                EVPlusOne2 = EVPlusOne2 + cStrat.SplitStateEVs(paircard, upcard).OBBON(3)
             Else
                 ' Both hands are taken as EVN(3) here, while the rule branches use indices 0 and
                 ' 3.
@@ -130,15 +130,15 @@ Partial Public Class BJCA
             ' It must run before the += steps further down, which add the other two outcomes onto
             ' it.
             cStrat.SplitStateEVs(paircard, upcard).SPL(2) = SplitProbSum * EVPlusOne
-            cStrat.SplitStateEVs(paircard, upcard).SPL2(2) = SplitProbSum * EVPlusOneHiLo
-            cStrat.SplitStateEVs(paircard, upcard).SPL3(2) = SplitProbSum * EVPlusOneHiLoOmega
+            cStrat.SplitStateEVs(paircard, upcard).SPL2(2) = SplitProbSum * EVPlusOne2
+            cStrat.SplitStateEVs(paircard, upcard).SPL3(2) = SplitProbSum * EVPlusOne3
             ' Seeds SPL(3) with the two-hand outcome. The SPL > 2 block further down then adds the
             ' remaining outcomes with +=. SPL > 2 always implies SPL > 1, so the seed is rewritten
             ' every time SPL(3) is rebuilt. When SPL = 2, SPL(3) is left untouched.
             If SPL > 2 Then
                 cStrat.SplitStateEVs(paircard, upcard).SPL(3) = SplitProbSum * EVPlusOne
-                cStrat.SplitStateEVs(paircard, upcard).SPL2(3) = SplitProbSum * EVPlusOneHiLo
-                cStrat.SplitStateEVs(paircard, upcard).SPL3(3) = SplitProbSum * EVPlusOneHiLoOmega
+                cStrat.SplitStateEVs(paircard, upcard).SPL2(3) = SplitProbSum * EVPlusOne2
+                cStrat.SplitStateEVs(paircard, upcard).SPL3(3) = SplitProbSum * EVPlusOne3
             End If
             If SPL = 2 Or SPL = 3 Then
                 CSplitChips = SplitProbSum * EVPlusOne / 2
@@ -151,24 +151,24 @@ Partial Public Class BJCA
                 ' The correction uses the cube of PResx(1). For example, PRes = 0.9 and PBJ = 0.3
                 ' give (1 - 0.729) * 0.3 = 0.0813.
                 EVPlusOne = EVPlusOne - ((1 - cStrat.SplitStateEVs(paircard, upcard).PResx(1) * cStrat.SplitStateEVs(paircard, upcard).PResx(1) * cStrat.SplitStateEVs(paircard, upcard).PResx(1)) * PBJ)
-                EVPlusOneHiLo = 3 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(1) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(1) * PBJ)
-                EVPlusOneHiLo = EVPlusOneHiLo - ((1 - cStrat.SplitStateEVs(paircard, upcard).PResx(1) * cStrat.SplitStateEVs(paircard, upcard).PResx(1) * cStrat.SplitStateEVs(paircard, upcard).PResx(1)) * PBJ)
-                EVPlusOneHiLoOmega = 3 * cStrat.SplitStateEVs(paircard, upcard).BBOx(1)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega - ((1 - cStrat.SplitStateEVs(paircard, upcard).PResx(1) * cStrat.SplitStateEVs(paircard, upcard).PResx(1) * cStrat.SplitStateEVs(paircard, upcard).PResx(1)) * PBJ)
+                EVPlusOne2 = 3 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(1) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(1) * PBJ)
+                EVPlusOne2 = EVPlusOne2 - ((1 - cStrat.SplitStateEVs(paircard, upcard).PResx(1) * cStrat.SplitStateEVs(paircard, upcard).PResx(1) * cStrat.SplitStateEVs(paircard, upcard).PResx(1)) * PBJ)
+                EVPlusOne3 = 3 * cStrat.SplitStateEVs(paircard, upcard).BBOx(1)
+                EVPlusOne3 = EVPlusOne3 - ((1 - cStrat.SplitStateEVs(paircard, upcard).PResx(1) * cStrat.SplitStateEVs(paircard, upcard).PResx(1) * cStrat.SplitStateEVs(paircard, upcard).PResx(1)) * PBJ)
 
             ElseIf OBBO = True And (upcard = 1 And CheckAce = False Or upcard = 10 And CheckTen = False) Then
                 ' Under OBBO the first of the three hands carries the -1 term. The other two are
                 ' added with the plain weighting and scaled by 2.
                 EVPlusOne = (cStrat.SplitStateEVs(paircard, upcard).CEVx(1) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResx(1)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVx(1)) * PBJ))
                 EVPlusOne = EVPlusOne + (2 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(1) * (1 - PBJ) + cStrat.SplitStateEVs(paircard, upcard).PResEVx(1) * PBJ))
-                EVPlusOneHiLo = cStrat.SplitStateEVs(paircard, upcard).OBBOx(1)
-                EVPlusOneHiLo = EVPlusOneHiLo + 2 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(1) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(1) * PBJ)
-                EVPlusOneHiLoOmega = cStrat.SplitStateEVs(paircard, upcard).OBBOx(1)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega + 2 * cStrat.SplitStateEVs(paircard, upcard).BBOx(1)
+                EVPlusOne2 = cStrat.SplitStateEVs(paircard, upcard).OBBOx(1)
+                EVPlusOne2 = EVPlusOne2 + 2 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(1) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(1) * PBJ)
+                EVPlusOne3 = cStrat.SplitStateEVs(paircard, upcard).OBBOx(1)
+                EVPlusOne3 = EVPlusOne3 + 2 * cStrat.SplitStateEVs(paircard, upcard).BBOx(1)
 
             ElseIf AOBBO = True And (upcard = 1 And CheckAce = False Or upcard = 10 And CheckTen = False) Then
                 EVPlusOne = 3 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(1) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResx(1)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVx(1)) * PBJ))
-                EVPlusOneHiLo = 3 * cStrat.SplitStateEVs(paircard, upcard).OBBOx(1)
+                EVPlusOne2 = 3 * cStrat.SplitStateEVs(paircard, upcard).OBBOx(1)
             Else
                 EVPlusOne = (3 * cStrat.SplitStateEVs(paircard, upcard).EVx(1))
             End If
@@ -180,8 +180,8 @@ Partial Public Class BJCA
                 ' This adds to the value assigned earlier, so it depends on that = having run
                 ' first in this call.
                 .SplitStateEVs(paircard, upcard).SPL(2) += SplitProbSum * EVPlusOne
-                .SplitStateEVs(paircard, upcard).SPL2(2) += SplitProbSum * EVPlusOneHiLo
-                .SplitStateEVs(paircard, upcard).SPL3(2) += SplitProbSum * EVPlusOneHiLoOmega
+                .SplitStateEVs(paircard, upcard).SPL2(2) += SplitProbSum * EVPlusOne2
+                .SplitStateEVs(paircard, upcard).SPL3(2) += SplitProbSum * EVPlusOne3
             End With
             If SPL = 2 Then
                 CSplitChips += SplitProbSum * EVPlusOne * 2 / 3
@@ -194,25 +194,25 @@ Partial Public Class BJCA
                 ' One N-indexed hand plus two identical x-indexed hands, so the product of PRes
                 ' has three factors: PResN(0) * PResx(4)^2.
                 EVPlusOne = EVPlusOne - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * cStrat.SplitStateEVs(paircard, upcard).PResx(4) * cStrat.SplitStateEVs(paircard, upcard).PResx(4)) * PBJ
-                EVPlusOneHiLo = cStrat.SplitStateEVs(paircard, upcard).CEVN(0) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * PBJ
-                EVPlusOneHiLo = EVPlusOneHiLo + 2 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(4) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(4) * PBJ)
-                EVPlusOneHiLo = EVPlusOneHiLo - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * cStrat.SplitStateEVs(paircard, upcard).PResx(4) * cStrat.SplitStateEVs(paircard, upcard).PResx(4)) * PBJ
-                EVPlusOneHiLoOmega = cStrat.SplitStateEVs(paircard, upcard).BBON(0) + 2 * cStrat.SplitStateEVs(paircard, upcard).BBOx(4)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * cStrat.SplitStateEVs(paircard, upcard).PResx(4) * cStrat.SplitStateEVs(paircard, upcard).PResx(4)) * PBJ
+                EVPlusOne2 = cStrat.SplitStateEVs(paircard, upcard).CEVN(0) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * PBJ
+                EVPlusOne2 = EVPlusOne2 + 2 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(4) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(4) * PBJ)
+                EVPlusOne2 = EVPlusOne2 - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * cStrat.SplitStateEVs(paircard, upcard).PResx(4) * cStrat.SplitStateEVs(paircard, upcard).PResx(4)) * PBJ
+                EVPlusOne3 = cStrat.SplitStateEVs(paircard, upcard).BBON(0) + 2 * cStrat.SplitStateEVs(paircard, upcard).BBOx(4)
+                EVPlusOne3 = EVPlusOne3 - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * cStrat.SplitStateEVs(paircard, upcard).PResx(4) * cStrat.SplitStateEVs(paircard, upcard).PResx(4)) * PBJ
 
             ElseIf OBBO = True And (upcard = 1 And CheckAce = False Or upcard = 10 And CheckTen = False) Then
                 EVPlusOne = (cStrat.SplitStateEVs(paircard, upcard).CEVN(0) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVN(0)) * PBJ))
                 EVPlusOne = EVPlusOne + 2 * ((cStrat.SplitStateEVs(paircard, upcard).CEVx(4) * (1 - PBJ) + cStrat.SplitStateEVs(paircard, upcard).PResEVx(4) * PBJ))
-                EVPlusOneHiLo = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
-                EVPlusOneHiLo = EVPlusOneHiLo + 2 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(4) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(4) * PBJ)
-                EVPlusOneHiLoOmega = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega + 2 * cStrat.SplitStateEVs(paircard, upcard).BBOx(4)
+                EVPlusOne2 = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
+                EVPlusOne2 = EVPlusOne2 + 2 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(4) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(4) * PBJ)
+                EVPlusOne3 = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
+                EVPlusOne3 = EVPlusOne3 + 2 * cStrat.SplitStateEVs(paircard, upcard).BBOx(4)
 
             ElseIf AOBBO = True And (upcard = 1 And CheckAce = False Or upcard = 10 And CheckTen = False) Then
                 EVPlusOne = (cStrat.SplitStateEVs(paircard, upcard).CEVN(0) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVN(0)) * PBJ))
                 EVPlusOne = EVPlusOne + 2 * ((cStrat.SplitStateEVs(paircard, upcard).CEVx(4) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResx(4)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVx(4)) * PBJ)))
-                EVPlusOneHiLo = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
-                EVPlusOneHiLo = EVPlusOneHiLo + 2 * cStrat.SplitStateEVs(paircard, upcard).OBBOx(4)
+                EVPlusOne2 = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
+                EVPlusOne2 = EVPlusOne2 + 2 * cStrat.SplitStateEVs(paircard, upcard).OBBOx(4)
             Else
                 ' The first hand uses EVN(1) and the other two identical hands use EVx(4).
                 EVPlusOne = (cStrat.SplitStateEVs(paircard, upcard).EVN(1) + 2 * cStrat.SplitStateEVs(paircard, upcard).EVx(4))
@@ -224,8 +224,8 @@ Partial Public Class BJCA
             ' SPL(2) is complete after this step. Any later change to the SPL(2) outcomes must
             ' keep the three weights summing to 1.
             cStrat.SplitStateEVs(paircard, upcard).SPL(2) = cStrat.SplitStateEVs(paircard, upcard).SPL(2) + SplitProbSum * EVPlusOne
-            cStrat.SplitStateEVs(paircard, upcard).SPL2(2) = cStrat.SplitStateEVs(paircard, upcard).SPL2(2) + SplitProbSum * EVPlusOneHiLo
-            cStrat.SplitStateEVs(paircard, upcard).SPL3(2) = cStrat.SplitStateEVs(paircard, upcard).SPL3(2) + SplitProbSum * EVPlusOneHiLoOmega
+            cStrat.SplitStateEVs(paircard, upcard).SPL2(2) = cStrat.SplitStateEVs(paircard, upcard).SPL2(2) + SplitProbSum * EVPlusOne2
+            cStrat.SplitStateEVs(paircard, upcard).SPL3(2) = cStrat.SplitStateEVs(paircard, upcard).SPL3(2) + SplitProbSum * EVPlusOne3
             If SPL = 2 Then
 
                 CSplitChips += SplitProbSum * cStrat.SplitStateEVs(paircard, upcard).EVN(1)
@@ -247,33 +247,33 @@ Partial Public Class BJCA
                 EVPlusOne = EVPlusOne + (cStrat.SplitStateEVs(paircard, upcard).CEVN(4) * (1 - PBJ) + cStrat.SplitStateEVs(paircard, upcard).PResEVN(4) * PBJ)
                 EVPlusOne = EVPlusOne + (cStrat.SplitStateEVs(paircard, upcard).CEVN(9) * (1 - PBJ) + cStrat.SplitStateEVs(paircard, upcard).PResEVN(9) * PBJ)
                 EVPlusOne = EVPlusOne - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(1) * cStrat.SplitStateEVs(paircard, upcard).PResN(4) * cStrat.SplitStateEVs(paircard, upcard).PResN(9)) * PBJ
-                EVPlusOneHiLo = cStrat.SplitStateEVs(paircard, upcard).CEVN(1) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(1) * PBJ
-                EVPlusOneHiLo = EVPlusOneHiLo + (cStrat.SplitStateEVs(paircard, upcard).CEVN(4) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(4) * PBJ)
-                EVPlusOneHiLo = EVPlusOneHiLo + (cStrat.SplitStateEVs(paircard, upcard).CEVN(9) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(9) * PBJ)
-                EVPlusOneHiLo = EVPlusOneHiLo - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(1) * cStrat.SplitStateEVs(paircard, upcard).PResN(4) * cStrat.SplitStateEVs(paircard, upcard).PResN(9)) * PBJ
-                EVPlusOneHiLoOmega = cStrat.SplitStateEVs(paircard, upcard).BBON(1)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega + cStrat.SplitStateEVs(paircard, upcard).BBON(4)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega + cStrat.SplitStateEVs(paircard, upcard).BBON(9)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(1) * cStrat.SplitStateEVs(paircard, upcard).PResN(4) * cStrat.SplitStateEVs(paircard, upcard).PResN(9)) * PBJ
+                EVPlusOne2 = cStrat.SplitStateEVs(paircard, upcard).CEVN(1) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(1) * PBJ
+                EVPlusOne2 = EVPlusOne2 + (cStrat.SplitStateEVs(paircard, upcard).CEVN(4) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(4) * PBJ)
+                EVPlusOne2 = EVPlusOne2 + (cStrat.SplitStateEVs(paircard, upcard).CEVN(9) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(9) * PBJ)
+                EVPlusOne2 = EVPlusOne2 - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(1) * cStrat.SplitStateEVs(paircard, upcard).PResN(4) * cStrat.SplitStateEVs(paircard, upcard).PResN(9)) * PBJ
+                EVPlusOne3 = cStrat.SplitStateEVs(paircard, upcard).BBON(1)
+                EVPlusOne3 = EVPlusOne3 + cStrat.SplitStateEVs(paircard, upcard).BBON(4)
+                EVPlusOne3 = EVPlusOne3 + cStrat.SplitStateEVs(paircard, upcard).BBON(9)
+                EVPlusOne3 = EVPlusOne3 - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(1) * cStrat.SplitStateEVs(paircard, upcard).PResN(4) * cStrat.SplitStateEVs(paircard, upcard).PResN(9)) * PBJ
 
             ElseIf OBBO = True And (upcard = 1 And CheckAce = False Or upcard = 10 And CheckTen = False) Then
                 EVPlusOne = cStrat.SplitStateEVs(paircard, upcard).CEVN(1) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResN(1)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVN(1)) * PBJ)
                 EVPlusOne = EVPlusOne + (cStrat.SplitStateEVs(paircard, upcard).CEVN(4) * (1 - PBJ) + cStrat.SplitStateEVs(paircard, upcard).PResEVN(4) * PBJ)
                 EVPlusOne = EVPlusOne + (cStrat.SplitStateEVs(paircard, upcard).CEVN(9) * (1 - PBJ) + cStrat.SplitStateEVs(paircard, upcard).PResEVN(9) * PBJ)
-                EVPlusOneHiLo = cStrat.SplitStateEVs(paircard, upcard).OBBON(1)
-                EVPlusOneHiLo = EVPlusOneHiLo + (cStrat.SplitStateEVs(paircard, upcard).CEVN(4) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(4) * PBJ)
-                EVPlusOneHiLo = EVPlusOneHiLo + (cStrat.SplitStateEVs(paircard, upcard).CEVN(9) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(9) * PBJ)
-                EVPlusOneHiLoOmega = cStrat.SplitStateEVs(paircard, upcard).OBBON(1)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega + cStrat.SplitStateEVs(paircard, upcard).BBON(4)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega + cStrat.SplitStateEVs(paircard, upcard).BBON(9)
+                EVPlusOne2 = cStrat.SplitStateEVs(paircard, upcard).OBBON(1)
+                EVPlusOne2 = EVPlusOne2 + (cStrat.SplitStateEVs(paircard, upcard).CEVN(4) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(4) * PBJ)
+                EVPlusOne2 = EVPlusOne2 + (cStrat.SplitStateEVs(paircard, upcard).CEVN(9) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(9) * PBJ)
+                EVPlusOne3 = cStrat.SplitStateEVs(paircard, upcard).OBBON(1)
+                EVPlusOne3 = EVPlusOne3 + cStrat.SplitStateEVs(paircard, upcard).BBON(4)
+                EVPlusOne3 = EVPlusOne3 + cStrat.SplitStateEVs(paircard, upcard).BBON(9)
 
             ElseIf AOBBO = True And (upcard = 1 And CheckAce = False Or upcard = 10 And CheckTen = False) Then
                 EVPlusOne = cStrat.SplitStateEVs(paircard, upcard).CEVN(1) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResN(1)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVN(1)) * PBJ)
                 EVPlusOne = EVPlusOne + (cStrat.SplitStateEVs(paircard, upcard).CEVN(4) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResN(4)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVN(4)) * PBJ))
                 EVPlusOne = EVPlusOne + (cStrat.SplitStateEVs(paircard, upcard).CEVN(9) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResN(9)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVN(9)) * PBJ))
-                EVPlusOneHiLo = cStrat.SplitStateEVs(paircard, upcard).OBBON(1)
-                EVPlusOneHiLo = EVPlusOneHiLo + cStrat.SplitStateEVs(paircard, upcard).OBBON(4)
-                EVPlusOneHiLo = EVPlusOneHiLo + cStrat.SplitStateEVs(paircard, upcard).OBBON(9)
+                EVPlusOne2 = cStrat.SplitStateEVs(paircard, upcard).OBBON(1)
+                EVPlusOne2 = EVPlusOne2 + cStrat.SplitStateEVs(paircard, upcard).OBBON(4)
+                EVPlusOne2 = EVPlusOne2 + cStrat.SplitStateEVs(paircard, upcard).OBBON(9)
             Else
                 EVPlusOne = 3 * cStrat.SplitStateEVs(paircard, upcard).EVN(9)
             End If
@@ -282,8 +282,8 @@ Partial Public Class BJCA
             SplitProbSum = SplitProbs(paircard, upcard).PxCards(0, paircard) * (1 - SplitProbs(paircard, upcard).PxCards(1, paircard)) * (1 - SplitProbs(paircard, upcard).PxCards(4, paircard)) * (1 - SplitProbs(paircard, upcard).PxCards(9, paircard))
             ' This is the first += onto the SPL(3) seed set inside the SPL > 1 block.
             cStrat.SplitStateEVs(paircard, upcard).SPL(3) += SplitProbSum * EVPlusOne
-            cStrat.SplitStateEVs(paircard, upcard).SPL2(3) += SplitProbSum * EVPlusOneHiLo
-            cStrat.SplitStateEVs(paircard, upcard).SPL3(3) += SplitProbSum * EVPlusOneHiLoOmega
+            cStrat.SplitStateEVs(paircard, upcard).SPL2(3) += SplitProbSum * EVPlusOne2
+            cStrat.SplitStateEVs(paircard, upcard).SPL3(3) += SplitProbSum * EVPlusOne3
             If SPL = 3 Then
 
                 CSplitChips += SplitProbSum * EVPlusOne * 2 / 3
@@ -295,33 +295,33 @@ Partial Public Class BJCA
                 EVPlusOne = EVPlusOne + (cStrat.SplitStateEVs(paircard, upcard).CEVN(4) * (1 - PBJ) + cStrat.SplitStateEVs(paircard, upcard).PResEVN(4) * PBJ)
                 EVPlusOne = EVPlusOne + (cStrat.SplitStateEVs(paircard, upcard).CEVN(9) * (1 - PBJ) + cStrat.SplitStateEVs(paircard, upcard).PResEVN(9) * PBJ)
                 EVPlusOne = EVPlusOne - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * cStrat.SplitStateEVs(paircard, upcard).PResN(4) * cStrat.SplitStateEVs(paircard, upcard).PResN(9)) * PBJ
-                EVPlusOneHiLo = cStrat.SplitStateEVs(paircard, upcard).CEVN(0) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * PBJ
-                EVPlusOneHiLo = EVPlusOneHiLo + (cStrat.SplitStateEVs(paircard, upcard).CEVN(4) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(4) * PBJ)
-                EVPlusOneHiLo = EVPlusOneHiLo + (cStrat.SplitStateEVs(paircard, upcard).CEVN(9) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(9) * PBJ)
-                EVPlusOneHiLo = EVPlusOneHiLo - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * cStrat.SplitStateEVs(paircard, upcard).PResN(4) * cStrat.SplitStateEVs(paircard, upcard).PResN(9)) * PBJ
-                EVPlusOneHiLoOmega = cStrat.SplitStateEVs(paircard, upcard).BBON(0)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega + cStrat.SplitStateEVs(paircard, upcard).BBON(4)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega + cStrat.SplitStateEVs(paircard, upcard).BBON(9)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * cStrat.SplitStateEVs(paircard, upcard).PResN(4) * cStrat.SplitStateEVs(paircard, upcard).PResN(9)) * PBJ
+                EVPlusOne2 = cStrat.SplitStateEVs(paircard, upcard).CEVN(0) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * PBJ
+                EVPlusOne2 = EVPlusOne2 + (cStrat.SplitStateEVs(paircard, upcard).CEVN(4) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(4) * PBJ)
+                EVPlusOne2 = EVPlusOne2 + (cStrat.SplitStateEVs(paircard, upcard).CEVN(9) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(9) * PBJ)
+                EVPlusOne2 = EVPlusOne2 - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * cStrat.SplitStateEVs(paircard, upcard).PResN(4) * cStrat.SplitStateEVs(paircard, upcard).PResN(9)) * PBJ
+                EVPlusOne3 = cStrat.SplitStateEVs(paircard, upcard).BBON(0)
+                EVPlusOne3 = EVPlusOne3 + cStrat.SplitStateEVs(paircard, upcard).BBON(4)
+                EVPlusOne3 = EVPlusOne3 + cStrat.SplitStateEVs(paircard, upcard).BBON(9)
+                EVPlusOne3 = EVPlusOne3 - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * cStrat.SplitStateEVs(paircard, upcard).PResN(4) * cStrat.SplitStateEVs(paircard, upcard).PResN(9)) * PBJ
 
             ElseIf OBBO = True And (upcard = 1 And CheckAce = False Or upcard = 10 And CheckTen = False) Then
                 EVPlusOne = cStrat.SplitStateEVs(paircard, upcard).CEVN(0) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVN(0)) * PBJ)
                 EVPlusOne = EVPlusOne + (cStrat.SplitStateEVs(paircard, upcard).CEVN(4) * (1 - PBJ) + cStrat.SplitStateEVs(paircard, upcard).PResEVN(4) * PBJ)
                 EVPlusOne = EVPlusOne + (cStrat.SplitStateEVs(paircard, upcard).CEVN(9) * (1 - PBJ) + cStrat.SplitStateEVs(paircard, upcard).PResEVN(9) * PBJ)
-                EVPlusOneHiLo = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
-                EVPlusOneHiLo = EVPlusOneHiLo + (cStrat.SplitStateEVs(paircard, upcard).CEVN(4) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(4) * PBJ)
-                EVPlusOneHiLo = EVPlusOneHiLo + (cStrat.SplitStateEVs(paircard, upcard).CEVN(9) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(9) * PBJ)
-                EVPlusOneHiLoOmega = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega + cStrat.SplitStateEVs(paircard, upcard).BBON(4)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega + cStrat.SplitStateEVs(paircard, upcard).BBON(9)
+                EVPlusOne2 = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
+                EVPlusOne2 = EVPlusOne2 + (cStrat.SplitStateEVs(paircard, upcard).CEVN(4) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(4) * PBJ)
+                EVPlusOne2 = EVPlusOne2 + (cStrat.SplitStateEVs(paircard, upcard).CEVN(9) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(9) * PBJ)
+                EVPlusOne3 = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
+                EVPlusOne3 = EVPlusOne3 + cStrat.SplitStateEVs(paircard, upcard).BBON(4)
+                EVPlusOne3 = EVPlusOne3 + cStrat.SplitStateEVs(paircard, upcard).BBON(9)
 
             ElseIf AOBBO = True And (upcard = 1 And CheckAce = False Or upcard = 10 And CheckTen = False) Then
                 EVPlusOne = cStrat.SplitStateEVs(paircard, upcard).CEVN(0) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVN(0)) * PBJ)
                 EVPlusOne = EVPlusOne + (cStrat.SplitStateEVs(paircard, upcard).CEVN(4) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResN(4)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVN(4)) * PBJ))
                 EVPlusOne = EVPlusOne + (cStrat.SplitStateEVs(paircard, upcard).CEVN(9) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResN(9)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVN(9)) * PBJ))
-                EVPlusOneHiLo = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
-                EVPlusOneHiLo = EVPlusOneHiLo + cStrat.SplitStateEVs(paircard, upcard).OBBON(4)
-                EVPlusOneHiLo = EVPlusOneHiLo + cStrat.SplitStateEVs(paircard, upcard).OBBON(9)
+                EVPlusOne2 = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
+                EVPlusOne2 = EVPlusOne2 + cStrat.SplitStateEVs(paircard, upcard).OBBON(4)
+                EVPlusOne2 = EVPlusOne2 + cStrat.SplitStateEVs(paircard, upcard).OBBON(9)
             Else
                 EVPlusOne = (3 * cStrat.SplitStateEVs(paircard, upcard).EVN(9))
             End If
@@ -330,8 +330,8 @@ Partial Public Class BJCA
             SplitProbSum = (1 - SplitProbs(paircard, upcard).PxCards(0, paircard)) * SplitProbs(paircard, upcard).PxCards(3, paircard) _
                 * (1 - SplitProbs(paircard, upcard).PxCards(4, paircard)) * (1 - SplitProbs(paircard, upcard).PxCards(9, paircard))
             cStrat.SplitStateEVs(paircard, upcard).SPL(3) += SplitProbSum * EVPlusOne
-            cStrat.SplitStateEVs(paircard, upcard).SPL2(3) += SplitProbSum * EVPlusOneHiLo
-            cStrat.SplitStateEVs(paircard, upcard).SPL3(3) += SplitProbSum * EVPlusOneHiLoOmega
+            cStrat.SplitStateEVs(paircard, upcard).SPL2(3) += SplitProbSum * EVPlusOne2
+            cStrat.SplitStateEVs(paircard, upcard).SPL3(3) += SplitProbSum * EVPlusOne3
             If SPL = 3 Then
 
                 CSplitChips += SplitProbSum * EVPlusOne * 1 / 3
@@ -345,11 +345,11 @@ Partial Public Class BJCA
                 ' so with PBJ = 0.3 the amount taken off is 0.3439 * 0.3 = 0.10317.
                 EVPlusOne = EVPlusOne - ((1 - cStrat.SplitStateEVs(paircard, upcard).PResx(2) * cStrat.SplitStateEVs(paircard, upcard).PResx(2) * _
                     cStrat.SplitStateEVs(paircard, upcard).PResx(2) * cStrat.SplitStateEVs(paircard, upcard).PResx(2)) * PBJ)
-                EVPlusOneHiLo = 4 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(2) * (1 - PBJ) - (cStrat.SplitStateEVs(paircard, upcard).PResx(2) * PBJ))
-                EVPlusOneHiLo = EVPlusOneHiLo - ((1 - cStrat.SplitStateEVs(paircard, upcard).PResx(2) * cStrat.SplitStateEVs(paircard, upcard).PResx(2) * _
+                EVPlusOne2 = 4 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(2) * (1 - PBJ) - (cStrat.SplitStateEVs(paircard, upcard).PResx(2) * PBJ))
+                EVPlusOne2 = EVPlusOne2 - ((1 - cStrat.SplitStateEVs(paircard, upcard).PResx(2) * cStrat.SplitStateEVs(paircard, upcard).PResx(2) * _
                     cStrat.SplitStateEVs(paircard, upcard).PResx(2) * cStrat.SplitStateEVs(paircard, upcard).PResx(2)) * PBJ)
-                EVPlusOneHiLoOmega = 4 * cStrat.SplitStateEVs(paircard, upcard).BBOx(2)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega - ((1 - cStrat.SplitStateEVs(paircard, upcard).PResx(2) * cStrat.SplitStateEVs(paircard, upcard).PResx(2) * _
+                EVPlusOne3 = 4 * cStrat.SplitStateEVs(paircard, upcard).BBOx(2)
+                EVPlusOne3 = EVPlusOne3 - ((1 - cStrat.SplitStateEVs(paircard, upcard).PResx(2) * cStrat.SplitStateEVs(paircard, upcard).PResx(2) * _
                     cStrat.SplitStateEVs(paircard, upcard).PResx(2) * cStrat.SplitStateEVs(paircard, upcard).PResx(2)) * PBJ)
 
             ElseIf OBBO = True And (upcard = 1 And CheckAce = False Or upcard = 10 And CheckTen = False) Then
@@ -357,15 +357,15 @@ Partial Public Class BJCA
                 ' scaled by 3.
                 EVPlusOne = (cStrat.SplitStateEVs(paircard, upcard).CEVx(2) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResx(2)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVx(2)) * PBJ))
                 EVPlusOne = EVPlusOne + 3 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(2) * (1 - PBJ) + cStrat.SplitStateEVs(paircard, upcard).PResEVx(2) * PBJ)
-                EVPlusOneHiLo = cStrat.SplitStateEVs(paircard, upcard).OBBOx(2)
-                EVPlusOneHiLo = EVPlusOneHiLo + 3 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(2) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(2) * PBJ)
-                EVPlusOneHiLoOmega = cStrat.SplitStateEVs(paircard, upcard).OBBOx(2)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega + 3 * cStrat.SplitStateEVs(paircard, upcard).BBOx(2)
+                EVPlusOne2 = cStrat.SplitStateEVs(paircard, upcard).OBBOx(2)
+                EVPlusOne2 = EVPlusOne2 + 3 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(2) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(2) * PBJ)
+                EVPlusOne3 = cStrat.SplitStateEVs(paircard, upcard).OBBOx(2)
+                EVPlusOne3 = EVPlusOne3 + 3 * cStrat.SplitStateEVs(paircard, upcard).BBOx(2)
 
             ElseIf AOBBO = True And (upcard = 1 And CheckAce = False Or upcard = 10 And CheckTen = False) Then
                 ' Under AOBBO all four hands carry the -1 term.
                 EVPlusOne = 4 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(2) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResx(2)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVx(2)) * PBJ))
-                EVPlusOneHiLo = 4 * cStrat.SplitStateEVs(paircard, upcard).OBBOx(2)
+                EVPlusOne2 = 4 * cStrat.SplitStateEVs(paircard, upcard).OBBOx(2)
             Else
                 EVPlusOne = (4 * cStrat.SplitStateEVs(paircard, upcard).EVx(2))
             End If
@@ -378,8 +378,8 @@ Partial Public Class BJCA
                 ' This outcome's weight is P0 * P1 with no further factors, since no draw beyond
                 ' these two changes the four-hand value.
                 .SplitStateEVs(paircard, upcard).SPL(3) += SplitProbSum * EVPlusOne
-                .SplitStateEVs(paircard, upcard).SPL2(3) += SplitProbSum * EVPlusOneHiLo
-                .SplitStateEVs(paircard, upcard).SPL3(3) += SplitProbSum * EVPlusOneHiLoOmega
+                .SplitStateEVs(paircard, upcard).SPL2(3) += SplitProbSum * EVPlusOne2
+                .SplitStateEVs(paircard, upcard).SPL3(3) += SplitProbSum * EVPlusOne3
             End With
             If SPL = 3 Then
 
@@ -393,25 +393,25 @@ Partial Public Class BJCA
                 EVPlusOne = EVPlusOne + 3 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(7) * (1 - PBJ) + cStrat.SplitStateEVs(paircard, upcard).PResEVx(7) * PBJ)
                 ' The correction multiplies PResN(1) by the cube of PResx(7).
                 EVPlusOne = EVPlusOne - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(1) * cStrat.SplitStateEVs(paircard, upcard).PResx(7) * cStrat.SplitStateEVs(paircard, upcard).PResx(7) * cStrat.SplitStateEVs(paircard, upcard).PResx(7)) * PBJ
-                EVPlusOneHiLo = cStrat.SplitStateEVs(paircard, upcard).CEVN(1) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(1) * PBJ
-                EVPlusOneHiLo = EVPlusOneHiLo + 3 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(7) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(7) * PBJ)
-                EVPlusOneHiLo = EVPlusOneHiLo - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(1) * cStrat.SplitStateEVs(paircard, upcard).PResx(7) * cStrat.SplitStateEVs(paircard, upcard).PResx(7) * cStrat.SplitStateEVs(paircard, upcard).PResx(7)) * PBJ
-                EVPlusOneHiLoOmega = cStrat.SplitStateEVs(paircard, upcard).BBON(1) + 3 * cStrat.SplitStateEVs(paircard, upcard).BBOx(7)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(1) * cStrat.SplitStateEVs(paircard, upcard).PResx(7) * cStrat.SplitStateEVs(paircard, upcard).PResx(7) * cStrat.SplitStateEVs(paircard, upcard).PResx(7)) * PBJ
+                EVPlusOne2 = cStrat.SplitStateEVs(paircard, upcard).CEVN(1) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(1) * PBJ
+                EVPlusOne2 = EVPlusOne2 + 3 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(7) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(7) * PBJ)
+                EVPlusOne2 = EVPlusOne2 - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(1) * cStrat.SplitStateEVs(paircard, upcard).PResx(7) * cStrat.SplitStateEVs(paircard, upcard).PResx(7) * cStrat.SplitStateEVs(paircard, upcard).PResx(7)) * PBJ
+                EVPlusOne3 = cStrat.SplitStateEVs(paircard, upcard).BBON(1) + 3 * cStrat.SplitStateEVs(paircard, upcard).BBOx(7)
+                EVPlusOne3 = EVPlusOne3 - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(1) * cStrat.SplitStateEVs(paircard, upcard).PResx(7) * cStrat.SplitStateEVs(paircard, upcard).PResx(7) * cStrat.SplitStateEVs(paircard, upcard).PResx(7)) * PBJ
 
             ElseIf OBBO = True And (upcard = 1 And CheckAce = False Or upcard = 10 And CheckTen = False) Then
                 EVPlusOne = cStrat.SplitStateEVs(paircard, upcard).CEVN(1) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResN(1)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVN(1)) * PBJ)
                 EVPlusOne = EVPlusOne + (3 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(7) * (1 - PBJ) + cStrat.SplitStateEVs(paircard, upcard).PResEVx(7) * PBJ))
-                EVPlusOneHiLo = cStrat.SplitStateEVs(paircard, upcard).OBBON(1)
-                EVPlusOneHiLo = EVPlusOneHiLo + 3 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(7) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(7) * PBJ)
-                EVPlusOneHiLoOmega = cStrat.SplitStateEVs(paircard, upcard).OBBON(1)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega + 3 * cStrat.SplitStateEVs(paircard, upcard).BBOx(7)
+                EVPlusOne2 = cStrat.SplitStateEVs(paircard, upcard).OBBON(1)
+                EVPlusOne2 = EVPlusOne2 + 3 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(7) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(7) * PBJ)
+                EVPlusOne3 = cStrat.SplitStateEVs(paircard, upcard).OBBON(1)
+                EVPlusOne3 = EVPlusOne3 + 3 * cStrat.SplitStateEVs(paircard, upcard).BBOx(7)
 
             ElseIf AOBBO = True And (upcard = 1 And CheckAce = False Or upcard = 10 And CheckTen = False) Then
                 EVPlusOne = cStrat.SplitStateEVs(paircard, upcard).CEVN(1) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResN(1)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVN(1)) * PBJ)
                 EVPlusOne = EVPlusOne + (3 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(7) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResx(7)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVx(7)) * PBJ)))
-                EVPlusOneHiLo = cStrat.SplitStateEVs(paircard, upcard).OBBON(1)
-                EVPlusOneHiLo = EVPlusOneHiLo + 3 * cStrat.SplitStateEVs(paircard, upcard).OBBOx(7)
+                EVPlusOne2 = cStrat.SplitStateEVs(paircard, upcard).OBBON(1)
+                EVPlusOne2 = EVPlusOne2 + 3 * cStrat.SplitStateEVs(paircard, upcard).OBBOx(7)
             Else
                 EVPlusOne = (cStrat.SplitStateEVs(paircard, upcard).EVN(2) + 3 * cStrat.SplitStateEVs(paircard, upcard).EVx(7))
             End If
@@ -421,8 +421,8 @@ Partial Public Class BJCA
             'five or more cards formed from the original 1 and the paircard
             cStrat.SplitStateEVs(paircard, upcard).SPL(3) += SplitProbSum * EVPlusOne
             ' The weight for this outcome is P0 * (1-P1) * P4.
-            cStrat.SplitStateEVs(paircard, upcard).SPL2(3) += SplitProbSum * EVPlusOneHiLo
-            cStrat.SplitStateEVs(paircard, upcard).SPL3(3) += SplitProbSum * EVPlusOneHiLoOmega
+            cStrat.SplitStateEVs(paircard, upcard).SPL2(3) += SplitProbSum * EVPlusOne2
+            cStrat.SplitStateEVs(paircard, upcard).SPL3(3) += SplitProbSum * EVPlusOne3
             If SPL = 3 Then
                 CSplitChips += SplitProbSum * (cStrat.SplitStateEVs(paircard, upcard).EVN(2) + cStrat.SplitStateEVs(paircard, upcard).EVx(7))
                 CSplitHiLo += SplitProbSum * 2 * cStrat.SplitStateEVs(paircard, upcard).EVx(7)
@@ -435,24 +435,24 @@ Partial Public Class BJCA
                 EVPlusOne = cStrat.SplitStateEVs(paircard, upcard).CEVN(0) * (1 - PBJ) + cStrat.SplitStateEVs(paircard, upcard).PResEVN(0) * PBJ
                 EVPlusOne = EVPlusOne + 3 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(7) * (1 - PBJ) + cStrat.SplitStateEVs(paircard, upcard).PResEVx(7) * PBJ)
                 EVPlusOne = EVPlusOne - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * cStrat.SplitStateEVs(paircard, upcard).PResx(7) * cStrat.SplitStateEVs(paircard, upcard).PResx(7) * cStrat.SplitStateEVs(paircard, upcard).PResx(7)) * PBJ
-                EVPlusOneHiLo = cStrat.SplitStateEVs(paircard, upcard).CEVN(0) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * PBJ
-                EVPlusOneHiLo = EVPlusOneHiLo + 3 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(7) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(7) * PBJ)
-                EVPlusOneHiLo = EVPlusOneHiLo - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * cStrat.SplitStateEVs(paircard, upcard).PResx(7) * cStrat.SplitStateEVs(paircard, upcard).PResx(7) * cStrat.SplitStateEVs(paircard, upcard).PResx(7)) * PBJ
-                EVPlusOneHiLoOmega = cStrat.SplitStateEVs(paircard, upcard).BBON(0) + 3 * cStrat.SplitStateEVs(paircard, upcard).BBOx(7)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * cStrat.SplitStateEVs(paircard, upcard).PResx(7) * cStrat.SplitStateEVs(paircard, upcard).PResx(7) * cStrat.SplitStateEVs(paircard, upcard).PResx(7)) * PBJ
+                EVPlusOne2 = cStrat.SplitStateEVs(paircard, upcard).CEVN(0) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * PBJ
+                EVPlusOne2 = EVPlusOne2 + 3 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(7) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(7) * PBJ)
+                EVPlusOne2 = EVPlusOne2 - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * cStrat.SplitStateEVs(paircard, upcard).PResx(7) * cStrat.SplitStateEVs(paircard, upcard).PResx(7) * cStrat.SplitStateEVs(paircard, upcard).PResx(7)) * PBJ
+                EVPlusOne3 = cStrat.SplitStateEVs(paircard, upcard).BBON(0) + 3 * cStrat.SplitStateEVs(paircard, upcard).BBOx(7)
+                EVPlusOne3 = EVPlusOne3 - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * cStrat.SplitStateEVs(paircard, upcard).PResx(7) * cStrat.SplitStateEVs(paircard, upcard).PResx(7) * cStrat.SplitStateEVs(paircard, upcard).PResx(7)) * PBJ
 
             ElseIf OBBO = True And (upcard = 1 And CheckAce = False Or upcard = 10 And CheckTen = False) Then
                 EVPlusOne = cStrat.SplitStateEVs(paircard, upcard).CEVN(0) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVN(0)) * PBJ)
                 EVPlusOne = EVPlusOne + 3 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(7) * (1 - PBJ) + cStrat.SplitStateEVs(paircard, upcard).PResEVx(7) * PBJ)
-                EVPlusOneHiLo = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
-                EVPlusOneHiLo = EVPlusOneHiLo + 3 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(7) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(7) * PBJ)
-                EVPlusOneHiLoOmega = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega + 3 * cStrat.SplitStateEVs(paircard, upcard).BBOx(7)
+                EVPlusOne2 = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
+                EVPlusOne2 = EVPlusOne2 + 3 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(7) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(7) * PBJ)
+                EVPlusOne3 = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
+                EVPlusOne3 = EVPlusOne3 + 3 * cStrat.SplitStateEVs(paircard, upcard).BBOx(7)
             ElseIf AOBBO = True And (upcard = 1 And CheckAce = False Or upcard = 10 And CheckTen = False) Then
                 EVPlusOne = cStrat.SplitStateEVs(paircard, upcard).CEVN(0) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVN(0)) * PBJ)
                 EVPlusOne = EVPlusOne + (3 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(7) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResx(7)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVx(7)) * PBJ)))
-                EVPlusOneHiLo = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
-                EVPlusOneHiLo = EVPlusOneHiLo + 3 * cStrat.SplitStateEVs(paircard, upcard).OBBOx(7)
+                EVPlusOne2 = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
+                EVPlusOne2 = EVPlusOne2 + 3 * cStrat.SplitStateEVs(paircard, upcard).OBBOx(7)
             Else
                 EVPlusOne = (cStrat.SplitStateEVs(paircard, upcard).EVN(2) + 3 * cStrat.SplitStateEVs(paircard, upcard).EVx(7))
             End If
@@ -461,8 +461,8 @@ Partial Public Class BJCA
             SplitProbSum = (1 - SplitProbs(paircard, upcard).PxCards(0, paircard)) * SplitProbs(paircard, upcard).PxCards(3, paircard) * SplitProbs(paircard, upcard).PxCards(4, paircard)
             'five or more cards formed from the paircard with the Ace not being drawn
             cStrat.SplitStateEVs(paircard, upcard).SPL(3) += SplitProbSum * EVPlusOne
-            cStrat.SplitStateEVs(paircard, upcard).SPL2(3) += SplitProbSum * EVPlusOneHiLo
-            cStrat.SplitStateEVs(paircard, upcard).SPL3(3) += SplitProbSum * EVPlusOneHiLoOmega
+            cStrat.SplitStateEVs(paircard, upcard).SPL2(3) += SplitProbSum * EVPlusOne2
+            cStrat.SplitStateEVs(paircard, upcard).SPL3(3) += SplitProbSum * EVPlusOne3
             If SPL = 3 Then
 
                 CSplitChips += SplitProbSum * cStrat.SplitStateEVs(paircard, upcard).EVN(2)
@@ -476,33 +476,33 @@ Partial Public Class BJCA
                 EVPlusOne = EVPlusOne + (cStrat.SplitStateEVs(paircard, upcard).CEVN(4) * (1 - PBJ) + cStrat.SplitStateEVs(paircard, upcard).PResEVN(4) * PBJ)
                 EVPlusOne = EVPlusOne + 2 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(10) * (1 - PBJ) + cStrat.SplitStateEVs(paircard, upcard).PResEVx(10) * PBJ)
                 EVPlusOne = EVPlusOne - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(1) * cStrat.SplitStateEVs(paircard, upcard).PResN(4) * cStrat.SplitStateEVs(paircard, upcard).PResx(10) * cStrat.SplitStateEVs(paircard, upcard).PResx(10)) * PBJ
-                EVPlusOneHiLo = cStrat.SplitStateEVs(paircard, upcard).CEVN(1) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(1) * PBJ
-                EVPlusOneHiLo = EVPlusOneHiLo + (cStrat.SplitStateEVs(paircard, upcard).CEVN(4) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(4) * PBJ)
-                EVPlusOneHiLo = EVPlusOneHiLo + 2 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(10) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(10) * PBJ)
-                EVPlusOneHiLo = EVPlusOneHiLo - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(1) * cStrat.SplitStateEVs(paircard, upcard).PResN(4) * cStrat.SplitStateEVs(paircard, upcard).PResx(10) * cStrat.SplitStateEVs(paircard, upcard).PResx(10)) * PBJ
-                EVPlusOneHiLoOmega = cStrat.SplitStateEVs(paircard, upcard).BBON(1)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega + cStrat.SplitStateEVs(paircard, upcard).BBON(4)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega + 2 * cStrat.SplitStateEVs(paircard, upcard).BBOx(10)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(1) * cStrat.SplitStateEVs(paircard, upcard).PResN(4) * cStrat.SplitStateEVs(paircard, upcard).PResx(10) * cStrat.SplitStateEVs(paircard, upcard).PResx(10)) * PBJ
+                EVPlusOne2 = cStrat.SplitStateEVs(paircard, upcard).CEVN(1) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(1) * PBJ
+                EVPlusOne2 = EVPlusOne2 + (cStrat.SplitStateEVs(paircard, upcard).CEVN(4) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(4) * PBJ)
+                EVPlusOne2 = EVPlusOne2 + 2 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(10) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(10) * PBJ)
+                EVPlusOne2 = EVPlusOne2 - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(1) * cStrat.SplitStateEVs(paircard, upcard).PResN(4) * cStrat.SplitStateEVs(paircard, upcard).PResx(10) * cStrat.SplitStateEVs(paircard, upcard).PResx(10)) * PBJ
+                EVPlusOne3 = cStrat.SplitStateEVs(paircard, upcard).BBON(1)
+                EVPlusOne3 = EVPlusOne3 + cStrat.SplitStateEVs(paircard, upcard).BBON(4)
+                EVPlusOne3 = EVPlusOne3 + 2 * cStrat.SplitStateEVs(paircard, upcard).BBOx(10)
+                EVPlusOne3 = EVPlusOne3 - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(1) * cStrat.SplitStateEVs(paircard, upcard).PResN(4) * cStrat.SplitStateEVs(paircard, upcard).PResx(10) * cStrat.SplitStateEVs(paircard, upcard).PResx(10)) * PBJ
 
             ElseIf OBBO = True And (upcard = 1 And CheckAce = False Or upcard = 10 And CheckTen = False) Then
                 EVPlusOne = cStrat.SplitStateEVs(paircard, upcard).CEVN(1) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResN(1)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVN(1)) * PBJ)
                 EVPlusOne = EVPlusOne + (cStrat.SplitStateEVs(paircard, upcard).CEVN(4) * (1 - PBJ) + cStrat.SplitStateEVs(paircard, upcard).PResEVN(4) * PBJ)
                 EVPlusOne = EVPlusOne + (2 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(10) * (1 - PBJ) + cStrat.SplitStateEVs(paircard, upcard).PResEVx(10) * PBJ))
-                EVPlusOneHiLo = cStrat.SplitStateEVs(paircard, upcard).OBBON(1)
-                EVPlusOneHiLo = EVPlusOneHiLo + (cStrat.SplitStateEVs(paircard, upcard).CEVN(4) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(4) * PBJ)
-                EVPlusOneHiLo = EVPlusOneHiLo + 2 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(10) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(10) * PBJ)
-                EVPlusOneHiLoOmega = cStrat.SplitStateEVs(paircard, upcard).OBBON(1)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega + cStrat.SplitStateEVs(paircard, upcard).BBON(4)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega + 2 * cStrat.SplitStateEVs(paircard, upcard).BBOx(10)
+                EVPlusOne2 = cStrat.SplitStateEVs(paircard, upcard).OBBON(1)
+                EVPlusOne2 = EVPlusOne2 + (cStrat.SplitStateEVs(paircard, upcard).CEVN(4) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(4) * PBJ)
+                EVPlusOne2 = EVPlusOne2 + 2 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(10) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(10) * PBJ)
+                EVPlusOne3 = cStrat.SplitStateEVs(paircard, upcard).OBBON(1)
+                EVPlusOne3 = EVPlusOne3 + cStrat.SplitStateEVs(paircard, upcard).BBON(4)
+                EVPlusOne3 = EVPlusOne3 + 2 * cStrat.SplitStateEVs(paircard, upcard).BBOx(10)
 
             ElseIf AOBBO = True And (upcard = 1 And CheckAce = False Or upcard = 10 And CheckTen = False) Then
                 EVPlusOne = cStrat.SplitStateEVs(paircard, upcard).CEVN(1) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResN(1)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVN(1)) * PBJ)
                 EVPlusOne = EVPlusOne + cStrat.SplitStateEVs(paircard, upcard).CEVN(4) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResN(4)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVN(4)) * PBJ)
                 EVPlusOne = EVPlusOne + (2 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(10) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResx(10)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVx(10)) * PBJ)))
-                EVPlusOneHiLo = cStrat.SplitStateEVs(paircard, upcard).OBBON(1)
-                EVPlusOneHiLo = EVPlusOneHiLo + cStrat.SplitStateEVs(paircard, upcard).OBBON(4)
-                EVPlusOneHiLo = EVPlusOneHiLo + 2 * cStrat.SplitStateEVs(paircard, upcard).OBBOx(10)
+                EVPlusOne2 = cStrat.SplitStateEVs(paircard, upcard).OBBON(1)
+                EVPlusOne2 = EVPlusOne2 + cStrat.SplitStateEVs(paircard, upcard).OBBON(4)
+                EVPlusOne2 = EVPlusOne2 + 2 * cStrat.SplitStateEVs(paircard, upcard).OBBOx(10)
             Else
                 EVPlusOne = (2 * (cStrat.SplitStateEVs(paircard, upcard).EVN(7) + cStrat.SplitStateEVs(paircard, upcard).EVx(10)))
             End If
@@ -512,8 +512,8 @@ Partial Public Class BJCA
                 * (1 - SplitProbs(paircard, upcard).PxCards(4, paircard)) * SplitProbs(paircard, upcard).PxCards(9, paircard)
             'five or more cards from 1 and the paircard which form 2 and 5 through the upcard
             cStrat.SplitStateEVs(paircard, upcard).SPL(3) += SplitProbSum * EVPlusOne
-            cStrat.SplitStateEVs(paircard, upcard).SPL2(3) += SplitProbSum * EVPlusOneHiLo
-            cStrat.SplitStateEVs(paircard, upcard).SPL3(3) += SplitProbSum * EVPlusOneHiLoOmega
+            cStrat.SplitStateEVs(paircard, upcard).SPL2(3) += SplitProbSum * EVPlusOne2
+            cStrat.SplitStateEVs(paircard, upcard).SPL3(3) += SplitProbSum * EVPlusOne3
             If SPL = 3 Then
                 CSplitChips += SplitProbSum * (cStrat.SplitStateEVs(paircard, upcard).EVN(7) + 2 * cStrat.SplitStateEVs(paircard, upcard).EVx(10))
                 CSplitHiLo += SplitProbSum * cStrat.SplitStateEVs(paircard, upcard).EVN(7)
@@ -526,33 +526,33 @@ Partial Public Class BJCA
                 EVPlusOne = EVPlusOne + (cStrat.SplitStateEVs(paircard, upcard).CEVN(4) * (1 - PBJ) + cStrat.SplitStateEVs(paircard, upcard).PResEVN(4) * PBJ)
                 EVPlusOne = EVPlusOne + 2 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(10) * (1 - PBJ) + cStrat.SplitStateEVs(paircard, upcard).PResEVx(10) * PBJ)
                 EVPlusOne = EVPlusOne - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * cStrat.SplitStateEVs(paircard, upcard).PResN(4) * cStrat.SplitStateEVs(paircard, upcard).PResx(10) * cStrat.SplitStateEVs(paircard, upcard).PResx(10)) * PBJ
-                EVPlusOneHiLo = cStrat.SplitStateEVs(paircard, upcard).CEVN(0) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * PBJ
-                EVPlusOneHiLo = EVPlusOneHiLo + (cStrat.SplitStateEVs(paircard, upcard).CEVN(4) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(4) * PBJ)
-                EVPlusOneHiLo = EVPlusOneHiLo + 2 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(10) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(10) * PBJ)
-                EVPlusOneHiLo = EVPlusOneHiLo - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * cStrat.SplitStateEVs(paircard, upcard).PResN(4) * cStrat.SplitStateEVs(paircard, upcard).PResx(10) * cStrat.SplitStateEVs(paircard, upcard).PResx(10)) * PBJ
-                EVPlusOneHiLoOmega = cStrat.SplitStateEVs(paircard, upcard).BBON(0)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega + cStrat.SplitStateEVs(paircard, upcard).BBON(4)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega + 2 * cStrat.SplitStateEVs(paircard, upcard).BBOx(10)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * cStrat.SplitStateEVs(paircard, upcard).PResN(4) * cStrat.SplitStateEVs(paircard, upcard).PResx(10) * cStrat.SplitStateEVs(paircard, upcard).PResx(10)) * PBJ
+                EVPlusOne2 = cStrat.SplitStateEVs(paircard, upcard).CEVN(0) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * PBJ
+                EVPlusOne2 = EVPlusOne2 + (cStrat.SplitStateEVs(paircard, upcard).CEVN(4) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(4) * PBJ)
+                EVPlusOne2 = EVPlusOne2 + 2 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(10) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(10) * PBJ)
+                EVPlusOne2 = EVPlusOne2 - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * cStrat.SplitStateEVs(paircard, upcard).PResN(4) * cStrat.SplitStateEVs(paircard, upcard).PResx(10) * cStrat.SplitStateEVs(paircard, upcard).PResx(10)) * PBJ
+                EVPlusOne3 = cStrat.SplitStateEVs(paircard, upcard).BBON(0)
+                EVPlusOne3 = EVPlusOne3 + cStrat.SplitStateEVs(paircard, upcard).BBON(4)
+                EVPlusOne3 = EVPlusOne3 + 2 * cStrat.SplitStateEVs(paircard, upcard).BBOx(10)
+                EVPlusOne3 = EVPlusOne3 - (1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0) * cStrat.SplitStateEVs(paircard, upcard).PResN(4) * cStrat.SplitStateEVs(paircard, upcard).PResx(10) * cStrat.SplitStateEVs(paircard, upcard).PResx(10)) * PBJ
 
             ElseIf OBBO = True And (upcard = 1 And CheckAce = False Or upcard = 10 And CheckTen = False) Then
                 EVPlusOne = cStrat.SplitStateEVs(paircard, upcard).CEVN(0) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVN(0)) * PBJ)
                 EVPlusOne = EVPlusOne + (cStrat.SplitStateEVs(paircard, upcard).CEVN(4) * (1 - PBJ) + cStrat.SplitStateEVs(paircard, upcard).PResEVN(4) * PBJ)
                 EVPlusOne = EVPlusOne + (2 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(10) * (1 - PBJ) + cStrat.SplitStateEVs(paircard, upcard).PResEVx(10) * PBJ))
-                EVPlusOneHiLo = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
-                EVPlusOneHiLo = EVPlusOneHiLo + (cStrat.SplitStateEVs(paircard, upcard).CEVN(4) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(4) * PBJ)
-                EVPlusOneHiLo = EVPlusOneHiLo + 2 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(10) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(10) * PBJ)
-                EVPlusOneHiLoOmega = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega + cStrat.SplitStateEVs(paircard, upcard).BBON(4)
-                EVPlusOneHiLoOmega = EVPlusOneHiLoOmega + 2 * cStrat.SplitStateEVs(paircard, upcard).BBOx(10)
+                EVPlusOne2 = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
+                EVPlusOne2 = EVPlusOne2 + (cStrat.SplitStateEVs(paircard, upcard).CEVN(4) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResN(4) * PBJ)
+                EVPlusOne2 = EVPlusOne2 + 2 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(10) * (1 - PBJ) - cStrat.SplitStateEVs(paircard, upcard).PResx(10) * PBJ)
+                EVPlusOne3 = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
+                EVPlusOne3 = EVPlusOne3 + cStrat.SplitStateEVs(paircard, upcard).BBON(4)
+                EVPlusOne3 = EVPlusOne3 + 2 * cStrat.SplitStateEVs(paircard, upcard).BBOx(10)
 
             ElseIf AOBBO = True And (upcard = 1 And CheckAce = False Or upcard = 10 And CheckTen = False) Then
                 EVPlusOne = cStrat.SplitStateEVs(paircard, upcard).CEVN(0) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResN(0)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVN(0)) * PBJ)
                 EVPlusOne = EVPlusOne + cStrat.SplitStateEVs(paircard, upcard).CEVN(4) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResN(4)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVN(4)) * PBJ)
                 EVPlusOne = EVPlusOne + (2 * (cStrat.SplitStateEVs(paircard, upcard).CEVx(10) * (1 - PBJ) + (((1 - cStrat.SplitStateEVs(paircard, upcard).PResx(10)) * -1 + cStrat.SplitStateEVs(paircard, upcard).PResEVx(10)) * PBJ)))
-                EVPlusOneHiLo = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
-                EVPlusOneHiLo = EVPlusOneHiLo + cStrat.SplitStateEVs(paircard, upcard).OBBON(4)
-                EVPlusOneHiLo = EVPlusOneHiLo + 2 * cStrat.SplitStateEVs(paircard, upcard).OBBOx(10)
+                EVPlusOne2 = cStrat.SplitStateEVs(paircard, upcard).OBBON(0)
+                EVPlusOne2 = EVPlusOne2 + cStrat.SplitStateEVs(paircard, upcard).OBBON(4)
+                EVPlusOne2 = EVPlusOne2 + 2 * cStrat.SplitStateEVs(paircard, upcard).OBBOx(10)
             Else
                 EVPlusOne = (2 * cStrat.SplitStateEVs(paircard, upcard).EVN(7) + 2 * cStrat.SplitStateEVs(paircard, upcard).EVx(10))
             End If
@@ -563,8 +563,8 @@ Partial Public Class BJCA
             cStrat.SplitStateEVs(paircard, upcard).SPL(3) += SplitProbSum * EVPlusOne
             ' This is the last SPL(3) term. After it, all seven outcome weights plus the seed have
             ' been added.
-            cStrat.SplitStateEVs(paircard, upcard).SPL2(3) += SplitProbSum * EVPlusOneHiLo
-            cStrat.SplitStateEVs(paircard, upcard).SPL3(3) += SplitProbSum * EVPlusOneHiLoOmega
+            cStrat.SplitStateEVs(paircard, upcard).SPL2(3) += SplitProbSum * EVPlusOne2
+            cStrat.SplitStateEVs(paircard, upcard).SPL3(3) += SplitProbSum * EVPlusOne3
             If SPL = 3 Then
                 CSplitChips += SplitProbSum * cStrat.SplitStateEVs(paircard, upcard).EVN(7)
                 CSplitHiLo += SplitProbSum * (cStrat.SplitStateEVs(paircard, upcard).EVN(7) + 2 * cStrat.SplitStateEVs(paircard, upcard).EVx(10))
