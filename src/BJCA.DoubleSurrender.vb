@@ -33,10 +33,10 @@ Partial Public Class BJCA
 		SCEV = pHand.HandEVs.StandEV(upcard)
 		BJCEV = pHand.HandEVs.BJStandEV(upcard)
 		
-		Dim vBody As Double
-		Dim sBody As Double
-		Dim pBody As Double
-		Dim suitProb As Double
+		Dim specificWeight As Double
+		Dim suitedWeight As Double
+		Dim tenWeight As Double
+		Dim tenSuitWeight As Double
 		Dim tenProb As Double
 		Dim tenPays As Double
 		Dim tenBJEV As Double
@@ -51,142 +51,142 @@ Partial Public Class BJCA
 		For s = 0 To 3
 			If pHand.HandEVs.SuitedPossible(upcard, s) = True Then
 				If BJBonuses.SpecificSuit = True Then
-					' The winning suit gets the specific-suit payoff through vBody. Every other
-					' suit gets the general suited payoff through sBody.
+					' The winning suit gets the specific-suit payoff through specificWeight. Every
+					' other suit gets the general suited payoff through suitedWeight.
 					If BJBonuses.SuitToWin = s Then
-						sBody = 0
-						vBody = 1
+						suitedWeight = 0
+						specificWeight = 1
 					Else
-						sBody = 1
-						vBody = 0
+						suitedWeight = 1
+						specificWeight = 0
 					End If
 				Else
-					sBody = 1
-					vBody = 0
+					suitedWeight = 1
+					specificWeight = 0
 				End If
 				If tenProb > 0 Then
 					If BJBonuses.PostSplit = True Then
 						If BJBonuses.Upcard = s Then
-							pBody = 0
-							suitProb = 1
+							tenWeight = 0
+							tenSuitWeight = 1
 						Else
-							pBody = 1
-							suitProb = 0
+							tenWeight = 1
+							tenSuitWeight = 0
 						End If
 					Else
-						pBody = 1
-						suitProb = 0
+						tenWeight = 1
+						tenSuitWeight = 0
 					End If
 				Else
-					pBody = 0
-					suitProb = 0
+					tenWeight = 0
+					tenSuitWeight = 0
 				End If
 				
 				' Against 2 to 9 the dealer cannot hold a blackjack, so the bonus is paid without
 				' condition.
 				If upcard <> 1 And upcard <> 10 Then
-					If sBody > 0 Then
+					If suitedWeight > 0 Then
 						' A payoff of 0 means the suited hand is paid as an ordinary stand.
 						If BJBonuses.PayoffSuited = 0 Then
-							ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = sBody * SCEV
+							ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = suitedWeight * SCEV
 						Else
-							ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = sBody * BJBonuses.PayoffSuited
+							ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = suitedWeight * BJBonuses.PayoffSuited
 						End If
 					End If
-					If vBody > 0 Then
+					If specificWeight > 0 Then
 						If BJBonuses.PayoffSpecificSuit = 0 Then
-							ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = vBody * SCEV
+							ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = specificWeight * SCEV
 						Else
-							ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = vBody * BJBonuses.PayoffSpecificSuit
+							ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = specificWeight * BJBonuses.PayoffSpecificSuit
 						End If
 					End If
 					
 				ElseIf (upcard = 1 And CheckAce = False) Or (upcard = 10 And CheckTen = False) Then
 					If BJBonuses.MustWin = False Then
-						If sBody > 0 Then
+						If suitedWeight > 0 Then
 							If BJBonuses.PayoffSuited = 0 Then
-								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = sBody * SCEV
+								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = suitedWeight * SCEV
 							Else
-								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = sBody * BJBonuses.PayoffSuited
+								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = suitedWeight * BJBonuses.PayoffSuited
 							End If
 						End If
-						If vBody > 0 Then
+						If specificWeight > 0 Then
 							If BJBonuses.PayoffSpecificSuit = 0 Then
-								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = vBody * SCEV
+								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = specificWeight * SCEV
 							Else
-								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = vBody * BJBonuses.PayoffSpecificSuit
+								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = specificWeight * BJBonuses.PayoffSpecificSuit
 							End If
 						End If
 					Else
-						If sBody > 0 Then
+						If suitedWeight > 0 Then
 							If BJBonuses.PayoffSuited = 0 Then 
-								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = sBody * SCEV
+								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = suitedWeight * SCEV
 							Else
 								' With MustWin and no check, the bonus is paid only when the
 								' dealer has no blackjack. Otherwise the PDTies(22) result
 								' applies. For example, a payoff of 2, bjprob 0.3 and PDTies(22) 0
 								' give 1.4.
-								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = sBody * ((1 - bjprob) * BJBonuses.PayoffSuited + bjprob * PDTies(22))
+								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = suitedWeight * ((1 - bjprob) * BJBonuses.PayoffSuited + bjprob * PDTies(22))
 							End If
 						End If
-						If vBody > 0 Then
+						If specificWeight > 0 Then
 							If BJBonuses.PayoffSpecificSuit = 0 Then
-								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = vBody * SCEV
+								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = specificWeight * SCEV
 							Else
-								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = vBody * ((1 - bjprob) * BJBonuses.PayoffSpecificSuit + bjprob * PDTies(22))
+								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = specificWeight * ((1 - bjprob) * BJBonuses.PayoffSpecificSuit + bjprob * PDTies(22))
 							End If
 						End If
 					End If
 					
 				Else
 					If BJBonuses.MustWin = False Then
-						If sBody > 0 Then
+						If suitedWeight > 0 Then
 							If BJBonuses.PayoffSuited = 0 Then
-								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = sBody * SCEV
-								ApplyBJSuitedBonusesPayoffHand.SuitedStandBJEV(upcard, s) = sBody * BJCEV
+								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = suitedWeight * SCEV
+								ApplyBJSuitedBonusesPayoffHand.SuitedStandBJEV(upcard, s) = suitedWeight * BJCEV
 							Else
-								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = sBody * BJBonuses.PayoffSuited
-								ApplyBJSuitedBonusesPayoffHand.SuitedStandBJEV(upcard, s) = sBody * BJBonuses.PayoffSuited
+								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = suitedWeight * BJBonuses.PayoffSuited
+								ApplyBJSuitedBonusesPayoffHand.SuitedStandBJEV(upcard, s) = suitedWeight * BJBonuses.PayoffSuited
 							End If
 						End If
-						If vBody > 0 Then
+						If specificWeight > 0 Then
 							If BJBonuses.PayoffSpecificSuit = 0 Then
-								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = vBody * SCEV
-								ApplyBJSuitedBonusesPayoffHand.SuitedStandBJEV(upcard, s) = vBody * BJCEV
+								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = specificWeight * SCEV
+								ApplyBJSuitedBonusesPayoffHand.SuitedStandBJEV(upcard, s) = specificWeight * BJCEV
 							Else
-								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = vBody * BJBonuses.PayoffSpecificSuit
-								ApplyBJSuitedBonusesPayoffHand.SuitedStandBJEV(upcard, s) = vBody * BJBonuses.PayoffSpecificSuit
+								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = specificWeight * BJBonuses.PayoffSpecificSuit
+								ApplyBJSuitedBonusesPayoffHand.SuitedStandBJEV(upcard, s) = specificWeight * BJBonuses.PayoffSpecificSuit
 							End If
 						End If
 						
 					Else
-						If sBody > 0 Then
+						If suitedWeight > 0 Then
 							If BJBonuses.PayoffSuited = 0 Then
-								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = sBody * SCEV
-								ApplyBJSuitedBonusesPayoffHand.SuitedStandBJEV(upcard, s) = sBody * BJCEV
+								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = suitedWeight * SCEV
+								ApplyBJSuitedBonusesPayoffHand.SuitedStandBJEV(upcard, s) = suitedWeight * BJCEV
 							Else
-								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = sBody * BJBonuses.PayoffSuited
+								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = suitedWeight * BJBonuses.PayoffSuited
 								' After a check the blackjack-case EV keeps the ordinary value
 								' under MustWin. Only the stand EV gets the bonus.
-								ApplyBJSuitedBonusesPayoffHand.SuitedStandBJEV(upcard, s) = sBody * BJCEV
+								ApplyBJSuitedBonusesPayoffHand.SuitedStandBJEV(upcard, s) = suitedWeight * BJCEV
 							End If
 						End If
-						If vBody > 0 Then
+						If specificWeight > 0 Then
 							If BJBonuses.PayoffSpecificSuit = 0 Then
-								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = vBody * SCEV
-								ApplyBJSuitedBonusesPayoffHand.SuitedStandBJEV(upcard, s) = vBody * BJCEV
+								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = specificWeight * SCEV
+								ApplyBJSuitedBonusesPayoffHand.SuitedStandBJEV(upcard, s) = specificWeight * BJCEV
 							Else
-								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = vBody * BJBonuses.PayoffSpecificSuit
-								ApplyBJSuitedBonusesPayoffHand.SuitedStandBJEV(upcard, s) = vBody * BJCEV
+								ApplyBJSuitedBonusesPayoffHand.SuitedStandEV(upcard, s) = specificWeight * BJBonuses.PayoffSpecificSuit
+								ApplyBJSuitedBonusesPayoffHand.SuitedStandBJEV(upcard, s) = specificWeight * BJCEV
 							End If
 						End If
 					End If
 				End If
 				
 				' The suited blackjacks with the ten (tenProb of them) are paid the specific-ten
-				' payoffs, pBody's in every suit and suitProb's in the ten's own suit, against the
+				' payoffs, tenWeight's in every suit and tenSuitWeight's in the ten's own suit, against the
 				' dealer's blackjack as above. A payoff of 0 leaves them paid as the other ones.
-				tenPays = pBody * BJBonuses.PayoffGeneral + suitProb * BJBonuses.PayoffUCGeneral
+				tenPays = tenWeight * BJBonuses.PayoffGeneral + tenSuitWeight * BJBonuses.PayoffUCGeneral
 				If tenPays <> 0 Then
 					tenBJEV = tenPays
 					If BJBonuses.MustWin = True Then
