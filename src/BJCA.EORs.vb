@@ -38,7 +38,7 @@ Partial Public Class BJCA
             xlws.Range("E2").Offset(4, i - 1).Formula = OriginalShoe.Suits(i, 3)
         Next
         ' Any StandOnSoft value other than 17 is written as H17.
-        If StandOnSoft = 17 Then
+        If StandOnSoft = CS17 Then
             xlws.Range("B2").Formula = "S17"
         Else
             xlws.Range("B2").Formula = "H17"

@@ -78,7 +78,7 @@
         Shoe = New BJCAShoeClass
         Shoe.AddDecks(1, False)
 
-        StandOnSoft = 17
+        StandOnSoft = CS17
         CheckAce = True
         CheckTen = True
         BJPays = 1.5
