@@ -261,7 +261,7 @@ Public Class MainWindowTests
         IO.File.Delete(file)
     End Sub
 
-    ' The remembered forced-tables file holds the tables object the save writes (BJCAMainForm.7.vb:351).
+    ' The remembered forced-tables file holds the tables object the save writes (BJCAMainForm.Files.vb, LoadForcedTablesFile).
     <Fact>
     Public Sub ForcedTablesFileLoadsWithoutItsDialog()
         Dim file As String = Path.GetTempFileName()
