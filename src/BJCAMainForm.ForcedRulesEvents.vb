@@ -463,7 +463,7 @@ Partial Public Class BJCAMainForm
 
     End Sub
 
-    Private Sub StrategyComboBoxFSTab_DropDown(ByVal Sender As Object, ByVal e As System.EventArgs) Handles StrategyComboBoxFSTab.DropDownClosed
+    Private Sub StrategyComboBoxFSTab_DropDownClosed(ByVal Sender As Object, ByVal e As System.EventArgs) Handles StrategyComboBoxFSTab.DropDownClosed
 
         ' This is the same logic as StrategyComboBoxFSTab_SelectedIndexChanged. Any change to one
         ' must be copied to the other, or the result will depend on which event fires.

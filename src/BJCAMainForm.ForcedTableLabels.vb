@@ -78,7 +78,7 @@ Partial Public Class BJCAMainForm
 
     End Sub
 
-    Private Sub ForcednCardBoxFTab_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ForcednCDBoxFSTab.Validating
+    Private Sub ForcednCDBoxFSTab_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ForcednCDBoxFSTab.Validating
 
         ' The range check allows 0 to 21, and the ElseIf then rejects 1, so only 0 and 2 to 21 are
         ' accepted. Either failure resets the box to 2 and keeps focus here.
@@ -438,7 +438,7 @@ Partial Public Class BJCAMainForm
 
     End Sub
 
-    Private Sub HardTDLabelComboboxFSTab_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles HardTDLabelComboboxFSTab.DropDownClosed
+    Private Sub HardTDLabelComboboxFSTab_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles HardTDLabelComboboxFSTab.DropDownClosed
 
         Dim i As Integer
         Dim j As Integer
@@ -510,7 +510,7 @@ Partial Public Class BJCAMainForm
 
     End Sub
 
-    Private Sub SoftTDLabelComboboxFSTab_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles SoftTDLabelComboboxFSTab.DropDownClosed
+    Private Sub SoftTDLabelComboboxFSTab_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles SoftTDLabelComboboxFSTab.DropDownClosed
 
         Dim i As Integer
         Dim j As Integer
@@ -582,7 +582,7 @@ Partial Public Class BJCAMainForm
 
     End Sub
 
-    Private Sub HardCDLabelComboboxFSTab_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles HardCDLabelComboboxFSTab.DropDownClosed
+    Private Sub HardCDLabelComboboxFSTab_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles HardCDLabelComboboxFSTab.DropDownClosed
 
         Dim i As Integer
         Dim j As Integer

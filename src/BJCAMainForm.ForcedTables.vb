@@ -59,7 +59,7 @@ Partial Public Class BJCAMainForm
         PreviousGroup.Focus()
     End Sub
 
-    Private Sub SoftCDLabelComboboxFSTab_DropDown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SoftCDLabelComboboxFSTab.DropDownClosed
+    Private Sub SoftCDLabelComboboxFSTab_DropDownClosed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SoftCDLabelComboboxFSTab.DropDownClosed
         ' Closing the list while an item is selected applies that item and hides the box,
         ' just as a selection change does.
         If SoftCDLabelComboboxFSTab.SelectedIndex > -1 Then
@@ -104,7 +104,7 @@ Partial Public Class BJCAMainForm
         PreviousGroup.Focus()
     End Sub
 
-    Private Sub PairCDLabelComboboxFSTab_DropDown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PairCDLabelComboboxFSTab.DropDownClosed
+    Private Sub PairCDLabelComboboxFSTab_DropDownClosed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PairCDLabelComboboxFSTab.DropDownClosed
         If PairCDLabelComboboxFSTab.SelectedIndex > -1 Then
             Dim I As Integer
 
@@ -426,7 +426,7 @@ Partial Public Class BJCAMainForm
         PreviousGroup.Focus()
     End Sub
 
-    Private Sub ForcedTableComboboxFSTab_DropDown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ForcedTableComboboxFSTab.DropDownClosed
+    Private Sub ForcedTableComboboxFSTab_DropDownClosed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ForcedTableComboboxFSTab.DropDownClosed
         If ForcedTableComboboxFSTab.SelectedIndex > -1 Then
             Dim I As Integer
             For I = 0 To Constants.NumStrats - 1

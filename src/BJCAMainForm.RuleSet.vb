@@ -734,7 +734,7 @@ Partial Public Class BJCAMainForm
 
     Private Sub SpanishDecksRefCheckBoxShTab_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SpanishDecksRefCheckBoxShTab.CheckedChanged
         ' The reference shoe is worked out again with or without the Spanish tens.
-        RefDecksBoxShTabShTab_TextChanged(sender, e)
+        RefDecksBoxShTab_TextChanged(sender, e)
     End Sub
 
     ''' <summary>

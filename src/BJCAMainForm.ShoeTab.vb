@@ -359,7 +359,7 @@ Partial Public Class BJCAMainForm
     ''' The deck count can be edited only for a finite shoe without a forced shoe. The other two
     ''' option handlers repeat this same enabling logic, so the three must be kept in step.
     ''' </summary>
-    Private Sub FiniteDeckButtonShTab_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles FiniteDecksButtonShTab.CheckedChanged
+    Private Sub FiniteDecksButtonShTab_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles FiniteDecksButtonShTab.CheckedChanged
 
         'number of decks??
         If FiniteDecksButtonShTab.Checked And Not ForcedShoeCheckShTab.Checked Then
@@ -461,7 +461,7 @@ Partial Public Class BJCAMainForm
         If SpanishDecksCheckBoxShTab.Checked <> SpanishDecksCheckBoxMTab.Checked Then SpanishDecksCheckBoxMTab.Checked = SpanishDecksCheckBoxShTab.Checked
     End Sub
 
-    Private Sub RefDecksBoxShTabShTab_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles RefDecksBoxShTab.KeyPress
+    Private Sub RefDecksBoxShTab_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles RefDecksBoxShTab.KeyPress
 
         ' check digits and accept control characters e.g. delete, backspace
         If Not Char.IsDigit(e.KeyChar) And Not Char.IsControl(e.KeyChar) Then e.Handled = True
@@ -473,7 +473,7 @@ Partial Public Class BJCAMainForm
     ''' (nine ranks of 4 plus 16 tens). For example, 6 decks gives 24 cards of each rank, 96 tens
     ''' and 312 cards in all.
     ''' </summary>
-    Private Sub RefDecksBoxShTabShTab_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RefDecksBoxShTab.TextChanged
+    Private Sub RefDecksBoxShTab_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RefDecksBoxShTab.TextChanged
         'reference shoe decks
 
         If BJCAShared.CheckValidInteger(RefDecksBoxShTab.Text, 0, Constants.MaxDecks, True) Then
