@@ -203,25 +203,25 @@ Partial Public Class BJCAMainForm
     ''' two side-by-side blocks of 18 rows.
     ''' </summary>
     Private Sub PopulateHardCDTable()
-        Dim I As Integer, J As Integer, YLoc As Integer, RowCount As Integer, TempIndexedTextBox As BJCAShared.IndexedTextBox
+        Dim I As Integer, J As Integer, XLoc As Integer, LowCard As Integer, TempIndexedTextBox As BJCAShared.IndexedTextBox
 
-        YLoc = 88
+        XLoc = 88
         I = 0
 
-        ' Each total J from 5 to 19 is split into two different card values, RowCount below
-        ' ColCount, with ColCount never above 10. Below 13 the low card starts at 2; from 13 up it
+        ' Each total J from 5 to 19 is split into two different card values, LowCard below
+        ' HighCard, with HighCard never above 10. Below 13 the low card starts at 2; from 13 up it
         ' starts at J - 10, so J = 15 gives rows (5,10), (6,9), (7,8). Equal cards are never made,
         ' and the loop yields 36 rows in all.
         For J = 5 To 19
             If J < 13 Then
-                RowCount = 2
+                LowCard = 2
             Else
-                RowCount = J - 10
+                LowCard = J - 10
             End If
 
-            Dim ColCount As Integer
+            Dim HighCard As Integer
 
-            ColCount = J - RowCount
+            HighCard = J - LowCard
 
             Do
                 For K As Integer = 0 To 9
@@ -229,7 +229,7 @@ Partial Public Class BJCAMainForm
 
                     If I = 18 Then
                         I = I - 18
-                        YLoc = 504
+                        XLoc = 504
                     End If
                     TempIndexedTextBox.TextAlign = HorizontalAlignment.Center
                     TempIndexedTextBox.Size = New Size(28, 20)
@@ -238,23 +238,23 @@ Partial Public Class BJCAMainForm
                     TempIndexedTextBox.Text = Constants.StratShortText(TempIndexedTextBox.Index)
                     TempIndexedTextBox.BackColor = FormRules.ColorTable.C(TempIndexedTextBox.Index)
 
-                    TempIndexedTextBox.Hand.Cards(RowCount) = 1
-                    TempIndexedTextBox.Hand.Cards(ColCount) = 1
+                    TempIndexedTextBox.Hand.Cards(LowCard) = 1
+                    TempIndexedTextBox.Hand.Cards(HighCard) = 1
                     TempIndexedTextBox.Hand.UpdateTotal()
 
                     If K = 0 Then
-                        ' Column 0 is drawn to the right of columns 1 to 9: column 9 sits at YLoc
-                        ' + 224 and column 0 one cell further, at YLoc + 252.
-                        TempIndexedTextBox.Location = New Point(YLoc + 252, 40 + I * 24)
+                        ' Column 0 is drawn to the right of columns 1 to 9: column 9 sits at XLoc
+                        ' + 224 and column 0 one cell further, at XLoc + 252.
+                        TempIndexedTextBox.Location = New Point(XLoc + 252, 40 + I * 24)
                     Else
-                        TempIndexedTextBox.Location = New Point(YLoc + (K - 1) * 28, 40 + I * 24)
+                        TempIndexedTextBox.Location = New Point(XLoc + (K - 1) * 28, 40 + I * 24)
                     End If
 
                     HardCDTabFSTab.Controls.Add(TempIndexedTextBox)
 
                     ' Rows in the second block are stored at I + 18, so the array keeps all 36
                     ' rows in order. This matches the 0 to 35 bound in ClearForcedTables.
-                    If YLoc = 88 Then
+                    If XLoc = 88 Then
                         HardCDForcedTableArray(I, K) = TempIndexedTextBox
                     Else
                         HardCDForcedTableArray(I + 18, K) = TempIndexedTextBox
@@ -263,9 +263,9 @@ Partial Public Class BJCAMainForm
                 Next K
 
                 I = I + 1
-                RowCount = RowCount + 1
-                ColCount = ColCount - 1
-            Loop While RowCount < ColCount
+                LowCard = LowCard + 1
+                HighCard = HighCard - 1
+            Loop While LowCard < HighCard
         Next J
     End Sub
 
