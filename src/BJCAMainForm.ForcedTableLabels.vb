@@ -402,7 +402,7 @@ Partial Public Class BJCAMainForm
 
         Dim i As Integer
         Dim j As Integer
-        Dim ProfileNum As Integer
+        Dim Row As Integer
 
         If HardTDLabelComboboxFSTab.SelectedIndex > -1 Then
 
@@ -418,14 +418,14 @@ Partial Public Class BJCAMainForm
 
             Next
 
-            ProfileNum = CType(PreviousObject, IndexedLabel).Index
+            Row = CType(PreviousObject, IndexedLabel).Index
 
             ' The choice is written to all ten columns of the clicked row.
             For j = 0 To 9
 
-                HardTDForcedTableArray(ProfileNum, j).Index = i
-                HardTDForcedTableArray(ProfileNum, j).Text = StratShortText(i)
-                HardTDForcedTableArray(ProfileNum, j).BackColor = FormRules.ColorTable.C(i)
+                HardTDForcedTableArray(Row, j).Index = i
+                HardTDForcedTableArray(Row, j).Text = StratShortText(i)
+                HardTDForcedTableArray(Row, j).BackColor = FormRules.ColorTable.C(i)
 
             Next
 
@@ -442,7 +442,7 @@ Partial Public Class BJCAMainForm
 
         Dim i As Integer
         Dim j As Integer
-        Dim ProfileNum As Integer
+        Dim Row As Integer
 
         ' Same work as SelectedIndexChanged. If an item is selected when the list closes,
         ' it is written to the row, and the box is hidden either way.
@@ -458,13 +458,13 @@ Partial Public Class BJCAMainForm
 
             Next
 
-            ProfileNum = CType(PreviousObject, IndexedLabel).Index
+            Row = CType(PreviousObject, IndexedLabel).Index
 
             For j = 0 To 9
 
-                HardTDForcedTableArray(ProfileNum, j).Index = i
-                HardTDForcedTableArray(ProfileNum, j).Text = StratShortText(i)
-                HardTDForcedTableArray(ProfileNum, j).BackColor = FormRules.ColorTable.C(i)
+                HardTDForcedTableArray(Row, j).Index = i
+                HardTDForcedTableArray(Row, j).Text = StratShortText(i)
+                HardTDForcedTableArray(Row, j).BackColor = FormRules.ColorTable.C(i)
 
             Next
 
@@ -479,7 +479,7 @@ Partial Public Class BJCAMainForm
 
         Dim i As Integer
         Dim j As Integer
-        Dim ProfileNum As Integer
+        Dim Row As Integer
 
         If SoftTDLabelComboboxFSTab.SelectedIndex > -1 Then
 
@@ -493,13 +493,13 @@ Partial Public Class BJCAMainForm
 
             Next
 
-            ProfileNum = CType(PreviousObject, IndexedLabel).Index
+            Row = CType(PreviousObject, IndexedLabel).Index
 
             For j = 0 To 9
 
-                SoftTDForcedTableArray(ProfileNum, j).Index = i
-                SoftTDForcedTableArray(ProfileNum, j).Text = StratShortText(i)
-                SoftTDForcedTableArray(ProfileNum, j).BackColor = FormRules.ColorTable.C(i)
+                SoftTDForcedTableArray(Row, j).Index = i
+                SoftTDForcedTableArray(Row, j).Text = StratShortText(i)
+                SoftTDForcedTableArray(Row, j).BackColor = FormRules.ColorTable.C(i)
 
             Next
 
@@ -514,7 +514,7 @@ Partial Public Class BJCAMainForm
 
         Dim i As Integer
         Dim j As Integer
-        Dim ProfileNum As Integer
+        Dim Row As Integer
 
         ' Same work as SelectedIndexChanged. If an item is selected when the list closes,
         ' it is written to the row, and the box is hidden either way.
@@ -530,13 +530,13 @@ Partial Public Class BJCAMainForm
 
             Next
 
-            ProfileNum = CType(PreviousObject, IndexedLabel).Index
+            Row = CType(PreviousObject, IndexedLabel).Index
 
             For j = 0 To 9
 
-                SoftTDForcedTableArray(ProfileNum, j).Index = i
-                SoftTDForcedTableArray(ProfileNum, j).Text = StratShortText(i)
-                SoftTDForcedTableArray(ProfileNum, j).BackColor = FormRules.ColorTable.C(i)
+                SoftTDForcedTableArray(Row, j).Index = i
+                SoftTDForcedTableArray(Row, j).Text = StratShortText(i)
+                SoftTDForcedTableArray(Row, j).BackColor = FormRules.ColorTable.C(i)
 
             Next
 
@@ -551,7 +551,7 @@ Partial Public Class BJCAMainForm
 
         Dim i As Integer
         Dim j As Integer
-        Dim ProfileNum As Integer
+        Dim Row As Integer
 
         If HardCDLabelComboboxFSTab.SelectedIndex > -1 Then
 
@@ -565,13 +565,13 @@ Partial Public Class BJCAMainForm
 
             Next
 
-            ProfileNum = CType(PreviousObject, IndexedLabel).Index
+            Row = CType(PreviousObject, IndexedLabel).Index
 
             For j = 0 To 9
 
-                HardCDForcedTableArray(ProfileNum, j).Index = i
-                HardCDForcedTableArray(ProfileNum, j).Text = StratShortText(i)
-                HardCDForcedTableArray(ProfileNum, j).BackColor = FormRules.ColorTable.C(i)
+                HardCDForcedTableArray(Row, j).Index = i
+                HardCDForcedTableArray(Row, j).Text = StratShortText(i)
+                HardCDForcedTableArray(Row, j).BackColor = FormRules.ColorTable.C(i)
 
             Next
 
@@ -586,7 +586,7 @@ Partial Public Class BJCAMainForm
 
         Dim i As Integer
         Dim j As Integer
-        Dim ProfileNum As Integer
+        Dim Row As Integer
 
         ' Same work as SelectedIndexChanged. If an item is selected when the list closes,
         ' it is written to the row, and the box is hidden either way.
@@ -602,13 +602,13 @@ Partial Public Class BJCAMainForm
 
             Next
 
-            ProfileNum = CType(PreviousObject, IndexedLabel).Index
+            Row = CType(PreviousObject, IndexedLabel).Index
 
             For j = 0 To 9
 
-                HardCDForcedTableArray(ProfileNum, j).Index = i
-                HardCDForcedTableArray(ProfileNum, j).Text = StratShortText(i)
-                HardCDForcedTableArray(ProfileNum, j).BackColor = FormRules.ColorTable.C(i)
+                HardCDForcedTableArray(Row, j).Index = i
+                HardCDForcedTableArray(Row, j).Text = StratShortText(i)
+                HardCDForcedTableArray(Row, j).BackColor = FormRules.ColorTable.C(i)
 
             Next
 
