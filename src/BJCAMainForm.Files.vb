@@ -25,7 +25,7 @@ Partial Public Class BJCAMainForm
             End Try
         Else
             Dim OpenFileDialog As New OpenFileDialog
-            Dim SaveSucceeded As Boolean
+            Dim LoadSucceeded As Boolean
             With OpenFileDialog
                 .CheckFileExists = True
                 .CheckPathExists = True
@@ -45,12 +45,12 @@ Partial Public Class BJCAMainForm
                     FormRules.BonusRulesList = CloneObject(newBonusRulesList)
                     FormRules.FileNames.BonusRulesFileName = OpenFileDialog.FileName
                     FormRules.FileNames.DefaultPath = GetPath(OpenFileDialog.FileName)
-                    SaveSucceeded = True
+                    LoadSucceeded = True
                 Catch
                     MsgBox("The file: " + GetFileName(OpenFileDialog.FileName) + " is not a valid Bonus Rules file.")
-                    SaveSucceeded = False
+                    LoadSucceeded = False
                 End Try
-                If SaveSucceeded Then
+                If LoadSucceeded Then
                     LoadFormBonusRulesList(FormRules.BonusRulesList, False)
                 End If
             End If
@@ -96,7 +96,7 @@ Partial Public Class BJCAMainForm
             End Try
         Else
             Dim OpenFileDialog As New OpenFileDialog
-            Dim SaveSucceeded As Boolean
+            Dim LoadSucceeded As Boolean
             With OpenFileDialog
                 .CheckFileExists = True
                 .CheckPathExists = True
@@ -114,12 +114,12 @@ Partial Public Class BJCAMainForm
                     FormRules.ForcedStrat.ForcedRulesList = CloneObject(newForcedRulesList)
                     FormRules.FileNames.ForcedRulesFileName = OpenFileDialog.FileName
                     FormRules.FileNames.DefaultPath = GetPath(OpenFileDialog.FileName)
-                    SaveSucceeded = True
+                    LoadSucceeded = True
                 Catch
                     MsgBox("The file: " + GetFileName(OpenFileDialog.FileName) + " is not a valid Forced Rules file.")
-                    SaveSucceeded = False
+                    LoadSucceeded = False
                 End Try
-                If SaveSucceeded Then
+                If LoadSucceeded Then
                     LoadFormForcedRulesList(FormRules.ForcedStrat.ForcedRulesList, False)
                 End If
             End If
@@ -160,7 +160,7 @@ Partial Public Class BJCAMainForm
             End Try
         Else
             Dim OpenFileDialog As New OpenFileDialog
-            Dim SaveSucceeded As Boolean
+            Dim LoadSucceeded As Boolean
             With OpenFileDialog
                 .CheckFileExists = True
                 .CheckPathExists = True
@@ -176,12 +176,12 @@ Partial Public Class BJCAMainForm
                     FormRules.ColorTable = LoadObjectFile(OpenFileDialog.FileName)
                     FormRules.FileNames.ColorTableFileName = OpenFileDialog.FileName
                     FormRules.FileNames.DefaultPath = GetPath(OpenFileDialog.FileName)
-                    SaveSucceeded = True
+                    LoadSucceeded = True
                 Catch
                     MsgBox("The file: " + GetFileName(OpenFileDialog.FileName) + " is not a valid Color Table file.")
-                    SaveSucceeded = False
+                    LoadSucceeded = False
                 End Try
-                If SaveSucceeded = True Then
+                If LoadSucceeded = True Then
                     LoadFormColorTable()
                 End If
             End If
@@ -223,7 +223,7 @@ Partial Public Class BJCAMainForm
             End Try
         Else
             Dim OpenFileDialog As New OpenFileDialog
-            Dim SaveSucceeded As Boolean
+            Dim LoadSucceeded As Boolean
             With OpenFileDialog
                 .CheckFileExists = True
                 .CheckPathExists = True
@@ -239,13 +239,13 @@ Partial Public Class BJCAMainForm
                     FormRules.DoubleTable = LoadObjectFile(OpenFileDialog.FileName)
                     FormRules.FileNames.DoubleTableFileName = OpenFileDialog.FileName
                     FormRules.FileNames.DefaultPath = GetPath(OpenFileDialog.FileName)
-                    SaveSucceeded = True
+                    LoadSucceeded = True
                 Catch
                     MsgBox("The file: " + GetFileName(OpenFileDialog.FileName) + " is not a valid Double Table file.")
-                    SaveSucceeded = False
+                    LoadSucceeded = False
                 End Try
                 'load form double table
-                If SaveSucceeded Then
+                If LoadSucceeded Then
                     LoadFormDoubleTable()
                 End If
             End If
@@ -287,7 +287,7 @@ Partial Public Class BJCAMainForm
             End Try
         Else
             Dim OpenFileDialog As New OpenFileDialog
-            Dim SaveSucceeded As Boolean
+            Dim LoadSucceeded As Boolean
             With OpenFileDialog
                 .CheckFileExists = True
                 .CheckPathExists = True
@@ -303,13 +303,13 @@ Partial Public Class BJCAMainForm
                     FormRules.ForcedShoe = LoadObjectFile(OpenFileDialog.FileName)
                     FormRules.FileNames.ForcedShoeFileName = OpenFileDialog.FileName
                     FormRules.FileNames.DefaultPath = GetPath(OpenFileDialog.FileName)
-                    SaveSucceeded = True
+                    LoadSucceeded = True
                 Catch
                     MsgBox("The file: " + GetFileName(OpenFileDialog.FileName) + " is not a valid Forced Shoe file.")
-                    SaveSucceeded = False
+                    LoadSucceeded = False
                 End Try
                 'load form forced shoe
-                If SaveSucceeded Then
+                If LoadSucceeded Then
                     LoadFormForcedShoe()
                 End If
             End If
@@ -357,7 +357,7 @@ Partial Public Class BJCAMainForm
             End Try
         Else
             Dim OpenFileDialog As New OpenFileDialog
-            Dim SaveSucceeded As Boolean
+            Dim LoadSucceeded As Boolean
             Dim forcedTable As BJCAForcedRulesTableClass
             With OpenFileDialog
                 .CheckFileExists = True
@@ -378,13 +378,13 @@ Partial Public Class BJCAMainForm
                     ForcedTablePostCheckFSTab.Checked = forcedTable.ForcedTablePostSplit
                     FormRules.FileNames.ForcedTablesFileName = OpenFileDialog.FileName
                     FormRules.FileNames.DefaultPath = GetPath(OpenFileDialog.FileName)
-                    SaveSucceeded = True
+                    LoadSucceeded = True
                 Catch
                     MsgBox("The file: " + GetFileName(OpenFileDialog.FileName) + " is not a valid Forced Tables file.")
-                    SaveSucceeded = False
+                    LoadSucceeded = False
                 End Try
                 'load form forced tables
-                If SaveSucceeded = True Then
+                If LoadSucceeded = True Then
                     LoadFormForcedTables()
                 End If
             End If
