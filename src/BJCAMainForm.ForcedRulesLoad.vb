@@ -52,7 +52,7 @@ Partial Public Class BJCAMainForm
                 ' copied into Strat.
                 If Me.HardTDForcedTableArray(t, up).Index > 0 Then
                     tempforcedrule.Hand = CloneObject(Me.HardTDForcedTableArray(t, up).Hand)
-                    tempforcedrule.Strat = CInt(Me.HardTDForcedTableArray(t, up).Index)
+                    tempforcedrule.Strat = Me.HardTDForcedTableArray(t, up).Index
                     tempforcedrule.UseSpecificHand = False
                     ' For example, hard 16 against a ten is named "H16 vs T " followed by the long
                     ' strategy text.
@@ -65,7 +65,7 @@ Partial Public Class BJCAMainForm
             For t = 0 To 35
                 If Me.HardCDForcedTableArray(t, up).Index > 0 Then
                     tempforcedrule.Hand = CloneObject(Me.HardCDForcedTableArray(t, up).Hand)
-                    tempforcedrule.Strat = CInt(Me.HardCDForcedTableArray(t, up).Index)
+                    tempforcedrule.Strat = Me.HardCDForcedTableArray(t, up).Index
                     tempforcedrule.UseSpecificHand = True
 
                     tempforcedrule.Name = ""
@@ -75,9 +75,9 @@ Partial Public Class BJCAMainForm
                     For c = 2 To 10
                         If tempforcedrule.Hand.Cards(c) > 0 Then
                             If c = 10 Then
-                                tempforcedrule.Name = CStr(tempforcedrule.Name & "T")
+                                tempforcedrule.Name = tempforcedrule.Name & "T"
                             Else
-                                tempforcedrule.Name = CStr(tempforcedrule.Name & CStr(c))
+                                tempforcedrule.Name = tempforcedrule.Name & CStr(c)
                             End If
                         End If
                     Next
@@ -90,7 +90,7 @@ Partial Public Class BJCAMainForm
             For t = 0 To 8
                 If Me.SoftTDForcedTableArray(t, up).Index > 0 Then
                     tempforcedrule.Hand = CloneObject(Me.SoftTDForcedTableArray(t, up).Hand)
-                    tempforcedrule.Strat = CInt(Me.SoftTDForcedTableArray(t, up).Index)
+                    tempforcedrule.Strat = Me.SoftTDForcedTableArray(t, up).Index
                     tempforcedrule.UseSpecificHand = False
                     tempforcedrule.Name = "S" & CStr(tempforcedrule.Hand.Total) & " vs " & upstring & " " & StratLongText(tempforcedrule.Strat)
                     FormRules.ForcedStrat.ForcedTableRulesList.AddForcedRule(tempforcedrule)
@@ -98,7 +98,7 @@ Partial Public Class BJCAMainForm
 
                 If Me.SoftCDForcedTableArray(t, up).Index > 0 Then
                     tempforcedrule.Hand = CloneObject(Me.SoftCDForcedTableArray(t, up).Hand)
-                    tempforcedrule.Strat = CInt(Me.SoftCDForcedTableArray(t, up).Index)
+                    tempforcedrule.Strat = Me.SoftCDForcedTableArray(t, up).Index
                     tempforcedrule.UseSpecificHand = True
                     ' Soft names drop the ace's 11, so soft 17 becomes "A6".
                     tempforcedrule.Name = "A" & CStr(tempforcedrule.Hand.Total - 11) & " vs " & upstring & " " & StratLongText(tempforcedrule.Strat)
@@ -109,7 +109,7 @@ Partial Public Class BJCAMainForm
             For t = 0 To 9
                 If Me.PairCDForcedTableArray(t, up).Index > 0 Then
                     tempforcedrule.Hand = CloneObject(Me.PairCDForcedTableArray(t, up).Hand)
-                    tempforcedrule.Strat = CInt(Me.PairCDForcedTableArray(t, up).Index)
+                    tempforcedrule.Strat = Me.PairCDForcedTableArray(t, up).Index
                     If (t = 0 Or t = 1) And tempforcedrule.Strat = 7 Then tempforcedrule.Strat = 10 ' because original forced pair chart has YN combo that is now YNS
                     tempforcedrule.UseSpecificHand = True
                     Select Case t
@@ -250,7 +250,7 @@ Partial Public Class BJCAMainForm
 
         ' Each box's upper limit comes from MaxHandNumCards for that box's rank. On bad input the
         ' box is reset to 0 and e.Cancel keeps focus on it.
-        If Not CheckValidInteger(CType(sender, TextBox).Text, 0, MaxHandNumCards(CInt(CType(sender, IndexedTextBox).Index)), True) Then
+        If Not CheckValidInteger(CType(sender, TextBox).Text, 0, MaxHandNumCards(CType(sender, IndexedTextBox).Index), True) Then
 
             CType(sender, IndexedTextBox).Text = CType(0, String)
             e.Cancel = True

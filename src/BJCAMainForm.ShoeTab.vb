@@ -195,14 +195,14 @@ Partial Public Class BJCAMainForm
         If Not BJCAShared.CheckValidInteger(CType(sender, System.Windows.Forms.TextBox).Text, 0, max, True) Then
             ' An invalid forced count is replaced by that card's current suit total, and focus
             ' stays in the box.
-            CType(sender, BJCAShared.IndexedTextBox).Text = NetSuitsArray(CInt(CType(sender, BJCAShared.IndexedTextBox).Index)).Text
+            CType(sender, BJCAShared.IndexedTextBox).Text = NetSuitsArray(CType(sender, BJCAShared.IndexedTextBox).Index).Text
             e.Cancel = True
         Else
 
             NetForcedCardsBoxShTab.Text = CStr(CalcNetForcedShoeCards)
             ' Any accepted forced count re-splits that card's suits to the defaults, so custom
             ' suit entries for that card are discarded.
-            RestoreSuitDefaults(CInt(CType(sender, BJCAShared.IndexedTextBox).Index))
+            RestoreSuitDefaults(CType(sender, BJCAShared.IndexedTextBox).Index)
 
         End If
 
@@ -260,18 +260,18 @@ Partial Public Class BJCAMainForm
 
         ' A single suit may hold anywhere from zero up to the whole forced count for its card, so
         ' the suits can be uneven. The group check on exit enforces that they add up.
-        If BJCAShared.CheckValidInteger(CType(sender, System.Windows.Forms.TextBox).Text, 0, CInt(ForcedShoeArray(CInt(CType(sender, BJCAShared.IndexedTextBox).Index)).Text), True) Then
+        If BJCAShared.CheckValidInteger(CType(sender, System.Windows.Forms.TextBox).Text, 0, CInt(ForcedShoeArray(CType(sender, BJCAShared.IndexedTextBox).Index).Text), True) Then
 
-            NetSuitsArray(CInt(CType(sender, BJCAShared.IndexedTextBox).Index)).Text = CStr(CalcNetSuitCards(CInt(CType(sender, BJCAShared.IndexedTextBox).Index)))
+            NetSuitsArray(CType(sender, BJCAShared.IndexedTextBox).Index).Text = CStr(CalcNetSuitCards(CType(sender, BJCAShared.IndexedTextBox).Index))
 
         Else
 
             ' A rejected suit entry is reset to that suit's default share, using the same rule as
             ' RestoreSuitDefaults. Index2 runs 0 to 3 for spades, hearts, diamonds and clubs, and
             ' a remainder of r adds one card to each suit whose Index2 is below r.
-            Dim suit As Integer = CInt(ForcedShoeArray(CInt(CType(sender, BJCAShared.IndexedTextBox).Index)).Text) \ 4
+            Dim suit As Integer = CInt(ForcedShoeArray(CType(sender, BJCAShared.IndexedTextBox).Index).Text) \ 4
 
-            Select Case CInt(ForcedShoeArray(CInt(CType(sender, BJCAShared.IndexedTextBox).Index)).Text) Mod 4
+            Select Case CInt(ForcedShoeArray(CType(sender, BJCAShared.IndexedTextBox).Index).Text) Mod 4
 
                 Case 1
                     If CType(sender, BJCAShared.IndexedTextBox).Index2 < 1 Then suit += 1
@@ -286,7 +286,7 @@ Partial Public Class BJCAMainForm
 
             CType(sender, BJCAShared.IndexedTextBox).Text = CStr(suit)
 
-            NetSuitsArray(CInt(CType(sender, BJCAShared.IndexedTextBox).Index)).Text = CStr(CalcNetSuitCards(CInt(CType(sender, BJCAShared.IndexedTextBox).Index)))
+            NetSuitsArray(CType(sender, BJCAShared.IndexedTextBox).Index).Text = CStr(CalcNetSuitCards(CType(sender, BJCAShared.IndexedTextBox).Index))
 
             e.Cancel = True
 
