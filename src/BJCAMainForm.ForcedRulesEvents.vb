@@ -413,9 +413,9 @@ Partial Public Class BJCAMainForm
                             ' Hand Composition checked.
                             If NCardsBoxFSTab.Text <> 2 Then
                                 ' If num cards is not equal to 2, ADSR configuration not possible
-                                PreviousObject.Text = Constants.StratShortText(0)
-                                PreviousObject.BackColor = FormRules.ColorTable.C(0)
-                                CurrentForcedRuleStrat = 0
+                                PreviousObject.Text = Constants.StratShortText(StratBlank)
+                                PreviousObject.BackColor = FormRules.ColorTable.C(StratBlank)
+                                CurrentForcedRuleStrat = StratBlank
                             Else
                                 Dim Counter1 As Integer
                                 ' With exactly two cards, every rank count being 0 or 2 means both
@@ -424,17 +424,17 @@ Partial Public Class BJCAMainForm
                                 For Counter1 = 1 To 10
                                     ' If not ADSR configuration set strategy to null
                                     If ForcedRule.Hand.Cards(Counter1) <> 0 And ForcedRule.Hand.Cards(Counter1) <> 2 Then
-                                        PreviousObject.Text = Constants.StratShortText(0)
-                                        PreviousObject.BackColor = FormRules.ColorTable.C(0)
-                                        CurrentForcedRuleStrat = 0
+                                        PreviousObject.Text = Constants.StratShortText(StratBlank)
+                                        PreviousObject.BackColor = FormRules.ColorTable.C(StratBlank)
+                                        CurrentForcedRuleStrat = StratBlank
                                         Exit For
                                     End If
                                 Next Counter1
                             End If
                         Else
-                            PreviousObject.Text = Constants.StratShortText(0)
-                            PreviousObject.BackColor = FormRules.ColorTable.C(0)
-                            CurrentForcedRuleStrat = 0
+                            PreviousObject.Text = Constants.StratShortText(StratBlank)
+                            PreviousObject.BackColor = FormRules.ColorTable.C(StratBlank)
+                            CurrentForcedRuleStrat = StratBlank
                         End If
                     Case Else
                 End Select
@@ -488,25 +488,25 @@ Partial Public Class BJCAMainForm
                         If HandCompCheckFSTab.Checked Then
                             If NCardsBoxFSTab.Text <> 2 Then
                                 ' If num cards is not equal to 2, ADSR configuration not possible
-                                PreviousObject.Text = Constants.StratShortText(0)
-                                PreviousObject.BackColor = FormRules.ColorTable.C(0)
-                                CurrentForcedRuleStrat = 0
+                                PreviousObject.Text = Constants.StratShortText(StratBlank)
+                                PreviousObject.BackColor = FormRules.ColorTable.C(StratBlank)
+                                CurrentForcedRuleStrat = StratBlank
                             Else
                                 Dim Counter1 As Integer
                                 For Counter1 = 1 To 10
                                     ' If not ADSR configuration set strategy to null
                                     If ForcedRule.Hand.Cards(Counter1) <> 0 And ForcedRule.Hand.Cards(Counter1) <> 2 Then
-                                        PreviousObject.Text = Constants.StratShortText(0)
-                                        PreviousObject.BackColor = FormRules.ColorTable.C(0)
-                                        CurrentForcedRuleStrat = 0
+                                        PreviousObject.Text = Constants.StratShortText(StratBlank)
+                                        PreviousObject.BackColor = FormRules.ColorTable.C(StratBlank)
+                                        CurrentForcedRuleStrat = StratBlank
                                         Exit For
                                     End If
                                 Next Counter1
                             End If
                         Else
-                            PreviousObject.Text = Constants.StratShortText(0)
-                            PreviousObject.BackColor = FormRules.ColorTable.C(0)
-                            CurrentForcedRuleStrat = 0
+                            PreviousObject.Text = Constants.StratShortText(StratBlank)
+                            PreviousObject.BackColor = FormRules.ColorTable.C(StratBlank)
+                            CurrentForcedRuleStrat = StratBlank
                         End If
                     Case Else
                 End Select
@@ -664,9 +664,9 @@ Partial Public Class BJCAMainForm
             Case 7, 8, 9, 10, 11, 16
                 ' Can't have these strategies unless it is an exact match strategy
                 If ExactMatchCheckFSTab.Checked = False Then
-                    ForcedRuleStratBoxFSTab.Text = Constants.StratShortText(0)
-                    ForcedRuleStratBoxFSTab.BackColor = FormRules.ColorTable.C(0)
-                    CurrentForcedRuleStrat = 0
+                    ForcedRuleStratBoxFSTab.Text = Constants.StratShortText(StratBlank)
+                    ForcedRuleStratBoxFSTab.BackColor = FormRules.ColorTable.C(StratBlank)
+                    CurrentForcedRuleStrat = StratBlank
                 End If
         End Select
         ForcedRulesCheckListBoxFSTab.SelectedIndex = -1

@@ -50,7 +50,7 @@ Partial Public Class BJCAMainForm
             For t = 0 To 16
                 ' Index 0 marks a cell with no forced play. Any higher value is the strategy code
                 ' copied into Strat.
-                If Me.HardTDForcedTableArray(t, up).Index > 0 Then
+                If Me.HardTDForcedTableArray(t, up).Index > StratBlank Then
                     tempforcedrule.Hand = CloneObject(Me.HardTDForcedTableArray(t, up).Hand)
                     tempforcedrule.Strat = Me.HardTDForcedTableArray(t, up).Index
                     tempforcedrule.UseSpecificHand = False
@@ -63,7 +63,7 @@ Partial Public Class BJCAMainForm
 
             ' There are 36 rows, the number of ways to pick two different ranks from 2 to 10.
             For t = 0 To 35
-                If Me.HardCDForcedTableArray(t, up).Index > 0 Then
+                If Me.HardCDForcedTableArray(t, up).Index > StratBlank Then
                     tempforcedrule.Hand = CloneObject(Me.HardCDForcedTableArray(t, up).Hand)
                     tempforcedrule.Strat = Me.HardCDForcedTableArray(t, up).Index
                     tempforcedrule.UseSpecificHand = True
@@ -88,7 +88,7 @@ Partial Public Class BJCAMainForm
             Next
 
             For t = 0 To 8
-                If Me.SoftTDForcedTableArray(t, up).Index > 0 Then
+                If Me.SoftTDForcedTableArray(t, up).Index > StratBlank Then
                     tempforcedrule.Hand = CloneObject(Me.SoftTDForcedTableArray(t, up).Hand)
                     tempforcedrule.Strat = Me.SoftTDForcedTableArray(t, up).Index
                     tempforcedrule.UseSpecificHand = False
@@ -96,7 +96,7 @@ Partial Public Class BJCAMainForm
                     FormRules.ForcedStrat.ForcedTableRulesList.AddForcedRule(tempforcedrule)
                 End If
 
-                If Me.SoftCDForcedTableArray(t, up).Index > 0 Then
+                If Me.SoftCDForcedTableArray(t, up).Index > StratBlank Then
                     tempforcedrule.Hand = CloneObject(Me.SoftCDForcedTableArray(t, up).Hand)
                     tempforcedrule.Strat = Me.SoftCDForcedTableArray(t, up).Index
                     tempforcedrule.UseSpecificHand = True
@@ -107,7 +107,7 @@ Partial Public Class BJCAMainForm
             Next
 
             For t = 0 To 9
-                If Me.PairCDForcedTableArray(t, up).Index > 0 Then
+                If Me.PairCDForcedTableArray(t, up).Index > StratBlank Then
                     tempforcedrule.Hand = CloneObject(Me.PairCDForcedTableArray(t, up).Hand)
                     tempforcedrule.Strat = Me.PairCDForcedTableArray(t, up).Index
                     If (t = 0 Or t = 1) And tempforcedrule.Strat = 7 Then tempforcedrule.Strat = 10 ' because original forced pair chart has YN combo that is now YNS
@@ -305,15 +305,15 @@ Partial Public Class BJCAMainForm
                     ' of one rank. With two cards in all and every count 0 or 2, only a single
                     ' pair is possible. Any other hand resets the strategy to 0.
                     If CDbl(NCardsBoxFSTab.Text) <> 2 Then
-                        ForcedRuleStratBoxFSTab.Text = StratShortText(0)
-                        ForcedRuleStratBoxFSTab.BackColor = FormRules.ColorTable.C(0)
-                        CurrentForcedRuleStrat = 0
+                        ForcedRuleStratBoxFSTab.Text = StratShortText(StratBlank)
+                        ForcedRuleStratBoxFSTab.BackColor = FormRules.ColorTable.C(StratBlank)
+                        CurrentForcedRuleStrat = StratBlank
                     Else
                         For i = 1 To 10
                             If ForcedRule.Hand.Cards(i) <> 0 And ForcedRule.Hand.Cards(i) <> 2 Then
-                                ForcedRuleStratBoxFSTab.Text = StratShortText(0)
-                                ForcedRuleStratBoxFSTab.BackColor = FormRules.ColorTable.C(0)
-                                CurrentForcedRuleStrat = 0
+                                ForcedRuleStratBoxFSTab.Text = StratShortText(StratBlank)
+                                ForcedRuleStratBoxFSTab.BackColor = FormRules.ColorTable.C(StratBlank)
+                                CurrentForcedRuleStrat = StratBlank
                                 Exit For
                             End If
                         Next i

@@ -317,7 +317,7 @@ Partial Public Class BJCAMainForm
         HardTDLabelComboboxFSTab.Items.AddRange(New Object() {"--", "S", "D", "DS", "H", "R", "RS", "xS", "xD", "xH", "xR"})
         ' Placed one row (24 pixels) above the clicked label and 35 pixels right of its left edge.
         HardTDLabelComboboxFSTab.Location = New Point(CType(sender, IndexedLabel).Location.X + 35, CType(sender, IndexedLabel).Location.Y - 24)
-        HardTDLabelComboboxFSTab.Text = StratLongText(0)
+        HardTDLabelComboboxFSTab.Text = StratLongText(StratBlank)
         HardTDLabelComboboxFSTab.Visible = True
         HardTDLabelComboboxFSTab.DroppedDown = True
         HardTDLabelComboboxFSTab.Focus()
@@ -334,7 +334,7 @@ Partial Public Class BJCAMainForm
 
         SoftTDLabelComboboxFSTab.Items.AddRange(New Object() {"--", "S", "D", "DS", "H", "R", "RS", "xS", "xD", "xH", "xR"})
         SoftTDLabelComboboxFSTab.Location = New Point(CType(sender, IndexedLabel).Location.X + 35, CType(sender, IndexedLabel).Location.Y - 24)
-        SoftTDLabelComboboxFSTab.Text = StratLongText(0)
+        SoftTDLabelComboboxFSTab.Text = StratLongText(StratBlank)
         SoftTDLabelComboboxFSTab.Visible = True
         SoftTDLabelComboboxFSTab.DroppedDown = True
         SoftTDLabelComboboxFSTab.Focus()
@@ -354,7 +354,7 @@ Partial Public Class BJCAMainForm
         ' Hard two-card labels are 64 pixels wide rather than 40, so the box sits further right.
         HardCDLabelComboboxFSTab.Location = New Point(CType(sender, IndexedLabel).Location.X + 53, CType(sender, IndexedLabel).Location.Y - 24)
 
-        HardCDLabelComboboxFSTab.Text = StratLongText(0)
+        HardCDLabelComboboxFSTab.Text = StratLongText(StratBlank)
         HardCDLabelComboboxFSTab.Visible = True
         HardCDLabelComboboxFSTab.DroppedDown = True
         HardCDLabelComboboxFSTab.Focus()
@@ -373,7 +373,7 @@ Partial Public Class BJCAMainForm
 
         SoftCDLabelComboboxFSTab.Location = New Point(CType(sender, IndexedLabel).Location.X + 35, CType(sender, IndexedLabel).Location.Y - 24)
 
-        SoftCDLabelComboboxFSTab.Text = StratLongText(0)
+        SoftCDLabelComboboxFSTab.Text = StratLongText(StratBlank)
         SoftCDLabelComboboxFSTab.Visible = True
         SoftCDLabelComboboxFSTab.DroppedDown = True
         SoftCDLabelComboboxFSTab.Focus()
@@ -391,7 +391,7 @@ Partial Public Class BJCAMainForm
         ' Only the pair list offers the split plays P, PS, PD, PH and xP.
         PairCDLabelComboboxFSTab.Items.AddRange(New Object() {"--", "S", "D", "DS", "H", "R", "RS", "P", "PS", "PD", "PH", "xS", "xD", "xH", "xR", "xP"})
         PairCDLabelComboboxFSTab.Location = New Point(CType(sender, IndexedLabel).Location.X + 35, CType(sender, IndexedLabel).Location.Y - 24)
-        PairCDLabelComboboxFSTab.Text = StratLongText(0)
+        PairCDLabelComboboxFSTab.Text = StratLongText(StratBlank)
         PairCDLabelComboboxFSTab.Visible = True
         PairCDLabelComboboxFSTab.DroppedDown = True
         PairCDLabelComboboxFSTab.Focus()

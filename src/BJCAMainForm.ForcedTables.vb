@@ -141,7 +141,7 @@ Partial Public Class BJCAMainForm
                 TempIndexedTextBox.TextAlign = HorizontalAlignment.Center
                 TempIndexedTextBox.Size = New Size(28, 20)
                 TempIndexedTextBox.ReadOnly = True
-                TempIndexedTextBox.Index = 0
+                TempIndexedTextBox.Index = StratBlank
                 TempIndexedTextBox.Text = Constants.StratShortText(TempIndexedTextBox.Index)
                 TempIndexedTextBox.BackColor = FormRules.ColorTable.C(TempIndexedTextBox.Index)
 
@@ -178,7 +178,7 @@ Partial Public Class BJCAMainForm
                 TempIndexedTextBox.TextAlign = HorizontalAlignment.Center
                 TempIndexedTextBox.Size = New Size(28, 20)
                 TempIndexedTextBox.ReadOnly = True
-                TempIndexedTextBox.Index = 0
+                TempIndexedTextBox.Index = StratBlank
                 TempIndexedTextBox.Text = Constants.StratShortText(TempIndexedTextBox.Index)
                 TempIndexedTextBox.BackColor = FormRules.ColorTable.C(TempIndexedTextBox.Index)
 
@@ -234,7 +234,7 @@ Partial Public Class BJCAMainForm
                     TempIndexedTextBox.TextAlign = HorizontalAlignment.Center
                     TempIndexedTextBox.Size = New Size(28, 20)
                     TempIndexedTextBox.ReadOnly = True
-                    TempIndexedTextBox.Index = 0
+                    TempIndexedTextBox.Index = StratBlank
                     TempIndexedTextBox.Text = Constants.StratShortText(TempIndexedTextBox.Index)
                     TempIndexedTextBox.BackColor = FormRules.ColorTable.C(TempIndexedTextBox.Index)
 
@@ -283,7 +283,7 @@ Partial Public Class BJCAMainForm
                 TempIndexedTextBox.TextAlign = HorizontalAlignment.Center
                 TempIndexedTextBox.Size = New Size(28, 20)
                 TempIndexedTextBox.ReadOnly = True
-                TempIndexedTextBox.Index = 0
+                TempIndexedTextBox.Index = StratBlank
                 TempIndexedTextBox.Text = Constants.StratShortText(TempIndexedTextBox.Index)
                 TempIndexedTextBox.BackColor = FormRules.ColorTable.C(TempIndexedTextBox.Index)
 
@@ -313,7 +313,7 @@ Partial Public Class BJCAMainForm
                 TempIndexedTextBox.TextAlign = HorizontalAlignment.Center
                 TempIndexedTextBox.Size = New Size(28, 20)
                 TempIndexedTextBox.ReadOnly = True
-                TempIndexedTextBox.Index = 0
+                TempIndexedTextBox.Index = StratBlank
                 TempIndexedTextBox.Text = Constants.StratShortText(TempIndexedTextBox.Index)
                 TempIndexedTextBox.BackColor = FormRules.ColorTable.C(TempIndexedTextBox.Index)
 
@@ -459,32 +459,32 @@ Partial Public Class BJCAMainForm
         Dim I As Integer, J As Integer
         For J = 0 To 9
             For I = 0 To 16
-                HardTDForcedTableArray(I, J).Index = 0
-                HardTDForcedTableArray(I, J).Text = Constants.StratShortText(0)
-                HardTDForcedTableArray(I, J).BackColor = FormRules.ColorTable.C(0)
+                HardTDForcedTableArray(I, J).Index = StratBlank
+                HardTDForcedTableArray(I, J).Text = Constants.StratShortText(StratBlank)
+                HardTDForcedTableArray(I, J).BackColor = FormRules.ColorTable.C(StratBlank)
 
             Next I
 
             For I = 0 To 35
-                HardCDForcedTableArray(I, J).Index = 0
-                HardCDForcedTableArray(I, J).Text = Constants.StratShortText(0)
-                HardCDForcedTableArray(I, J).BackColor = FormRules.ColorTable.C(0)
+                HardCDForcedTableArray(I, J).Index = StratBlank
+                HardCDForcedTableArray(I, J).Text = Constants.StratShortText(StratBlank)
+                HardCDForcedTableArray(I, J).BackColor = FormRules.ColorTable.C(StratBlank)
             Next I
 
             For I = 0 To 8
-                SoftTDForcedTableArray(I, J).Index = 0
-                SoftTDForcedTableArray(I, J).Text = Constants.StratShortText(0)
-                SoftTDForcedTableArray(I, J).BackColor = FormRules.ColorTable.C(0)
+                SoftTDForcedTableArray(I, J).Index = StratBlank
+                SoftTDForcedTableArray(I, J).Text = Constants.StratShortText(StratBlank)
+                SoftTDForcedTableArray(I, J).BackColor = FormRules.ColorTable.C(StratBlank)
 
-                SoftCDForcedTableArray(I, J).Index = 0
-                SoftCDForcedTableArray(I, J).Text = Constants.StratShortText(0)
-                SoftCDForcedTableArray(I, J).BackColor = FormRules.ColorTable.C(0)
+                SoftCDForcedTableArray(I, J).Index = StratBlank
+                SoftCDForcedTableArray(I, J).Text = Constants.StratShortText(StratBlank)
+                SoftCDForcedTableArray(I, J).BackColor = FormRules.ColorTable.C(StratBlank)
             Next I
 
             For I = 0 To 9
-                PairCDForcedTableArray(I, J).Index = 0
-                PairCDForcedTableArray(I, J).Text = Constants.StratShortText(0)
-                PairCDForcedTableArray(I, J).BackColor = FormRules.ColorTable.C(0)
+                PairCDForcedTableArray(I, J).Index = StratBlank
+                PairCDForcedTableArray(I, J).Text = Constants.StratShortText(StratBlank)
+                PairCDForcedTableArray(I, J).BackColor = FormRules.ColorTable.C(StratBlank)
             Next I
         Next J
     End Sub
