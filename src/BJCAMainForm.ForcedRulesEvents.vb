@@ -26,7 +26,6 @@ Partial Public Class BJCAMainForm
 
 #Region " Class-level variable declarations "
 
-    ' Objects for tracking control lost focus events
     Dim ForcedRule As BJCAForcedRulesClass
     Dim Rules As BJCARulesClass
     ''' <summary>
@@ -544,7 +543,6 @@ Partial Public Class BJCAMainForm
             PreSplitCheckFSTab.Checked = True
         End If
 
-        ' Only one split condition can be true at a time
         If PreSplitCheckFSTab.Checked Then
             ' Pre-split and post-split may both be on. Only post-double excludes them.
             PostDoubleCheckFSTab.Checked = False
@@ -566,7 +564,7 @@ Partial Public Class BJCAMainForm
             PostSplitCheckFSTab.Checked = True
         End If
 
-        ' Only one split condition can be true at a time
+        ' Post-split and post-double exclude each other
         If PostSplitCheckFSTab.Checked Then
             PostDoubleCheckFSTab.Checked = False
         End If
