@@ -145,14 +145,12 @@ Partial Public Class BJCAMainForm
     Private Sub DeleteForcedRuleButtonFSTab_Click(ByVal Sender As Object, ByVal e As System.EventArgs) Handles DeleteForcedRuleButtonFSTab.Click
 
         Dim RuleNo As Integer = ForcedRulesCheckListBoxFSTab.SelectedIndex
-        Dim Result As MsgBoxResult
 
         ' -1 means no row is selected.
         If RuleNo = -1 Then
             MsgBox("Please select a forced rule you would like to delete.")
         Else
-            Result = MsgBox("Are you sure you would like to delete the Forced Rule: " & FormRules.ForcedStrat.ForcedRulesList.L(RuleNo).Name & "?", MsgBoxStyle.YesNo)
-            If Result = MsgBoxResult.Yes Then
+            If MsgBox("Are you sure you would like to delete the Forced Rule: " & FormRules.ForcedStrat.ForcedRulesList.L(RuleNo).Name & "?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                 ' The rule is deleted from the list and the listbox at the same index so the two
                 ' stay aligned.
                 FormRules.ForcedStrat.ForcedRulesList.DeleteForcedRule(RuleNo)
@@ -324,8 +322,7 @@ Partial Public Class BJCAMainForm
 
     Private Sub DeleteAllForcedRulesButtonFSTab_Click(ByVal Sender As Object, ByVal e As System.EventArgs) Handles DeleteAllForcedRulesButtonFSTab.Click
         ' Delete all forced rules
-        Dim Ans As MsgBoxResult = MsgBox("Are you sure you would like to delete all the Forced Rules in the list?", MsgBoxStyle.OkCancel)
-        If Ans = MsgBoxResult.Ok Then
+        If MsgBox("Are you sure you would like to delete all the Forced Rules in the list?", MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
             DeleteAllForcedRules()
         End If
     End Sub
