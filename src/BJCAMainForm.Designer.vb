@@ -194,7 +194,7 @@ Partial Public Class BJCAMainForm
     Friend WithEvents MustWinCheckBJTab As System.Windows.Forms.CheckBox
     Friend WithEvents Spec10GroupBJTab As System.Windows.Forms.GroupBox
     Friend WithEvents Spec10LabelBJTab As System.Windows.Forms.Label
-    Friend WithEvents Spec10BoxlBJTab As System.Windows.Forms.TextBox
+    Friend WithEvents Spec10BoxBJTab As System.Windows.Forms.TextBox
     Friend WithEvents Spec10SuitedLabelBJTab As System.Windows.Forms.Label
     Friend WithEvents Spec10SuitedBoxBJTab As System.Windows.Forms.TextBox
     Friend WithEvents Spec10SpecSuitLabelBJTab As System.Windows.Forms.Label
@@ -507,7 +507,7 @@ Partial Public Class BJCAMainForm
 
         Me.Spec10GroupBJTab = New GroupBox : PlaceMainForm(Me.BJBonusTab, Me.Spec10GroupBJTab, 8, 92, 608, 132, "Specific ten")
         Me.Spec10LabelBJTab = New Label : PlaceMainForm(Me.Spec10GroupBJTab, Me.Spec10LabelBJTab, 8, 22, 196, 16, "Blackjack with the ten pays")
-        Me.Spec10BoxlBJTab = New TextBox : PlaceMainForm(Me.Spec10GroupBJTab, Me.Spec10BoxlBJTab, 204, 20, 56, 20)
+        Me.Spec10BoxBJTab = New TextBox : PlaceMainForm(Me.Spec10GroupBJTab, Me.Spec10BoxBJTab, 204, 20, 56, 20)
         Me.Spec10SuitedLabelBJTab = New Label : PlaceMainForm(Me.Spec10GroupBJTab, Me.Spec10SuitedLabelBJTab, 8, 48, 196, 16, "Suited with the ten pays")
         Me.Spec10SuitedBoxBJTab = New TextBox : PlaceMainForm(Me.Spec10GroupBJTab, Me.Spec10SuitedBoxBJTab, 204, 46, 56, 20)
         Me.Spec10SpecSuitLabelBJTab = New Label : PlaceMainForm(Me.Spec10GroupBJTab, Me.Spec10SpecSuitLabelBJTab, 8, 74, 196, 16, "The ten of one suit pays")

@@ -14,7 +14,7 @@ Partial Public Class BJCAMainForm
 
         ' Text is compared with 0 by numeric conversion, so "0.0" also counts as zero. The
         ' fraction box is enabled only while at least one of the three boxes is nonzero.
-        If Spec10BoxlBJTab.Text = 0 And Spec10SuitedBoxBJTab.Text = 0 And Spec10SpecSuitBoxBJTab.Text = 0 Then
+        If Spec10BoxBJTab.Text = 0 And Spec10SuitedBoxBJTab.Text = 0 And Spec10SpecSuitBoxBJTab.Text = 0 Then
 
             Spec10FractionBoxBJTab.Enabled = False
 
@@ -36,7 +36,7 @@ Partial Public Class BJCAMainForm
         End If
 
         ' Repeated here because a change in this box can also turn the fraction box on or off.
-        If Spec10BoxlBJTab.Text = 0 And Spec10SuitedBoxBJTab.Text = 0 And Spec10SpecSuitBoxBJTab.Text = 0 Then
+        If Spec10BoxBJTab.Text = 0 And Spec10SuitedBoxBJTab.Text = 0 And Spec10SpecSuitBoxBJTab.Text = 0 Then
 
             Spec10FractionBoxBJTab.Enabled = False
 

@@ -115,7 +115,7 @@ Partial Public Class BJCAMainForm
                 .SpecificSuit = (.PayoffSpecificSuit <> 0)
                 .SuitToWin = GetSuitButton(BJSpadesButtonBJTab, BJHeartsButtonBJTab, BJDiamondsButtonBJTab)
                 .MustWin = MustWinCheckBJTab.Checked
-                .PayoffGeneralBJ = CDbl(Spec10BoxlBJTab.Text)
+                .PayoffGeneralBJ = CDbl(Spec10BoxBJTab.Text)
                 .PayoffGeneral = CDbl(Spec10SuitedBoxBJTab.Text)
                 .PayoffUCGeneral = CDbl(Spec10SpecSuitBoxBJTab.Text)
                 .Upcard = GetSuitButton(Spec10SpadesButtonBJTab, Spec10HeartsButtonBJTab, Spec10DiamondsButtonBJTab)
@@ -237,7 +237,7 @@ Partial Public Class BJCAMainForm
                 BJSpecSuitBoxBJTab.Text = CStr(.PayoffSpecificSuit)
                 SetSuitButton(.SuitToWin, BJSpadesButtonBJTab, BJHeartsButtonBJTab, BJDiamondsButtonBJTab, BJClubsButtonBJTab)
                 MustWinCheckBJTab.Checked = .MustWin
-                Spec10BoxlBJTab.Text = CStr(.PayoffGeneralBJ)
+                Spec10BoxBJTab.Text = CStr(.PayoffGeneralBJ)
                 Spec10SuitedBoxBJTab.Text = CStr(.PayoffGeneral)
                 Spec10SpecSuitBoxBJTab.Text = CStr(.PayoffUCGeneral)
                 SetSuitButton(.Upcard, Spec10SpadesButtonBJTab, Spec10HeartsButtonBJTab, Spec10DiamondsButtonBJTab, Spec10ClubsButtonBJTab)
@@ -809,15 +809,15 @@ Partial Public Class BJCAMainForm
         End If
     End Sub
 
-    Private Sub Spec10BoxlBJTab_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Spec10BoxlBJTab.Validating
+    Private Sub Spec10BoxBJTab_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Spec10BoxBJTab.Validating
 
         ' The same check as its two neighbours, which also opens the fraction box.
-        If CheckValidDecimal(Spec10BoxlBJTab.Text, -1, 1000000, True) = False Then
-            Spec10BoxlBJTab.Text = 0
+        If CheckValidDecimal(Spec10BoxBJTab.Text, -1, 1000000, True) = False Then
+            Spec10BoxBJTab.Text = 0
             e.Cancel = True
         End If
 
-        If Spec10BoxlBJTab.Text = 0 And Spec10SuitedBoxBJTab.Text = 0 And Spec10SpecSuitBoxBJTab.Text = 0 Then
+        If Spec10BoxBJTab.Text = 0 And Spec10SuitedBoxBJTab.Text = 0 And Spec10SpecSuitBoxBJTab.Text = 0 Then
             Spec10FractionBoxBJTab.Enabled = False
         Else
             Spec10FractionBoxBJTab.Enabled = True

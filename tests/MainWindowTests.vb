@@ -48,7 +48,7 @@ Public Class MainWindowTests
             Ctl(Of TextBox)(form, "PDTies21BoxSRTab").Text = "1"
             Ctl(Of RadioButton)(form, "DDRLateButtonSTab").Checked = True
             Ctl(Of CheckedListBox)(form, "UpcardsCheckListBoxMTab").SetItemChecked(0, False)
-            Ctl(Of TextBox)(form, "Spec10BoxlBJTab").Text = "2"
+            Ctl(Of TextBox)(form, "Spec10BoxBJTab").Text = "2"
             Cell(form, "HardTDForcedTableArray", 11, 9).Index = 4
             ' What Save Rule Set does once its dialog has a name.
             Run(form, "GetFormRules")
@@ -68,7 +68,7 @@ Public Class MainWindowTests
             Assert.Equal("1", Ctl(Of TextBox)(form, "PDTies21BoxSRTab").Text)
             Assert.True(Ctl(Of RadioButton)(form, "DDRLateButtonDTab").Checked)
             Assert.False(Ctl(Of CheckedListBox)(form, "UpcardsCheckListBoxMTab").GetItemChecked(0))
-            Assert.Equal("2", Ctl(Of TextBox)(form, "Spec10BoxlBJTab").Text)
+            Assert.Equal("2", Ctl(Of TextBox)(form, "Spec10BoxBJTab").Text)
             Assert.Equal("H", Cell(form, "HardTDForcedTableArray", 11, 9).Text)
         End Using
         IO.File.Delete(file)
