@@ -741,7 +741,7 @@ Partial Public Class BJCAMainForm
     ''' Player 21 autowin counts only when the dealer takes the bets of busted or doubled hands
     ''' before a blackjack (BBO, OBBO, AOBBO), so it is open only then.
     ''' </summary>
-    Private Sub AOBBOButtonMTab_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles AOBBOButtonMTab.CheckedChanged, BBOButtonMTab.CheckedChanged, OBBOButtonMTab.CheckedChanged, ENHCButtonMTab.CheckedChanged, OBOButtonMTab.CheckedChanged
+    Private Sub HoleCardButtonMTab_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles AOBBOButtonMTab.CheckedChanged, BBOButtonMTab.CheckedChanged, OBBOButtonMTab.CheckedChanged, ENHCButtonMTab.CheckedChanged, OBOButtonMTab.CheckedChanged
         P21AutowinCheckBoxDTab.Enabled = BBOButtonMTab.Checked Or OBBOButtonMTab.Checked Or AOBBOButtonMTab.Checked
         P21AutowinCheckBoxSRTab.Enabled = P21AutowinCheckBoxDTab.Enabled
     End Sub
