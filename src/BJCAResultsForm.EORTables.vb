@@ -1,6 +1,4 @@
 Imports System.ComponentModel
-Imports Microsoft.Office.Core
-Imports Microsoft.Vbe.Interop
 
 Partial Public Class BJCAResultsForm
     Inherits System.Windows.Forms.Form

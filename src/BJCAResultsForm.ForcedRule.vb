@@ -4,7 +4,6 @@ Imports System
 Imports System.ComponentModel
 Imports System.Drawing
 Imports System.Windows.Forms
-Imports Microsoft.Office.Core
 
 #End Region
 

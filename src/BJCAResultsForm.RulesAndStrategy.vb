@@ -1,8 +1,5 @@
 #Region "Imports"
 Imports BJ_CA.BJCAShared
-Imports BJ_CA.Constants
-Imports BJ_CA.BJCAFunctionsClass
-Imports System.Configuration.Install
 
 #End Region
 

@@ -1,6 +1,5 @@
 #Region " Imports "
 
-Imports BJ_CA.FormRules
 Imports BJ_CA.BJCAShared
 
 #End Region

@@ -1,5 +1,3 @@
-Imports Microsoft.Office.Core
-Imports Microsoft.Vbe.Interop
 Imports VB = Microsoft.VisualBasic
 Imports System.Drawing.Printing
 
