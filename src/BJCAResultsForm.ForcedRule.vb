@@ -214,7 +214,7 @@ Partial Public Class BJCAResultsForm
 
     Private Sub ForcedRulesHandArrayHandler_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ForcedRulesHandArrayHandler.Validating
         ' gets called when text box for the hand is validated (on leaving the text box)
-        If Not CheckValidInteger(CType(sender, TextBox).Text, 0, Constants.MaxHandNumCards(CInt(CType(sender, IndexedTextBox).Index)), True) Then
+        If Not CheckValidInteger(CType(sender, TextBox).Text, 0, Constants.MaxHandNumCards(CType(sender, IndexedTextBox).Index), True) Then
             CType(sender, IndexedTextBox).Text = CStr(0)
             e.Cancel = True
         Else

@@ -430,8 +430,8 @@ Partial Public Class BJCAResultsForm
 
         ' Saves the box that receives the chosen strategy and the group that gets focus back. The
         ' combo box handlers use both.
-        PreviousObject = CType(ForcedRuleStratBoxFSTab, Object)
-        PreviousGroup = CType(ForcedRuleDetailsGroupFSTab, Object)
+        PreviousObject = ForcedRuleStratBoxFSTab
+        PreviousGroup = ForcedRuleDetailsGroupFSTab
 
         StrategyComboBoxFSTab.Items.Clear()
         ' The combo box is refilled with short codes each time, because the selection handlers

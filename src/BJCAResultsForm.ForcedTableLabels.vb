@@ -294,7 +294,7 @@ Partial Public Class BJCAResultsForm
             Next
             ' The row comes from the label clicked last, whose Index was set to its row when the
             ' labels were built.
-            RowIdx = CInt(CType(Me.PreviousObject, BJCAShared.IndexedLabel).Index)
+            RowIdx = CType(Me.PreviousObject, BJCAShared.IndexedLabel).Index
             ' All ten dealer columns, 0 to 9, get the same code and colour.
             For ColIdx = 0 To 9
                 Me.HardTDForcedTableArray(RowIdx, ColIdx).Index = StratIdx
@@ -323,7 +323,7 @@ Partial Public Class BJCAResultsForm
             For StratIdx = 0 To Constants.NumStrats - 1
                 If Me.HardTDLabelComboboxFSTab.Text = Constants.StratShortText(StratIdx) Then Exit For
             Next
-            RowIdx = CInt(CType(Me.PreviousObject, BJCAShared.IndexedLabel).Index)
+            RowIdx = CType(Me.PreviousObject, BJCAShared.IndexedLabel).Index
             For ColIdx = 0 To 9
                 Me.HardTDForcedTableArray(RowIdx, ColIdx).Index = StratIdx
                 Me.HardTDForcedTableArray(RowIdx, ColIdx).Text = Constants.StratShortText(StratIdx)
@@ -347,7 +347,7 @@ Partial Public Class BJCAResultsForm
             For StratIdx = 0 To Constants.NumStrats - 1
                 If Me.SoftTDLabelComboboxFSTab.Text = Constants.StratShortText(StratIdx) Then Exit For
             Next
-            RowIdx = CInt(CType(Me.PreviousObject, BJCAShared.IndexedLabel).Index)
+            RowIdx = CType(Me.PreviousObject, BJCAShared.IndexedLabel).Index
             For ColIdx = 0 To 9
                 Me.SoftTDForcedTableArray(RowIdx, ColIdx).Index = StratIdx
                 Me.SoftTDForcedTableArray(RowIdx, ColIdx).Text = Constants.StratShortText(StratIdx)
@@ -373,7 +373,7 @@ Partial Public Class BJCAResultsForm
             For StratIdx = 0 To Constants.NumStrats - 1
                 If Me.SoftTDLabelComboboxFSTab.Text = Constants.StratShortText(StratIdx) Then Exit For
             Next
-            RowIdx = CInt(CType(Me.PreviousObject, BJCAShared.IndexedLabel).Index)
+            RowIdx = CType(Me.PreviousObject, BJCAShared.IndexedLabel).Index
             For ColIdx = 0 To 9
                 Me.SoftTDForcedTableArray(RowIdx, ColIdx).Index = StratIdx
                 Me.SoftTDForcedTableArray(RowIdx, ColIdx).Text = Constants.StratShortText(StratIdx)
@@ -396,7 +396,7 @@ Partial Public Class BJCAResultsForm
             For StratIdx = 0 To Constants.NumStrats - 1
                 If Me.HardCDLabelComboboxFSTab.Text = Constants.StratShortText(StratIdx) Then Exit For
             Next
-            RowIdx = CInt(CType(Me.PreviousObject, BJCAShared.IndexedLabel).Index)
+            RowIdx = CType(Me.PreviousObject, BJCAShared.IndexedLabel).Index
             For ColIdx = 0 To 9
                 Me.HardCDForcedTableArray(RowIdx, ColIdx).Index = StratIdx
                 Me.HardCDForcedTableArray(RowIdx, ColIdx).Text = Constants.StratShortText(StratIdx)
@@ -422,7 +422,7 @@ Partial Public Class BJCAResultsForm
             For StratIdx = 0 To Constants.NumStrats - 1
                 If Me.HardCDLabelComboboxFSTab.Text = Constants.StratShortText(StratIdx) Then Exit For
             Next
-            RowIdx = CInt(CType(Me.PreviousObject, BJCAShared.IndexedLabel).Index)
+            RowIdx = CType(Me.PreviousObject, BJCAShared.IndexedLabel).Index
             For ColIdx = 0 To 9
                 Me.HardCDForcedTableArray(RowIdx, ColIdx).Index = StratIdx
                 Me.HardCDForcedTableArray(RowIdx, ColIdx).Text = Constants.StratShortText(StratIdx)
@@ -445,7 +445,7 @@ Partial Public Class BJCAResultsForm
             For StratIdx = 0 To Constants.NumStrats - 1
                 If Me.SoftCDLabelComboboxFSTab.Text = Constants.StratShortText(StratIdx) Then Exit For
             Next
-            RowIdx = CInt(CType(Me.PreviousObject, BJCAShared.IndexedLabel).Index)
+            RowIdx = CType(Me.PreviousObject, BJCAShared.IndexedLabel).Index
             For ColIdx = 0 To 9
                 Me.SoftCDForcedTableArray(RowIdx, ColIdx).Index = StratIdx
                 Me.SoftCDForcedTableArray(RowIdx, ColIdx).Text = Constants.StratShortText(StratIdx)
@@ -471,7 +471,7 @@ Partial Public Class BJCAResultsForm
             For StratIdx = 0 To Constants.NumStrats - 1
                 If Me.SoftCDLabelComboboxFSTab.Text = Constants.StratShortText(StratIdx) Then Exit For
             Next
-            RowIdx = CInt(CType(Me.PreviousObject, BJCAShared.IndexedLabel).Index)
+            RowIdx = CType(Me.PreviousObject, BJCAShared.IndexedLabel).Index
             For ColIdx = 0 To 9
                 Me.SoftCDForcedTableArray(RowIdx, ColIdx).Index = StratIdx
                 Me.SoftCDForcedTableArray(RowIdx, ColIdx).Text = Constants.StratShortText(StratIdx)
@@ -494,7 +494,7 @@ Partial Public Class BJCAResultsForm
             For StratIdx = 0 To Constants.NumStrats - 1
                 If Me.PairCDLabelComboboxFSTab.Text = Constants.StratShortText(StratIdx) Then Exit For
             Next
-            RowIdx = CInt(CType(Me.PreviousObject, BJCAShared.IndexedLabel).Index)
+            RowIdx = CType(Me.PreviousObject, BJCAShared.IndexedLabel).Index
             For ColIdx = 0 To 9
                 Me.PairCDForcedTableArray(RowIdx, ColIdx).Index = StratIdx
                 Me.PairCDForcedTableArray(RowIdx, ColIdx).Text = Constants.StratShortText(StratIdx)
@@ -520,7 +520,7 @@ Partial Public Class BJCAResultsForm
             For StratIdx = 0 To Constants.NumStrats - 1
                 If Me.PairCDLabelComboboxFSTab.Text = Constants.StratShortText(StratIdx) Then Exit For
             Next
-            RowIdx = CInt(CType(Me.PreviousObject, BJCAShared.IndexedLabel).Index)
+            RowIdx = CType(Me.PreviousObject, BJCAShared.IndexedLabel).Index
             For ColIdx = 0 To 9
                 Me.PairCDForcedTableArray(RowIdx, ColIdx).Index = StratIdx
                 Me.PairCDForcedTableArray(RowIdx, ColIdx).Text = Constants.StratShortText(StratIdx)
@@ -555,8 +555,8 @@ Partial Public Class BJCAResultsForm
                 ' Every cell starts at strategy index 0, with the matching short text and colour,
                 ' until a row choice overwrites it.
                 NewTextbox.Index = 0
-                NewTextbox.Text = Constants.StratShortText(CInt(NewTextbox.Index))
-                NewTextbox.BackColor = FormRules.ColorTable.C(CInt(NewTextbox.Index))
+                NewTextbox.Text = Constants.StratShortText(NewTextbox.Index)
+                NewTextbox.BackColor = FormRules.ColorTable.C(NewTextbox.Index)
                 NewTextbox.Hand.Total = HardHandValueIdx
 
                 If DealerCardIdx = 0 Then

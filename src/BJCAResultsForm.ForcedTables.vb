@@ -48,7 +48,7 @@ Partial Public Class BJCAResultsForm
                 Me.SoftTDGroupFSTab.Controls.Add(txt)
                 ' The row index is the total minus 13, so soft 13 is row 0 and soft 21 is row
                 ' 8.
-                Me.SoftTDForcedTableArray(rcount - 13, ccount) = CType(txt, BJCAShared.IndexedTextBox)
+                Me.SoftTDForcedTableArray(rcount - 13, ccount) = txt
                 AddHandler txt.Click, AddressOf Me.SoftTDForcedTableArrayHandler_Click
             Next
         Next
@@ -121,9 +121,9 @@ Partial Public Class BJCAResultsForm
                     Me.HardCDTabFSTab.Controls.Add(txt)
 
                     If firstright = 88 Then
-                        Me.HardCDForcedTableArray(ecount, ccount) = CType(txt, BJCAShared.IndexedTextBox)
+                        Me.HardCDForcedTableArray(ecount, ccount) = txt
                     Else
-                        Me.HardCDForcedTableArray(ecount + 18, ccount) = CType(txt, BJCAShared.IndexedTextBox)
+                        Me.HardCDForcedTableArray(ecount + 18, ccount) = txt
                     End If
                     AddHandler txt.Click, AddressOf Me.HardCDForcedTableArrayHandler_Click
                 Next
@@ -164,7 +164,7 @@ Partial Public Class BJCAResultsForm
                 End If
 
                 Me.SoftCDGroupFSTab.Controls.Add(txt)
-                Me.SoftCDForcedTableArray(rcount - 13, ccount) = CType(txt, BJCAShared.IndexedTextBox)
+                Me.SoftCDForcedTableArray(rcount - 13, ccount) = txt
                 AddHandler txt.Click, AddressOf Me.SoftCDForcedTableArrayHandler_Click
             Next
         Next
@@ -191,7 +191,7 @@ Partial Public Class BJCAResultsForm
                 End If
 
                 Me.PairCDGroupFSTab.Controls.Add(txt)
-                Me.PairCDForcedTableArray(rcount - 1, ccount) = CType(txt, BJCAShared.IndexedTextBox)
+                Me.PairCDForcedTableArray(rcount - 1, ccount) = txt
                 AddHandler txt.Click, AddressOf Me.PairCDForcedTableArrayHandler_Click
             Next
         Next

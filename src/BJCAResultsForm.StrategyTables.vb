@@ -409,8 +409,8 @@ Partial Public Class BJCAResultsForm
                 ' NumCards stays 0.
                 StratTextBox.Hand.NumCards = 0
                 StratTextBox.Index = 0
-                StratTextBox.Text = Constants.StratShortText(CInt(StratTextBox.Index))
-                StratTextBox.BackColor = Results.ColorTable.C(CInt(StratTextBox.Index))
+                StratTextBox.Text = Constants.StratShortText(StratTextBox.Index)
+                StratTextBox.BackColor = Results.ColorTable.C(StratTextBox.Index)
                 ' Index2 is one more than the array column, so column 0 (the ten) gets 1.
                 StratTextBox.Index2 = UpCard + 1
                 ' Column 0 is drawn at 308, directly after column 9 at 56 + 8 * 28 = 280, which
@@ -443,8 +443,8 @@ Partial Public Class BJCAResultsForm
                 StratTextBox.Hand.Soft = True
                 StratTextBox.Hand.NumCards = 0
                 StratTextBox.Index = 0
-                StratTextBox.Text = Constants.StratShortText(CInt(StratTextBox.Index))
-                StratTextBox.BackColor = Results.ColorTable.C(CInt(StratTextBox.Index))
+                StratTextBox.Text = Constants.StratShortText(StratTextBox.Index)
+                StratTextBox.BackColor = Results.ColorTable.C(StratTextBox.Index)
                 StratTextBox.Index2 = UpCard + 1
                 If UpCard = 0 Then
                     StratTextBox.Location = New System.Drawing.Point(308, 24 + 24 + ((Total - 12) * 24))
@@ -498,8 +498,8 @@ Partial Public Class BJCAResultsForm
                     StratTextBox.Hand.Cards(Card2) = 1
                     StratTextBox.Hand.UpdateTotal()
                     StratTextBox.Index = 0
-                    StratTextBox.Text = Constants.StratShortText(CInt(StratTextBox.Index))
-                    StratTextBox.BackColor = Results.ColorTable.C(CInt(StratTextBox.Index))
+                    StratTextBox.Text = Constants.StratShortText(StratTextBox.Index)
+                    StratTextBox.BackColor = Results.ColorTable.C(StratTextBox.Index)
                     StratTextBox.Index2 = UpCard + 1
                     If UpCard = 0 Then
                         StratTextBox.Location = New System.Drawing.Point(ColStart + 252, 16 + 24 + (VerticalIndex * 24))
@@ -540,8 +540,8 @@ Partial Public Class BJCAResultsForm
                 StratTextBox.TextAlign = HorizontalAlignment.Center
                 StratTextBox.Size = New System.Drawing.Size(28, 20)
                 StratTextBox.ReadOnly = True
-                StratTextBox.Text = Constants.StratShortText(CInt(StratTextBox.Index))
-                StratTextBox.BackColor = Results.ColorTable.C(CInt(StratTextBox.Index))
+                StratTextBox.Text = Constants.StratShortText(StratTextBox.Index)
+                StratTextBox.BackColor = Results.ColorTable.C(StratTextBox.Index)
                 StratTextBox.Hand.Cards(1) = 1
                 StratTextBox.Hand.Cards(Total - 11) = 1
                 StratTextBox.Hand.UpdateTotal()
@@ -568,8 +568,8 @@ Partial Public Class BJCAResultsForm
                 StratTextBox.Hand.Cards(Total) = 2
                 StratTextBox.Hand.UpdateTotal()
                 StratTextBox.Index = 0
-                StratTextBox.Text = Constants.StratShortText(CInt(StratTextBox.Index))
-                StratTextBox.BackColor = Results.ColorTable.C(CInt(StratTextBox.Index))
+                StratTextBox.Text = Constants.StratShortText(StratTextBox.Index)
+                StratTextBox.BackColor = Results.ColorTable.C(StratTextBox.Index)
                 StratTextBox.Index2 = UpCard + 1
                 If UpCard = 0 Then
                     StratTextBox.Location = New System.Drawing.Point(308, 24 + 24 + ((Total - 1) * 24))
