@@ -32,7 +32,7 @@ Partial Public Class BJCAResultsForm
         If DAHand.Total = 0 Then
             ExactMatchCheckDATab.Checked = False
         ElseIf (DAHand.NumCards < 2) Then
-            MsgBox("The hand must have at least two card for an exact match.", 0, Nothing)
+            MsgBox("The hand must have at least two card for an exact match.", MsgBoxStyle.OKOnly, Nothing)
             ExactMatchCheckDATab.Checked = False
         End If
         LoadHandListDAForm()
@@ -546,7 +546,7 @@ Partial Public Class BJCAResultsForm
         If EHand.Total = 0 Then
             ExactMatchCheckETab.Checked = False
         ElseIf (EHand.NumCards < 2) Then
-            MsgBox("The hand must have at least two card for an exact match.", 0, Nothing)
+            MsgBox("The hand must have at least two card for an exact match.", MsgBoxStyle.OKOnly, Nothing)
             ExactMatchCheckETab.Checked = False
         End If
         LoadHandListEForm()

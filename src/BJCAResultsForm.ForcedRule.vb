@@ -260,17 +260,17 @@ Partial Public Class BJCAResultsForm
             ' CurrentForcedRuleStrat.
             If CurrentForcedRuleStrat = 7 Or CurrentForcedRuleStrat = 8 Or CurrentForcedRuleStrat = 9 Or CurrentForcedRuleStrat = 10 Or CurrentForcedRuleStrat = 11 Or CurrentForcedRuleStrat = 16 Then
                 If CDbl(NCardsBoxFSTab.Text) <> 2 Then
-                    ForcedRuleStratBoxFSTab.Text = Constants.StratShortText(0)
-                    ForcedRuleStratBoxFSTab.BackColor = FormRules.ColorTable.C(0)
-                    CurrentForcedRuleStrat = 0
+                    ForcedRuleStratBoxFSTab.Text = Constants.StratShortText(StratBlank)
+                    ForcedRuleStratBoxFSTab.BackColor = FormRules.ColorTable.C(StratBlank)
+                    CurrentForcedRuleStrat = StratBlank
                 Else
                     For Number = 1 To 10
                         ' With two cards in all, requiring every rank count to be 0 or 2 means
                         ' both cards share one rank.
                         If Not (ForcedRule.Hand.Cards(Number) = 0) And Not (ForcedRule.Hand.Cards(Number) = 2) Then
-                            ForcedRuleStratBoxFSTab.Text = Constants.StratShortText(0)
-                            ForcedRuleStratBoxFSTab.BackColor = FormRules.ColorTable.C(0)
-                            CurrentForcedRuleStrat = 0
+                            ForcedRuleStratBoxFSTab.Text = Constants.StratShortText(StratBlank)
+                            ForcedRuleStratBoxFSTab.BackColor = FormRules.ColorTable.C(StratBlank)
+                            CurrentForcedRuleStrat = StratBlank
                             Exit For
                         End If
                     Next

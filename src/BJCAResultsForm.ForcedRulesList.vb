@@ -481,26 +481,26 @@ Partial Public Class BJCAResultsForm
                     ' NCardsBoxFSTab must hold a number, because CDbl throws on empty or
                     ' non-numeric text.
                     If CDbl(NCardsBoxFSTab.Text) <> 2 Then
-                        PreviousObject.Text = Constants.StratShortText(0)
-                        PreviousObject.BackColor = FormRules.ColorTable.C(0)
-                        CurrentForcedRuleStrat = 0
+                        PreviousObject.Text = Constants.StratShortText(StratBlank)
+                        PreviousObject.BackColor = FormRules.ColorTable.C(StratBlank)
+                        CurrentForcedRuleStrat = StratBlank
                     Else
                         ' Card counts 1 to 10 are read from ForcedRule.Hand, not from the form
                         ' fields. For example Cards(8) = 2 passes, while Cards(8) = 1 with
                         ' Cards(9) = 1 resets the strategy.
                         For X = 1 To 10
                             If ForcedRule.Hand.Cards(X) <> 0 And ForcedRule.Hand.Cards(X) <> 2 Then
-                                PreviousObject.Text = Constants.StratShortText(0)
-                                PreviousObject.BackColor = FormRules.ColorTable.C(0)
-                                CurrentForcedRuleStrat = 0
+                                PreviousObject.Text = Constants.StratShortText(StratBlank)
+                                PreviousObject.BackColor = FormRules.ColorTable.C(StratBlank)
+                                CurrentForcedRuleStrat = StratBlank
                                 Exit For
                             End If
                         Next X
                     End If
                 Else
-                    PreviousObject.Text = Constants.StratShortText(0)
-                    PreviousObject.BackColor = FormRules.ColorTable.C(0)
-                    CurrentForcedRuleStrat = 0
+                    PreviousObject.Text = Constants.StratShortText(StratBlank)
+                    PreviousObject.BackColor = FormRules.ColorTable.C(StratBlank)
+                    CurrentForcedRuleStrat = StratBlank
                 End If
         End Select
 
@@ -546,24 +546,24 @@ Straight:
             Case 7, 8, 9, 10, 11, 16
                 If HandCompCheckFSTab.Checked = True Then
                     If CDbl(NCardsBoxFSTab.Text) <> 2 Then
-                        PreviousObject.Text = Constants.StratShortText(0)
-                        PreviousObject.BackColor = FormRules.ColorTable.C(0)
-                        CurrentForcedRuleStrat = 0
+                        PreviousObject.Text = Constants.StratShortText(StratBlank)
+                        PreviousObject.BackColor = FormRules.ColorTable.C(StratBlank)
+                        CurrentForcedRuleStrat = StratBlank
                         GoTo Straight
                     End If
 
                     For X = 1 To 10
                         If ForcedRule.Hand.Cards(X) <> 0 And ForcedRule.Hand.Cards(X) <> 2 Then
-                            PreviousObject.Text = Constants.StratShortText(0)
-                            PreviousObject.BackColor = FormRules.ColorTable.C(0)
-                            CurrentForcedRuleStrat = 0
+                            PreviousObject.Text = Constants.StratShortText(StratBlank)
+                            PreviousObject.BackColor = FormRules.ColorTable.C(StratBlank)
+                            CurrentForcedRuleStrat = StratBlank
                             Exit For
                         End If
                     Next X
                 Else
-                    PreviousObject.Text = Constants.StratShortText(0)
-                    PreviousObject.BackColor = FormRules.ColorTable.C(0)
-                    CurrentForcedRuleStrat = 0
+                    PreviousObject.Text = Constants.StratShortText(StratBlank)
+                    PreviousObject.BackColor = FormRules.ColorTable.C(StratBlank)
+                    CurrentForcedRuleStrat = StratBlank
                 End If
         End Select
 
@@ -649,9 +649,9 @@ Straight:
         If ExactMatchCheckFSTab.Checked = False Then
             Select Case CurrentForcedRuleStrat
                 Case 7, 8, 9, 10, 11, 16
-                    ForcedRuleStratBoxFSTab.Text = Constants.StratShortText(0)
-                    ForcedRuleStratBoxFSTab.BackColor = FormRules.ColorTable.C(0)
-                    CurrentForcedRuleStrat = 0
+                    ForcedRuleStratBoxFSTab.Text = Constants.StratShortText(StratBlank)
+                    ForcedRuleStratBoxFSTab.BackColor = FormRules.ColorTable.C(StratBlank)
+                    CurrentForcedRuleStrat = StratBlank
 
             End Select
         End If

@@ -554,7 +554,7 @@ Partial Public Class BJCAResultsForm
                 NewTextbox.ReadOnly = True
                 ' Every cell starts at strategy index 0, with the matching short text and colour,
                 ' until a row choice overwrites it.
-                NewTextbox.Index = 0
+                NewTextbox.Index = StratBlank
                 NewTextbox.Text = Constants.StratShortText(NewTextbox.Index)
                 NewTextbox.BackColor = FormRules.ColorTable.C(NewTextbox.Index)
                 NewTextbox.Hand.Total = HardHandValueIdx

@@ -35,9 +35,9 @@ Partial Public Class BJCAResultsForm
 
                 ' Every cell is set back to entry 0 of the text table and the colour table, and
                 ' its Index is reset to 0 along with them.
-                HardTDStratTableArray(I - 4, J).Text = Constants.StratShortText(0)
-                HardTDStratTableArray(I - 4, J).BackColor = Results.ColorTable.C(0)
-                HardTDStratTableArray(I - 4, J).Index = 0
+                HardTDStratTableArray(I - 4, J).Text = Constants.StratShortText(StratBlank)
+                HardTDStratTableArray(I - 4, J).BackColor = Results.ColorTable.C(StratBlank)
+                HardTDStratTableArray(I - 4, J).Index = StratBlank
 
             Next J
         Next I
@@ -46,9 +46,9 @@ Partial Public Class BJCAResultsForm
         For I = 12 To 21
             For J = 0 To 9
 
-                SoftTDStratTableArray(I - 12, J).Text = Constants.StratShortText(0)
-                SoftTDStratTableArray(I - 12, J).BackColor = Results.ColorTable.C(0)
-                SoftTDStratTableArray(I - 12, J).Index = 0
+                SoftTDStratTableArray(I - 12, J).Text = Constants.StratShortText(StratBlank)
+                SoftTDStratTableArray(I - 12, J).BackColor = Results.ColorTable.C(StratBlank)
+                SoftTDStratTableArray(I - 12, J).Index = StratBlank
 
             Next J
         Next I
@@ -57,9 +57,9 @@ Partial Public Class BJCAResultsForm
         For I = 0 To 35
             For J = 0 To 9
 
-                HardCDStratTableArray(I, J).Text = Constants.StratShortText(0)
-                HardCDStratTableArray(I, J).BackColor = Results.ColorTable.C(0)
-                HardCDStratTableArray(I, J).Index = 0
+                HardCDStratTableArray(I, J).Text = Constants.StratShortText(StratBlank)
+                HardCDStratTableArray(I, J).BackColor = Results.ColorTable.C(StratBlank)
+                HardCDStratTableArray(I, J).Index = StratBlank
 
             Next J
         Next I
@@ -69,9 +69,9 @@ Partial Public Class BJCAResultsForm
         For I = 13 To 21
             For J = 0 To 9
 
-                SoftCDStratTableArray(I - 13, J).Text = Constants.StratShortText(0)
-                SoftCDStratTableArray(I - 13, J).BackColor = Results.ColorTable.C(0)
-                SoftCDStratTableArray(I - 13, J).Index = 0
+                SoftCDStratTableArray(I - 13, J).Text = Constants.StratShortText(StratBlank)
+                SoftCDStratTableArray(I - 13, J).BackColor = Results.ColorTable.C(StratBlank)
+                SoftCDStratTableArray(I - 13, J).Index = StratBlank
 
             Next J
         Next I
@@ -80,9 +80,9 @@ Partial Public Class BJCAResultsForm
         For I = 1 To 10
             For J = 0 To 9
 
-                PairCDStratTableArray(I - 1, J).Text = Constants.StratShortText(0)
-                PairCDStratTableArray(I - 1, J).BackColor = Results.ColorTable.C(0)
-                PairCDStratTableArray(I - 1, J).Index = 0
+                PairCDStratTableArray(I - 1, J).Text = Constants.StratShortText(StratBlank)
+                PairCDStratTableArray(I - 1, J).BackColor = Results.ColorTable.C(StratBlank)
+                PairCDStratTableArray(I - 1, J).Index = StratBlank
 
             Next J
         Next I

@@ -408,7 +408,7 @@ Partial Public Class BJCAResultsForm
                 ' Total-dependent cells are keyed by total and softness rather than by cards, so
                 ' NumCards stays 0.
                 StratTextBox.Hand.NumCards = 0
-                StratTextBox.Index = 0
+                StratTextBox.Index = StratBlank
                 StratTextBox.Text = Constants.StratShortText(StratTextBox.Index)
                 StratTextBox.BackColor = Results.ColorTable.C(StratTextBox.Index)
                 ' Index2 is one more than the array column, so column 0 (the ten) gets 1.
@@ -442,7 +442,7 @@ Partial Public Class BJCAResultsForm
                 StratTextBox.Hand.Total = Total
                 StratTextBox.Hand.Soft = True
                 StratTextBox.Hand.NumCards = 0
-                StratTextBox.Index = 0
+                StratTextBox.Index = StratBlank
                 StratTextBox.Text = Constants.StratShortText(StratTextBox.Index)
                 StratTextBox.BackColor = Results.ColorTable.C(StratTextBox.Index)
                 StratTextBox.Index2 = UpCard + 1
@@ -497,7 +497,7 @@ Partial Public Class BJCAResultsForm
                     StratTextBox.Hand.Cards(Card1) = 1
                     StratTextBox.Hand.Cards(Card2) = 1
                     StratTextBox.Hand.UpdateTotal()
-                    StratTextBox.Index = 0
+                    StratTextBox.Index = StratBlank
                     StratTextBox.Text = Constants.StratShortText(StratTextBox.Index)
                     StratTextBox.BackColor = Results.ColorTable.C(StratTextBox.Index)
                     StratTextBox.Index2 = UpCard + 1
@@ -545,7 +545,7 @@ Partial Public Class BJCAResultsForm
                 StratTextBox.Hand.Cards(1) = 1
                 StratTextBox.Hand.Cards(Total - 11) = 1
                 StratTextBox.Hand.UpdateTotal()
-                StratTextBox.Index = 0
+                StratTextBox.Index = StratBlank
                 StratTextBox.Index2 = UpCard + 1
                 If UpCard = 0 Then
                     StratTextBox.Location = New System.Drawing.Point(308, 24 + 24 + ((Total - 13) * 24))
@@ -567,7 +567,7 @@ Partial Public Class BJCAResultsForm
                 ' Two cards of rank Total. Total 1 gives the pair of aces.
                 StratTextBox.Hand.Cards(Total) = 2
                 StratTextBox.Hand.UpdateTotal()
-                StratTextBox.Index = 0
+                StratTextBox.Index = StratBlank
                 StratTextBox.Text = Constants.StratShortText(StratTextBox.Index)
                 StratTextBox.BackColor = Results.ColorTable.C(StratTextBox.Index)
                 StratTextBox.Index2 = UpCard + 1

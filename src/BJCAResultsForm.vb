@@ -253,9 +253,7 @@ Partial Public Class BJCAResultsForm
 
     Private Sub PrintToExelButtonSummTab_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PrintToExelButtonSummTab.Click
 
-        ' Style 4 shows Yes and No buttons, and 6 is the Yes result, so the export runs only on
-        ' Yes.
-        If (MsgBox("Output details to Excel?", 4) = 6) Then
+        If (MsgBox("Output details to Excel?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes) Then
 
             Results.PrintToExcel()
 
