@@ -70,8 +70,8 @@ Partial Public Class BJCAResultsForm
     Private Sub PopulateHardCDLabels()
 
         Dim T As Integer
-        Dim LabelText As Integer
-        Dim NewLabelText As Integer
+        Dim Card1 As Integer
+        Dim Card2 As Integer
         Dim LabelIdx As Integer
 
         ' This loop goes through all possible two-card hard totals.
@@ -83,29 +83,29 @@ Partial Public Class BJCAResultsForm
         For T = 5 To 19
 
             ' For each total, the first card starts at 2, or at T - 10 above 12.
-            If T < 13 Then LabelText = 2
-            If T >= 13 Then LabelText = T - 10
+            If T < 13 Then Card1 = 2
+            If T >= 13 Then Card1 = T - 10
 
-            ' Set NewLabelText to the value you want to add to LabelText
+            ' Set Card2 to the value you want to add to Card1
             ' to get T.
-            NewLabelText = T - LabelText
+            Card2 = T - Card1
             ' The body runs once before the test. The first card then rises and the second falls
             ' until they meet or cross, so an equal pair such as 6,6 for 12 is never labelled. For
-            ' every T in this range the first pair already has LabelText below NewLabelText.
+            ' every T in this range the first pair already has Card1 below Card2.
             Do
                 Dim IdxdLabel As New BJCAShared.IndexedLabel
                 IdxdLabel.TextAlign = ContentAlignment.TopCenter
                 IdxdLabel.Size = New Size(64, 20)
-                If NewLabelText = 10 Then
-                    IdxdLabel.Text = LabelText.ToString() & ", T" & "  (" & (LabelText + NewLabelText).ToString() & ")"
+                If Card2 = 10 Then
+                    IdxdLabel.Text = Card1.ToString() & ", T" & "  (" & (Card1 + Card2).ToString() & ")"
                 Else
 
                     ' Totals under 10 get one more space before the bracket, so one-digit and
                     ' two-digit totals take the same width.
-                    If (LabelText + NewLabelText) < 10 Then
-                        IdxdLabel.Text = LabelText.ToString() & ", " & NewLabelText.ToString() & "   (" & (LabelText + NewLabelText).ToString() & ")"
+                    If (Card1 + Card2) < 10 Then
+                        IdxdLabel.Text = Card1.ToString() & ", " & Card2.ToString() & "   (" & (Card1 + Card2).ToString() & ")"
                     Else
-                        IdxdLabel.Text = LabelText.ToString() & ", " & NewLabelText.ToString() & "  (" & (LabelText + NewLabelText).ToString() & ")"
+                        IdxdLabel.Text = Card1.ToString() & ", " & Card2.ToString() & "  (" & (Card1 + Card2).ToString() & ")"
                     End If
 
                 End If
@@ -123,9 +123,9 @@ Partial Public Class BJCAResultsForm
                 Me.HardCDForcedTableLabelArray(LabelIdx) = IdxdLabel
                 AddHandler IdxdLabel.Click, AddressOf HardCDForcedTableLabelArrayHandler_Click
                 LabelIdx = LabelIdx + 1
-                LabelText = LabelText + 1
-                NewLabelText = NewLabelText - 1
-            Loop While LabelText < NewLabelText
+                Card1 = Card1 + 1
+                Card2 = Card2 - 1
+            Loop While Card1 < Card2
         Next
 
     End Sub

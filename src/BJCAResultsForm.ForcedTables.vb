@@ -338,33 +338,33 @@ Partial Public Class BJCAResultsForm
     ''' and 10 pairs.
     ''' </summary>
     Private Sub ClearForcedTables()
-        Dim rcount As Integer
         Dim ccount As Integer
+        Dim rcount As Integer
 
-        For rcount = 0 To 9
-            For ccount = 0 To 16
-                HardTDForcedTableArray(ccount, rcount).Index = StratBlank
-                HardTDForcedTableArray(ccount, rcount).Text = Constants.StratShortText(StratBlank)
-                HardTDForcedTableArray(ccount, rcount).BackColor = FormRules.ColorTable.C(StratBlank)
+        For ccount = 0 To 9
+            For rcount = 0 To 16
+                HardTDForcedTableArray(rcount, ccount).Index = StratBlank
+                HardTDForcedTableArray(rcount, ccount).Text = Constants.StratShortText(StratBlank)
+                HardTDForcedTableArray(rcount, ccount).BackColor = FormRules.ColorTable.C(StratBlank)
             Next
-            For ccount = 0 To 35
-                HardCDForcedTableArray(ccount, rcount).Index = StratBlank
-                HardCDForcedTableArray(ccount, rcount).Text = Constants.StratShortText(StratBlank)
-                HardCDForcedTableArray(ccount, rcount).BackColor = FormRules.ColorTable.C(StratBlank)
+            For rcount = 0 To 35
+                HardCDForcedTableArray(rcount, ccount).Index = StratBlank
+                HardCDForcedTableArray(rcount, ccount).Text = Constants.StratShortText(StratBlank)
+                HardCDForcedTableArray(rcount, ccount).BackColor = FormRules.ColorTable.C(StratBlank)
             Next
-            For ccount = 0 To 8
-                SoftTDForcedTableArray(ccount, rcount).Index = StratBlank
-                SoftTDForcedTableArray(ccount, rcount).Text = Constants.StratShortText(StratBlank)
-                SoftTDForcedTableArray(ccount, rcount).BackColor = FormRules.ColorTable.C(StratBlank)
+            For rcount = 0 To 8
+                SoftTDForcedTableArray(rcount, ccount).Index = StratBlank
+                SoftTDForcedTableArray(rcount, ccount).Text = Constants.StratShortText(StratBlank)
+                SoftTDForcedTableArray(rcount, ccount).BackColor = FormRules.ColorTable.C(StratBlank)
 
-                SoftCDForcedTableArray(ccount, rcount).Index = StratBlank
-                SoftCDForcedTableArray(ccount, rcount).Text = Constants.StratShortText(StratBlank)
-                SoftCDForcedTableArray(ccount, rcount).BackColor = FormRules.ColorTable.C(StratBlank)
+                SoftCDForcedTableArray(rcount, ccount).Index = StratBlank
+                SoftCDForcedTableArray(rcount, ccount).Text = Constants.StratShortText(StratBlank)
+                SoftCDForcedTableArray(rcount, ccount).BackColor = FormRules.ColorTable.C(StratBlank)
             Next
-            For ccount = 0 To 9
-                PairCDForcedTableArray(ccount, rcount).Index = StratBlank
-                PairCDForcedTableArray(ccount, rcount).Text = Constants.StratShortText(StratBlank)
-                PairCDForcedTableArray(ccount, rcount).BackColor = FormRules.ColorTable.C(StratBlank)
+            For rcount = 0 To 9
+                PairCDForcedTableArray(rcount, ccount).Index = StratBlank
+                PairCDForcedTableArray(rcount, ccount).Text = Constants.StratShortText(StratBlank)
+                PairCDForcedTableArray(rcount, ccount).BackColor = FormRules.ColorTable.C(StratBlank)
             Next
         Next
     End Sub

@@ -57,8 +57,7 @@ Partial Public Class BJCAResultsForm
         Dim NewTextForm As New BJCATextForm
         Dim Line As String
         Dim Total, UpCard As Integer
-        Dim HardTotal As Integer
-        Dim SoftTotal As Integer
+        Dim Column As Integer
 
         ' Only the CD hard tab buttons are tested. This is enough because the handlers keep all
         ' three tabs in step. A strategy that is selected but has ComputeStrat False falls through
@@ -110,12 +109,12 @@ Partial Public Class BJCAResultsForm
                 ' to ten, which matches the screen, where column 0 is drawn rightmost.
                 For UpCard = 1 To 10
                     If UpCard = 10 Then
-                        HardTotal = 0
+                        Column = 0
                     Else
-                        HardTotal = UpCard
+                        Column = UpCard
                     End If
                     ' Row Total - 4 matches the row used by PopulateStratHardTDTable.
-                    Line = Line + SetStringSize(HardTDStratTableArray(Total - 4, HardTotal).Text, 9, 9, StringAlignment.Center)
+                    Line = Line + SetStringSize(HardTDStratTableArray(Total - 4, Column).Text, 9, 9, StringAlignment.Center)
                 Next UpCard
                 Line = Line + Chr(13)
             Next Total
@@ -131,11 +130,11 @@ Partial Public Class BJCAResultsForm
                 Line = Line + SetStringSize(CStr(Total), 9, 9, StringAlignment.Near)
                 For UpCard = 1 To 10
                     If UpCard = 10 Then
-                        SoftTotal = 0
+                        Column = 0
                     Else
-                        SoftTotal = UpCard
+                        Column = UpCard
                     End If
-                    Line = Line + SetStringSize(SoftTDStratTableArray(Total - 12, SoftTotal).Text, 9, 9, StringAlignment.Center)
+                    Line = Line + SetStringSize(SoftTDStratTableArray(Total - 12, Column).Text, 9, 9, StringAlignment.Center)
                 Next UpCard
                 Line = Line + Chr(13)
             Next Total
@@ -154,11 +153,11 @@ Partial Public Class BJCAResultsForm
             Line = Line + SetStringSize(CStr(Total) + ", " + CStr(Total), 9, 9, StringAlignment.Near)
             For UpCard = 1 To 10
                 If UpCard = 10 Then
-                    SoftTotal = 0
+                    Column = 0
                 Else
-                    SoftTotal = UpCard
+                    Column = UpCard
                 End If
-                Line = Line + SetStringSize(PairCDStratTableArray(Total - 1, SoftTotal).Text, 9, 9, StringAlignment.Center)
+                Line = Line + SetStringSize(PairCDStratTableArray(Total - 1, Column).Text, 9, 9, StringAlignment.Center)
             Next UpCard
             Line = Line + Chr(13)
         Next Total
@@ -193,11 +192,11 @@ Partial Public Class BJCAResultsForm
                 Line = Line + SetStringSize(CStr(Card1) + ", " + CStr(Card2), 9, 9, StringAlignment.Near)
                 For UpCard = 1 To 10
                     If UpCard = 10 Then
-                        SoftTotal = 0
+                        Column = 0
                     Else
-                        SoftTotal = UpCard
+                        Column = UpCard
                     End If
-                    Line = Line + SetStringSize(HardCDStratTableArray(TableIndex, SoftTotal).Text, 9, 9, StringAlignment.Center)
+                    Line = Line + SetStringSize(HardCDStratTableArray(TableIndex, Column).Text, 9, 9, StringAlignment.Center)
                 Next UpCard
                 Line = Line + Chr(13)
                 TableIndex += 1
@@ -218,13 +217,13 @@ Partial Public Class BJCAResultsForm
             Line = Line + SetStringSize("A, " + CStr(Total), 9, 9, StringAlignment.Near)
             For UpCard = 1 To 10
                 If UpCard = 10 Then
-                    SoftTotal = 0
+                    Column = 0
                 Else
-                    SoftTotal = UpCard
+                    Column = UpCard
                 End If
                 ' Soft rows hold A,2 to A,T at index Total - 2. PopulateStratSoftPairCDTables
                 ' fills the same rows from soft totals 13 to 21.
-                Line = Line + SetStringSize(SoftCDStratTableArray(Total - 2, SoftTotal).Text, 9, 9, StringAlignment.Center)
+                Line = Line + SetStringSize(SoftCDStratTableArray(Total - 2, Column).Text, 9, 9, StringAlignment.Center)
             Next UpCard
             Line = Line + Chr(13)
         Next Total
