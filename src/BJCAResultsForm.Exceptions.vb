@@ -273,7 +273,7 @@ Partial Public Class BJCAResultsForm
     ''' CurrentEList alongside it so rows map back to exceptions.
     ''' </summary>
     Private Sub LoadHandListEForm()
-        Dim Exact As Boolean
+        Dim Either As Boolean
         Dim Includer As BJCAHandClass = New BJCAHandClass
         Dim MatchTotal, MatchNCards, UC As Integer
         Dim SoftDefined As Integer
@@ -286,8 +286,8 @@ Partial Public Class BJCAResultsForm
         Else
             MatchTotal = MatchTotal + 3
         End If
-        ' Exact holds EitherCheckETab, and when it is checked soft and hard hands both pass.
-        Exact = EitherCheckETab.Checked
+        ' With Either checked, soft and hard hands both pass.
+        Either = EitherCheckETab.Checked
         ' CInt(True) is -1 in Visual Basic, so negating it gives 1 for soft and 0 for hard. The
         ' check below converts Hand.Soft the same way, so both sides compare as 0 or 1.
         SoftDefined = -CInt(SoftOnlyCheckETab.Checked)
@@ -320,7 +320,7 @@ Partial Public Class BJCAResultsForm
                 ' card-count filters. The upcard filter above still applies.
                 If ExactM = False Then
                     If MatchTotal = 0 Or Results.PlayerHands(Results.ExceptionsList.L(countE).Index).Hand.Total = MatchTotal Then
-                        If Exact Or (-CInt(Results.PlayerHands(Results.ExceptionsList.L(countE).Index).Hand.Soft) = SoftDefined) Then
+                        If Either Or (-CInt(Results.PlayerHands(Results.ExceptionsList.L(countE).Index).Hand.Soft) = SoftDefined) Then
                             ' With OrMore or OrLess checked, the count acts as a lower or upper
                             ' bound instead of an exact value. The hand must also pass Includes
                             ' against the hand typed in HandBoxETab.

@@ -297,7 +297,7 @@ Partial Public Class BJCAResultsForm
 		'Set sort variables
 		Dim TSorter As Integer
 		Dim ESorter As Boolean
-		Dim ExSorter As Integer
+		Dim UCSorter As Integer
 		Dim SSorter As Integer
 		Dim CSorter As Integer
 		
@@ -321,7 +321,7 @@ Partial Public Class BJCAResultsForm
 		End If
 		' The upcard combo index is compared directly with the exception's Upcard, so the item
 		' order must match upcard values. 0 means all upcards.
-		ExSorter = UCComboBoxNCETab.SelectedIndex
+		UCSorter = UCComboBoxNCETab.SelectedIndex
 		
 		'Clear current hand list and index array, since both will be repopulated.
 		For J = HandListBoxNCETab.Items.Count - 1 To 0 Step -1
@@ -339,7 +339,7 @@ Partial Public Class BJCAResultsForm
 			
 			ELoad = False
 			
-			If (ExSorter = 0 Or ExSorter = Results.NCardExceptionsList.L(J).Upcard) AndAlso (TSorter = 0 Or Results.NCardExceptionsList.L(J).Total = TSorter) AndAlso (ESorter = True Or CInt(Results.NCardExceptionsList.L(J).Soft) = SSorter) AndAlso (CSorter = 0 Or Results.NCardExceptionsList.L(J).NCards = CSorter) Then
+			If (UCSorter = 0 Or UCSorter = Results.NCardExceptionsList.L(J).Upcard) AndAlso (TSorter = 0 Or Results.NCardExceptionsList.L(J).Total = TSorter) AndAlso (ESorter = True Or CInt(Results.NCardExceptionsList.L(J).Soft) = SSorter) AndAlso (CSorter = 0 Or Results.NCardExceptionsList.L(J).NCards = CSorter) Then
 				ELoad = True
 			End If
 			
