@@ -70,7 +70,7 @@ Partial Public Class BJCAResultsForm
 
         For pair = 0 To 4
             If Ato5ButtonSplitTab.Checked Then pcard = pair + 1 Else pcard = pair + 6
-            SplitsPairLabelArray(pair).Text = CardTextResults2(pcard) & ", " & CardTextResults2(pcard)
+            SplitsPairLabelArray(pair).Text = CardText(pcard) & ", " & CardText(pcard)
             phand = 0
             If Results.OriginalShoe.Cards(pcard) >= 2 Then
                 pairHand = New BJCAHandClass
@@ -100,7 +100,7 @@ Partial Public Class BJCAResultsForm
         If CType(sender, RadioButton).Checked Then LoadFormSplitTable()
     End Sub
 
-    Private Function CardTextResults2(ByVal card As Integer) As String
+    Private Function CardText(ByVal card As Integer) As String
         If card = 1 Then Return "A"
         If card = 10 Then Return "T"
         Return CStr(card)
@@ -276,8 +276,8 @@ Partial Public Class BJCAResultsForm
 
         ' Item k is the card of rank k + 1, whose results are in EORs(k + 1).
         For card = 1 To 10
-            CardRemovedComboBoxEORTab.Items.Add(CardTextResults2(card))
-            CardRemovedTotalComboBoxEORTab.Items.Add(CardTextResults2(card))
+            CardRemovedComboBoxEORTab.Items.Add(CardText(card))
+            CardRemovedTotalComboBoxEORTab.Items.Add(CardText(card))
         Next
     End Sub
 
@@ -376,7 +376,7 @@ Partial Public Class BJCAResultsForm
                 NewLabel.TextAlign = ContentAlignment.TopCenter
                 NewLabel.Location = New Point(SummaryEORColumnX(col), tableTop)
                 NewLabel.Size = New Size(62, 16)
-                If col = 0 Then NewLabel.Text = "Full shoe" Else NewLabel.Text = CardTextResults2(col)
+                If col = 0 Then NewLabel.Text = "Full shoe" Else NewLabel.Text = CardText(col)
                 SummaryTabEORTab.Controls.Add(NewLabel)
             Next
             For col = 0 To 2

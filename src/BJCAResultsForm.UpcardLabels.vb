@@ -35,7 +35,7 @@ Partial Public Class BJCAResultsForm
             Label.Size = New System.Drawing.Size(28, 20)
             Label.Location = New System.Drawing.Point(X + (Card - 2) * StepX, Y)
             ' Card 11 is the ace.
-            Label.Text = CardTextResults2(If(Card = 11, 1, Card))
+            Label.Text = CardText(If(Card = 11, 1, Card))
             Label.Index = Card - 2
             Container.Controls.Add(Label)
         Next Card
@@ -78,7 +78,7 @@ Partial Public Class BJCAResultsForm
 
         If AceFirst Then Labels = SetStringSize("A", CellSize, CellSize, StringAlignment.Center)
         For Card = 2 To 10
-            Labels = Labels & SetStringSize(CardTextResults2(Card), CellSize, CellSize, StringAlignment.Center)
+            Labels = Labels & SetStringSize(CardText(Card), CellSize, CellSize, StringAlignment.Center)
         Next Card
         If Not AceFirst Then Labels = Labels & SetStringSize("A", CellSize, CellSize, StringAlignment.Center)
 
