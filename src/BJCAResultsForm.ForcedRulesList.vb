@@ -459,7 +459,7 @@ Partial Public Class BJCAResultsForm
         ' PreviousObject is set only by a click on the strategy box, so a selection made before
         ' that click is ignored.
         If PreviousObject Is Nothing Then Exit Sub
-        If StrategyComboBoxFSTab.SelectedIndex = -1 Then GoTo Straight
+        If StrategyComboBoxFSTab.SelectedIndex = -1 Then GoTo HideList
 
         ' The lookup is by short text, so the combo items must match Constants.StratShortText
         ' entries. Y becomes the strategy number kept in CurrentForcedRuleStrat.
@@ -511,7 +511,7 @@ Partial Public Class BJCAResultsForm
 
 ' Every path ends here, including no selection: the combo box is hidden, focus goes back to the
 ' details group and the list selection is cleared.
-Straight:
+HideList:
         StrategyComboBoxFSTab.Visible = False
         PreviousGroup.Focus()
         ForcedRulesCheckListBoxFSTab.SelectedIndex = -1
@@ -530,7 +530,7 @@ Straight:
         Dim Y As Integer
 
         If PreviousObject Is Nothing Then Exit Sub
-        If StrategyComboBoxFSTab.SelectedIndex = -1 Then GoTo Straight
+        If StrategyComboBoxFSTab.SelectedIndex = -1 Then GoTo HideList
 
         For Y = 0 To Constants.NumStrats - 1
             If StrategyComboBoxFSTab.Text = Constants.StratShortText(Y) Then
@@ -549,7 +549,7 @@ Straight:
                         PreviousObject.Text = Constants.StratShortText(StratBlank)
                         PreviousObject.BackColor = FormRules.ColorTable.C(StratBlank)
                         CurrentForcedRuleStrat = StratBlank
-                        GoTo Straight
+                        GoTo HideList
                     End If
 
                     For X = 1 To 10
@@ -572,7 +572,7 @@ Straight:
                 ExactMatchCheckFSTab.Checked = True
         End Select
 
-Straight:
+HideList:
         StrategyComboBoxFSTab.Visible = False
         PreviousGroup.Focus()
         ForcedRulesCheckListBoxFSTab.SelectedIndex = -1

@@ -433,15 +433,15 @@ Partial Public Class BJCAResultsForm
     'EFFECTS: either constructs a valid hand from the string and loads the list of hands
     'or an error message is displayed
     Private Sub HandBoxHATab_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles HandBoxHATab.Validating
-        Dim Extra As Boolean
-        Extra = ValidCardString(HandBoxHATab.Text)
+        Dim ValidHand As Boolean
+        ValidHand = ValidCardString(HandBoxHATab.Text)
         ' A string that passes ValidCardString is still rejected when its total exceeds 21.
-        If Extra Then
+        If ValidHand Then
             HAHand = GetStringHand(HandBoxHATab.Text)
-            If HAHand.Total > 21 Then Extra = False
+            If HAHand.Total > 21 Then ValidHand = False
         End If
         ' Cancel keeps focus in the box, and the text and HAHand are emptied.
-        If Not Extra Then
+        If Not ValidHand Then
             MsgBox("This is not a valid non-busted player hand.")
             HandBoxHATab.Text = ""
             HAHand.Empty()

@@ -274,16 +274,16 @@ Partial Public Class BJCAResultsForm
    ' Sub to load Hand Details part of data analysis tab
    Private Sub LoadHandDAForm()
       Dim I As Integer
-      Dim CurrTemp As New BJCAHandClass
+      Dim SelectedHand As New BJCAHandClass
       Dim PlayerHandRef, UC As Integer
       Dim CurrDoubleEV As Double
       UC = Me.UCComboBoxDATab.SelectedIndex + 1
       If Me.HandListBoxDATab.SelectedIndex >= 0 Then
-         CurrTemp = GetStringHand(Me.HandListBoxDATab.Items(Me.HandListBoxDATab.SelectedIndex))
+         SelectedHand = GetStringHand(Me.HandListBoxDATab.Items(Me.HandListBoxDATab.SelectedIndex))
          ' The list entries come from GetHandString on these same hands, so a match is expected.
          ' Exit For leaves PlayerHandRef on it.
          For PlayerHandRef = 1 To Results.NumPHands
-            If CurrTemp.SameAs(Results.PlayerHands(PlayerHandRef).Hand) Then Exit For
+            If SelectedHand.SameAs(Results.PlayerHands(PlayerHandRef).Hand) Then Exit For
          Next
          Me.HandNameBoxDATab.Text = GetHandString(Results.PlayerHands(PlayerHandRef).Hand)
          Me.TotalDetailsBoxDATab.Text = Results.PlayerHands(PlayerHandRef).Hand.Total
