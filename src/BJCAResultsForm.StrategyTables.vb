@@ -14,8 +14,8 @@ Partial Public Class BJCAResultsForm
     Dim Constants As BJCAGlobalsClass
 
     ''' <summary>
-    ''' Row first, upcard column second. Column 0 is the ten upcard and columns 1 to 9 are ace to
-    ''' nine. These arrays are declared without bounds, so they must be sized before the Populate
+    ''' Row first, upcard column second. Column 0 is the ace upcard and columns 1 to 9 are two to
+    ''' ten. These arrays are declared without bounds, so they must be sized before the Populate
     ''' methods store into them: HardTD rows 0-17, SoftTD 0-9, HardCD 0-35, SoftCD 0-8, PairCD 0-9,
     ''' each with columns 0-9.
     ''' </summary>
@@ -105,8 +105,8 @@ Partial Public Class BJCAResultsForm
             Line = Line + Chr(13)
             For Total = 4 To 21
                 Line = Line + SetStringSize(CStr(Total), 9, 9, StringAlignment.Near)
-                ' UpCard 1 to 9 reads columns 1 to 9, and 10 reads column 0. The text order is ace
-                ' to ten, which matches the screen, where column 0 is drawn rightmost.
+                ' UpCard 1 to 9 reads columns 1 to 9, and 10 reads column 0. The text order is two
+                ' to ten, then the ace, which matches the screen, where column 0 is drawn rightmost.
                 For UpCard = 1 To 10
                     If UpCard = 10 Then
                         Column = 0
@@ -410,10 +410,10 @@ Partial Public Class BJCAResultsForm
                 StratTextBox.Index = StratBlank
                 StratTextBox.Text = Constants.StratShortText(StratTextBox.Index)
                 StratTextBox.BackColor = Results.ColorTable.C(StratTextBox.Index)
-                ' Index2 is one more than the array column, so column 0 (the ten) gets 1.
+                ' Index2 is one more than the array column, so column 0 (the ace) gets 1.
                 StratTextBox.Index2 = UpCard + 1
                 ' Column 0 is drawn at 308, directly after column 9 at 56 + 8 * 28 = 280, which
-                ' makes the ten the last column on screen.
+                ' makes the ace the last column on screen.
                 If UpCard = 0 Then
                     StratTextBox.Location = New System.Drawing.Point(308, 24 + 24 + ((Total - 4) * 24))
                 Else
@@ -459,7 +459,7 @@ Partial Public Class BJCAResultsForm
     End Sub
 
     ''' <summary>
-    ''' Builds the 36 two-card hard hands in two side-by-side halves of 18 rows. The ten column of
+    ''' Builds the 36 two-card hard hands in two side-by-side halves of 18 rows. The ace column of
     ''' each half sits at ColStart + 252.
     ''' </summary>
     Private Sub PopulateStratHardCDTable()
