@@ -8,8 +8,7 @@ Partial Public Class BJCAResultsForm
     'MODIFIES: The SuitedHandEVs linked control array and all other controls it contains.
     'EFFECTS: Loads the linked control array from the information currently
     '         contained in the Results data structure.
-    '         Takes into account whether basic strategy can be used or a 
-    '         'under construction' dialog is indicated.
+    '         A hand that cannot occur against the upcard gets zeroed EVs.
     '         Residence tab is Player CDT, hand selected is from the singleton
     '         subset specified, for the uc total indicated.
 
@@ -171,8 +170,7 @@ Partial Public Class BJCAResultsForm
     '          Also the CDStratBoxHATab.
     'EFFECTS: Loads the linked control arrays from the information currently
     '         contained in the Results data structure.
-    '         Takes into account whether basic strategy can be used or a 
-    '         'under construction' dialog is indicated.
+    '         A hand that cannot occur against the upcard gets zeroed EVs.
     '         Residence is the Player HA tab.
     Private Sub LoadHandHAForm()
         Dim SelectedHand As New BJCAHandClass

@@ -606,7 +606,7 @@ Partial Public Class BJCAResultsForm
 			Results.ComputeStrategy(Results.Forced)
 			Results.ComputeGameEVsStrat(Results.Forced)
 			
-			'Load tables in the summary tab of the results sheet.
+			'Load the strategy tables.
 			LoadFormStrategyTables()
 			
 			'Load summary page
@@ -680,7 +680,7 @@ Partial Public Class BJCAResultsForm
 		
 		LoadFormForcedStrat()
 		
-		'Load tables in the summary tab of the results sheet.
+		'Load the strategy tables.
 		LoadFormStrategyTables()
 		
 		'Load summary page
@@ -693,7 +693,7 @@ Partial Public Class BJCAResultsForm
 		LoadHandHAForm()
 		LoadHandSizeAnalysisForm()
 		
-		'Now add the text to the EOR box.
+		'Zero the forced EORs, which belong to the old forced strategy, and show the new forced EV.
 		
 		For Counter2 = 1 To 11
 			If Not EORs(Counter2 - 1) Is Nothing Then
@@ -728,7 +728,7 @@ Partial Public Class BJCAResultsForm
 		
 		If Counter1 = 0 Then ForcedRulesBoxRTab.Items.Add("None")
 		
-		'Check the box so that the font is always calculated from now on.
+		'Check the forced button so that the strategy tables show the forced strategy.
 		ForcedButtonTDHardSoftTab.Checked = True
 		
 		ResultsFormTabControl.SelectedTab = SummaryTab
@@ -750,7 +750,7 @@ Partial Public Class BJCAResultsForm
 		
 		RecalcForcedStrat()
 		
-		'Populate the spread against forced
+		'Zero the forced EORs, which belong to the old forced strategy, and show the new forced EV.
 		For Counter2 = 1 To 11
 			If Not EORs(Counter2 - 1) Is Nothing Then
 				EORs(Counter2 - 1).ForcedNetGameEV = 0
@@ -765,10 +765,10 @@ Partial Public Class BJCAResultsForm
 			FillNumberTextBox(ForcedEVBoxEORTab, Results.Forced.GameEVs.NetGameEV, 15, True, True, False)
 		End If
 		
-		'Set the check box so that the font is always calculated.
+		'Check the forced button so that the strategy tables show the forced strategy.
 		ForcedButtonCDHardTab.Checked = True
 		
-		'Finally show the green table part.
+		'Finally show the summary tab.
 		ResultsFormTabControl.SelectedTab = SummaryTab
 		
 	End Sub

@@ -94,11 +94,11 @@ Partial Public Class BJCAResultsForm
 
     'This subroutine is executed when the user clicks on a possible hand cell
     '(denoted by a colored box) in the strategy table then brings up a EV details
-    '(min bet and max bet) at that point.
+    '(probability and the EV of each play) at that point.
     Private Sub HardTDStratTableArrayHandler_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles HardTDStratTableArrayHandler.Click
 
         'Save the identity of the particular textbox in the strategy table that was
-        'clicked such that the subroutine (LoadEVBoxes) can use this information to
+        'clicked such that the subroutine (LoadEVsBox) can use this information to
         'duplicate the information present in the table at this point.
 
         PreviousObject = sender  'Save the identity of the sender.
@@ -132,7 +132,7 @@ Partial Public Class BJCAResultsForm
             LoadEVsBox(Results.Opt, CType(PreviousObject, BJCAShared.IndexedTextBox).Hand, CType(PreviousObject, BJCAShared.IndexedTextBox).Index2)
 
         Else
-            'If Forcing Deck button is checked.
+            'If Forced button is checked.
 
             LoadEVsBox(Results.Forced, CType(PreviousObject, BJCAShared.IndexedTextBox).Hand, CType(PreviousObject, BJCAShared.IndexedTextBox).Index2)
 
@@ -195,11 +195,11 @@ Partial Public Class BJCAResultsForm
 
     'This subroutine is executed when the user clicks on a possible hand cell
     '(denoted by a colored box) in the strategy table then brings up a EV details
-    '(min bet and max bet) at that point.
+    '(probability and the EV of each play) at that point.
     Private Sub SoftTDStratTableArrayHandler_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SoftTDStratTableArrayHandler.Click
 
         'Save the identity of the particular textbox in the strategy table that was
-        'clicked such that the subroutine (LoadEVBoxes) can use this information to
+        'clicked such that the subroutine (LoadEVsBox) can use this information to
         'duplicate the information present in the table at this point.
 
         PreviousObject = sender  'Save the identity of the sender.
@@ -229,7 +229,7 @@ Partial Public Class BJCAResultsForm
             LoadEVsBox(Results.Opt, CType(PreviousObject, BJCAShared.IndexedTextBox).Hand, CType(PreviousObject, BJCAShared.IndexedTextBox).Index2)
 
         Else
-            'If Forcing Deck button is checked.
+            'If Forced button is checked.
 
             LoadEVsBox(Results.Forced, CType(PreviousObject, BJCAShared.IndexedTextBox).Hand, CType(PreviousObject, BJCAShared.IndexedTextBox).Index2)
 
@@ -278,11 +278,11 @@ Partial Public Class BJCAResultsForm
 
     'This subroutine is executed when the user clicks on a possible hand cell
     '(denoted by a colored box) in the strategy table then brings up a EV details
-    '(min bet and max bet) at that point.
+    '(probability and the EV of each play) at that point.
     Private Sub HardCDStratTableArrayHandler_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles HardCDStratTableArrayHandler.Click
 
         'Save the identity of the particular textbox in the strategy table that was
-        'clicked such that the subroutine (LoadEVBoxes) can use this information to
+        'clicked such that the subroutine (LoadEVsBox) can use this information to
         'duplicate the information present in the table at this point.
 
         PreviousObject = sender  'Save the identity of the sender.
@@ -313,7 +313,7 @@ Partial Public Class BJCAResultsForm
             LoadEVsBox(Results.Opt, CType(PreviousObject, BJCAShared.IndexedTextBox).Hand, CType(PreviousObject, BJCAShared.IndexedTextBox).Index2)
 
         Else
-            'If Forcing Deck button is checked.
+            'If Forced button is checked.
 
             LoadEVsBox(Results.Forced, CType(PreviousObject, BJCAShared.IndexedTextBox).Hand, CType(PreviousObject, BJCAShared.IndexedTextBox).Index2)
 
@@ -362,11 +362,11 @@ Partial Public Class BJCAResultsForm
 
     'This subroutine is executed when the user clicks on a possible hand cell
     '(denoted by a colored box) in the strategy table then brings up a EV details
-    '(min bet and max bet) at that point.
+    '(probability and the EV of each play) at that point.
     Private Sub SoftCDStratTableArrayHandler_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SoftCDStratTableArrayHandler.Click
 
         'Save the identity of the particular textbox in the strategy table that was
-        'clicked such that the subroutine (LoadEVBoxes) can use this information to
+        'clicked such that the subroutine (LoadEVsBox) can use this information to
         'duplicate the information present in the table at this point.
 
         PreviousObject = sender  'Save the identity of the sender.
@@ -395,7 +395,7 @@ Partial Public Class BJCAResultsForm
             LoadEVsBox(Results.Opt, CType(PreviousObject, BJCAShared.IndexedTextBox).Hand, CType(PreviousObject, BJCAShared.IndexedTextBox).Index2)
 
         Else
-            'If Forcing Deck button is checked.
+            'If Forced button is checked.
 
             LoadEVsBox(Results.Forced, CType(PreviousObject, BJCAShared.IndexedTextBox).Hand, CType(PreviousObject, BJCAShared.IndexedTextBox).Index2)
 
@@ -443,11 +443,11 @@ Partial Public Class BJCAResultsForm
 
     'This subroutine is executed when the user clicks on a possible hand cell
     '(denoted by a colored box) in the strategy table then brings up a EV details
-    '(min bet and max bet) at that point.
+    '(probability and the EV of each play) at that point.
     Private Sub PairCDStratTableArrayHandler_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PairCDStratTableArrayHandler.Click
 
         'Save the identity of the particular textbox in the strategy table that was
-        'clicked such that the subroutine (LoadEVBoxes) can use this information to
+        'clicked such that the subroutine (LoadEVsBox) can use this information to
         'duplicate the information present in the table at this point.
 
         PreviousObject = sender  'Save the identity of the sender.
@@ -476,7 +476,7 @@ Partial Public Class BJCAResultsForm
             LoadEVsBox(Results.Opt, CType(PreviousObject, BJCAShared.IndexedTextBox).Hand, CType(PreviousObject, BJCAShared.IndexedTextBox).Index2)
 
         Else
-            'If Forcing Deck button is checked.
+            'If Forced button is checked.
 
             LoadEVsBox(Results.Forced, CType(PreviousObject, BJCAShared.IndexedTextBox).Hand, CType(PreviousObject, BJCAShared.IndexedTextBox).Index2)
 
