@@ -1,17 +1,6 @@
 Partial Public Class BJCAResultsForm
     Inherits System.Windows.Forms.Form
 
-#Region " Variables "
-
-#Region " EOR "
-
-
-#End Region
-
-
-#End Region
-
-
 #Region " EOR "
 
     Dim EORHand As BJCAHandClass

@@ -28,8 +28,6 @@ Partial Public Class BJCAResultsForm
 
 #End Region
 
-    'Temp tables
-
     'Forced rules
     Dim ForcedRule As BJCAForcedRulesClass
     ''' <summary>
