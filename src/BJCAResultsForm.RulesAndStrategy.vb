@@ -9,7 +9,7 @@ Partial Public Class BJCAResultsForm
 
         Dim i As Integer
         Dim ShoeCardSuit(5) As Integer
-        Dim s1 As String
+        Dim BonusName As String
         Dim CurrentBonus As Integer
 
 
@@ -161,16 +161,16 @@ Partial Public Class BJCAResultsForm
             ' SuitToWin values 0 to 3 name spades, hearts, diamonds and clubs. Any other value
             ' also shows as clubs, and the same holds for Upcard below.
             If Results.BJBonuses.SuitToWin = 0 Then
-                s1 = "Spades BJ Bonus "
+                BonusName = "Spades BJ Bonus "
             ElseIf Results.BJBonuses.SuitToWin = 1 Then
-                s1 = "Hearts BJ Bonus "
+                BonusName = "Hearts BJ Bonus "
             ElseIf Results.BJBonuses.SuitToWin = 2 Then
-                s1 = "Diamonds BJ Bonus "
+                BonusName = "Diamonds BJ Bonus "
             Else
-                s1 = "Clubs BJ Bonus "
+                BonusName = "Clubs BJ Bonus "
             End If
 
-            BonusRulesBoxRTab.Items.Add(s1 & Results.BJBonuses.PayoffSpecificSuit)
+            BonusRulesBoxRTab.Items.Add(BonusName & Results.BJBonuses.PayoffSpecificSuit)
             CurrentBonus += 1
         End If
         If Results.BJBonuses.PayoffGeneralBJ > 0 Then
@@ -184,16 +184,16 @@ Partial Public Class BJCAResultsForm
         If Results.BJBonuses.PayoffUCGeneral > 0 Then
 
             If Results.BJBonuses.Upcard = 0 Then
-                s1 = "Specific Ten Spades Bonus "
+                BonusName = "Specific Ten Spades Bonus "
             ElseIf Results.BJBonuses.Upcard = 1 Then
-                s1 = "Specific Ten Hearts Bonus "
+                BonusName = "Specific Ten Hearts Bonus "
             ElseIf Results.BJBonuses.Upcard = 2 Then
-                s1 = "Specific Ten Diamonds Bonus "
+                BonusName = "Specific Ten Diamonds Bonus "
             Else
-                s1 = "Specific Ten Clubs Bonus "
+                BonusName = "Specific Ten Clubs Bonus "
             End If
 
-            BonusRulesBoxRTab.Items.Add(s1 & Results.BJBonuses.PayoffUCGeneral)
+            BonusRulesBoxRTab.Items.Add(BonusName & Results.BJBonuses.PayoffUCGeneral)
             CurrentBonus += 1
         End If
         ' The specific-ten fraction is listed only when at least one of the three specific-ten

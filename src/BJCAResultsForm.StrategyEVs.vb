@@ -662,39 +662,39 @@ Partial Public Class BJCAResultsForm
 
                 'Declare and define a new IndexedTextBox for the Hand EV table.
 
-                Dim A As New BJCAShared.IndexedTextBox
+                Dim Cell As New BJCAShared.IndexedTextBox
 
-                A.TextAlign = HorizontalAlignment.Center
-                A.ReadOnly = True
+                Cell.TextAlign = HorizontalAlignment.Center
+                Cell.ReadOnly = True
                 ' TabStop is off so that tabbing through the form skips these display-only cells.
-                A.TabStop = False
-                A.Index = 0
+                Cell.TabStop = False
+                Cell.Index = 0
 
                 ' Row 0 holds narrow 40-wide header cells. Each sits at X 300 + 128J, so its
                 ' centre is at 320 + 128J, the same centre as the 96-wide cell below it at 272 +
                 ' 128J.
                 If I = 0 Then
                     'Set properties of the cell objects.
-                    A.Size = New Size(40, 20)
-                    A.Location = New Point((300 + (J * 128)), (120 + (I * 28)))
+                    Cell.Size = New Size(40, 20)
+                    Cell.Location = New Point((300 + (J * 128)), (120 + (I * 28)))
                 Else
                     'Set properties of the cell objects.
-                    A.Size = New Size(96, 20)
+                    Cell.Size = New Size(96, 20)
                     ' Rows are 28 pixels apart from Y 120, so the six rows start at 120, 148, 176,
                     ' 204, 232 and 260.
-                    A.Location = New Point((272 + (J * 128)), (120 + (I * 28)))
+                    Cell.Location = New Point((272 + (J * 128)), (120 + (I * 28)))
                 End If
 
                 ' Only row 1 is shaded grey. The other rows keep the default back colour.
                 If I = 1 Then
-                    A.BackColor = Color.FromArgb(192, 192, 192)
+                    Cell.BackColor = Color.FromArgb(192, 192, 192)
                 End If
 
                 'Add these new cell objects to the HandDetailsGroupSTab control
-                Me.HandDetailsGroupSTab.Controls.Add(A)
+                Me.HandDetailsGroupSTab.Controls.Add(Cell)
                 ' Each cell is kept in the array so that later code can fill it by row and column.
                 ' Calling this routine again would add a second set of cells on top of the first.
-                SuitedHandEVsArray(I, J) = A
+                SuitedHandEVsArray(I, J) = Cell
 
             Next J
 
