@@ -520,7 +520,7 @@ HideList:
     ''' Runs the same strategy check as the selection handler when the list closes. Here a card count
     ''' other than 2 jumps straight to the exit.
     ''' </summary>
-    Private Sub StrategyComboBoxFSTab_DropDown(ByVal sender As Object, _
+    Private Sub StrategyComboBoxFSTab_DropDownClosed(ByVal sender As Object, _
                                                ByVal e As EventArgs) _
                                             Handles StrategyComboBoxFSTab.DropDownClosed
 

@@ -312,7 +312,7 @@ Partial Public Class BJCAResultsForm
     ''' <summary>
     ''' This has the same body as the SelectedIndexChanged handler, so changes must be made to both.
     ''' </summary>
-    Private Sub HardTDLabelComboboxFSTab_DropDown(ByVal sender As Object, _
+    Private Sub HardTDLabelComboboxFSTab_DropDownClosed(ByVal sender As Object, _
     ByVal e As System.EventArgs) Handles HardTDLabelComboboxFSTab.DropDownClosed
 
         Dim StratIdx As Integer
@@ -362,7 +362,7 @@ Partial Public Class BJCAResultsForm
     ''' <summary>
     ''' This mirrors SoftTDLabelComboboxFSTab_SelectedIndexChanged, so keep the two in step.
     ''' </summary>
-    Private Sub SoftTDLabelComboboxFSTab_DropDown(ByVal sender As Object, _
+    Private Sub SoftTDLabelComboboxFSTab_DropDownClosed(ByVal sender As Object, _
     ByVal e As System.EventArgs) Handles SoftTDLabelComboboxFSTab.DropDownClosed
 
         Dim StratIdx As Integer
@@ -411,7 +411,7 @@ Partial Public Class BJCAResultsForm
     ''' <summary>
     ''' This mirrors HardCDLabelComboboxFSTab_SelectedIndexChanged, so keep the two in step.
     ''' </summary>
-    Private Sub HardCDLabelComboboxFSTab_DropDown(ByVal sender As Object, _
+    Private Sub HardCDLabelComboboxFSTab_DropDownClosed(ByVal sender As Object, _
     ByVal e As System.EventArgs) Handles HardCDLabelComboboxFSTab.DropDownClosed
 
         Dim StratIdx As Integer
@@ -460,7 +460,7 @@ Partial Public Class BJCAResultsForm
     ''' <summary>
     ''' This mirrors SoftCDLabelComboboxFSTab_SelectedIndexChanged, so keep the two in step.
     ''' </summary>
-    Private Sub SoftCDLabelComboboxFSTab_DropDown(ByVal sender As Object, _
+    Private Sub SoftCDLabelComboboxFSTab_DropDownClosed(ByVal sender As Object, _
     ByVal e As System.EventArgs) Handles SoftCDLabelComboboxFSTab.DropDownClosed
 
         Dim StratIdx As Integer
@@ -509,7 +509,7 @@ Partial Public Class BJCAResultsForm
     ''' <summary>
     ''' This mirrors PairCDLabelComboboxFSTab_SelectedIndexChanged, so keep the two in step.
     ''' </summary>
-    Private Sub PairCDLabelComboboxFSTab_DropDown(ByVal sender As Object, _
+    Private Sub PairCDLabelComboboxFSTab_DropDownClosed(ByVal sender As Object, _
     ByVal e As System.EventArgs) Handles PairCDLabelComboboxFSTab.DropDownClosed
 
         Dim StratIdx As Integer

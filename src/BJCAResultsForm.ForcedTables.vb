@@ -307,7 +307,7 @@ Partial Public Class BJCAResultsForm
         PreviousGroup.Focus()
     End Sub
 
-    Private Sub ForcedTableComboboxFSTab_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles ForcedTableComboboxFSTab.DropDownClosed
+    Private Sub ForcedTableComboboxFSTab_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles ForcedTableComboboxFSTab.DropDownClosed
         Dim counter As Integer
 
         If Me.ForcedTableComboboxFSTab.SelectedIndex > -1 Then
