@@ -72,7 +72,7 @@ Partial Public Class BJCAResultsForm
     Friend WithEvents ForcedEVBoxSummTab As System.Windows.Forms.TextBox
     Friend WithEvents NetEVLabelSummTab As System.Windows.Forms.Label
     Friend WithEvents TextButtonSummTab As System.Windows.Forms.Button
-    Friend WithEvents PrintToExelButtonSummTab As System.Windows.Forms.Button
+    Friend WithEvents PrintToExcelButtonSummTab As System.Windows.Forms.Button
     Friend WithEvents UpcardTitleLabelSummTab As System.Windows.Forms.Label
     Friend WithEvents FirstCardTitleLabelSummTab As System.Windows.Forms.Label
     Friend WithEvents UCRowLabel0SummTab As System.Windows.Forms.Label
@@ -434,7 +434,7 @@ Partial Public Class BJCAResultsForm
         Me.ForcedEVBoxSummTab = New System.Windows.Forms.TextBox()
         Me.NetEVLabelSummTab = New System.Windows.Forms.Label()
         Me.TextButtonSummTab = New System.Windows.Forms.Button()
-        Me.PrintToExelButtonSummTab = New System.Windows.Forms.Button()
+        Me.PrintToExcelButtonSummTab = New System.Windows.Forms.Button()
         Me.UpcardTitleLabelSummTab = New System.Windows.Forms.Label()
         Me.FirstCardTitleLabelSummTab = New System.Windows.Forms.Label()
         Me.UCRowLabel0SummTab = New System.Windows.Forms.Label()
@@ -850,7 +850,7 @@ Partial Public Class BJCAResultsForm
         Me.SummaryTab.Controls.Add(Me.ForcedEVBoxSummTab)
         Me.SummaryTab.Controls.Add(Me.NetEVLabelSummTab)
         Me.SummaryTab.Controls.Add(Me.TextButtonSummTab)
-        Me.SummaryTab.Controls.Add(Me.PrintToExelButtonSummTab)
+        Me.SummaryTab.Controls.Add(Me.PrintToExcelButtonSummTab)
         Me.SummaryTab.Controls.Add(Me.UpcardTitleLabelSummTab)
         Me.SummaryTab.Controls.Add(Me.FirstCardTitleLabelSummTab)
         Me.SummaryTab.Controls.Add(Me.UCRowLabel0SummTab)
@@ -1269,13 +1269,13 @@ Partial Public Class BJCAResultsForm
         Me.TextButtonSummTab.UseVisualStyleBackColor = True
         Me.TextButtonSummTab.Text = "Summary as Text"
         '
-        'PrintToExelButtonSummTab
+        'PrintToExcelButtonSummTab
         '
-        Me.PrintToExelButtonSummTab.Location = New System.Drawing.Point(560, 48)
-        Me.PrintToExelButtonSummTab.Name = "PrintToExelButtonSummTab"
-        Me.PrintToExelButtonSummTab.Size = New System.Drawing.Size(120, 24)
-        Me.PrintToExelButtonSummTab.UseVisualStyleBackColor = True
-        Me.PrintToExelButtonSummTab.Text = "Print to Excel"
+        Me.PrintToExcelButtonSummTab.Location = New System.Drawing.Point(560, 48)
+        Me.PrintToExcelButtonSummTab.Name = "PrintToExcelButtonSummTab"
+        Me.PrintToExcelButtonSummTab.Size = New System.Drawing.Size(120, 24)
+        Me.PrintToExcelButtonSummTab.UseVisualStyleBackColor = True
+        Me.PrintToExcelButtonSummTab.Text = "Print to Excel"
         '
         'UpcardTitleLabelSummTab
         '

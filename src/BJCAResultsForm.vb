@@ -251,7 +251,7 @@ Partial Public Class BJCAResultsForm
 
     End Sub
 
-    Private Sub PrintToExelButtonSummTab_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PrintToExelButtonSummTab.Click
+    Private Sub PrintToExcelButtonSummTab_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PrintToExcelButtonSummTab.Click
 
         If (MsgBox("Output details to Excel?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes) Then
 

@@ -26,7 +26,7 @@ Public Class ExcelExportTests
     ''' the message box with answer.
     ''' </summary>
     Private Shared Sub ClickExcelButton(ByVal form As BJCAResultsForm, ByVal answer As DialogResult)
-        Answering(answer, Sub() Click(form, "PrintToExelButtonSummTab_Click"))
+        Answering(answer, Sub() Click(form, "PrintToExcelButtonSummTab_Click"))
     End Sub
 
     ''' <summary>
