@@ -1,6 +1,3 @@
-Imports System.Math
-Imports Microsoft.Office.Interop.Excel
-
 Partial Public Class BJCA
 
     ''' <summary>

@@ -1,5 +1,3 @@
-Imports System.Math
-Imports System.Runtime.InteropServices
 Imports VB = Microsoft.VisualBasic
 
 Partial Public Class BJCA

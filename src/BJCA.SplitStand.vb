@@ -1,8 +1,5 @@
 Option Strict On
 
-Imports System.Math
-Imports Microsoft.Office.Interop
-Imports System.Runtime.InteropServices
 
 Partial Public Class BJCA
 

@@ -1,8 +1,3 @@
-Imports System.Data.OleDb
-Imports System.Math
-Imports System.IO
-Imports BJ_CA.BJCAShared
-
 Partial Public Class BJCAMainForm
     Inherits System.Windows.Forms.Form
 

@@ -1,8 +1,3 @@
-Imports System
-Imports System.Data
-Imports System.Drawing
-Imports System.Drawing.Printing
-Imports System.Windows.Forms
 Imports System.ComponentModel
 
 Partial Public Class BJCAMainForm

@@ -1,12 +1,3 @@
-#Region "Imports Statements"
-
-Imports System
-Imports System.ComponentModel
-Imports System.Drawing
-Imports System.Windows.Forms
-
-#End Region
-
 Partial Public Class BJCAResultsForm
     Inherits System.Windows.Forms.Form
 

@@ -1,10 +1,3 @@
-#Region " Imported Namespaces "
-
-Imports System.Drawing.Printing
-Imports BJCAShared.Enumerations
-
-#End Region
-
 Partial Public Class BJCAResultsForm
     Inherits System.Windows.Forms.Form
 

@@ -1,5 +1,3 @@
-Imports BJ_CA.BJCAShared
-
 Partial Public Class BJCAResultsForm
     Inherits System.Windows.Forms.Form
 

@@ -1,9 +1,3 @@
-#Region " Imports "
-
-Imports BJ_CA.BJCAShared
-
-#End Region
-
 Partial Public Class BJCAResultsForm
    Inherits System.Windows.Forms.Form
 

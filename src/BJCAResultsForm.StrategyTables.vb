@@ -1,5 +1,4 @@
 Imports VB = Microsoft.VisualBasic
-Imports System.Drawing.Printing
 
 Partial Public Class BJCAResultsForm
     Inherits System.Windows.Forms.Form

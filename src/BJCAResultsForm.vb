@@ -1,12 +1,3 @@
-Imports System.Drawing.Graphics
-Imports System.Drawing.Bitmap
-Imports System.Drawing.SystemIcons
-Imports System.Drawing.Color
-Imports System.Drawing.Imaging
-Imports System.Drawing.Drawing2D
-Imports System.Drawing.Imaging.ColorMatrix
-Imports System.Drawing.Imaging.ImageAttributes
-
 Partial Public Class BJCAResultsForm
     Inherits System.Windows.Forms.Form
 
