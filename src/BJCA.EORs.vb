@@ -1,5 +1,3 @@
-Imports VB = Microsoft.VisualBasic
-
 Partial Public Class BJCA
     Public ENHC As Boolean
     Public SMA As Boolean

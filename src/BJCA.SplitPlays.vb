@@ -1,5 +1,3 @@
-Imports VB = Microsoft.VisualBasic
-
 Partial Public Class BJCA
 
     Private Sub ComputeSplitDouble()
